@@ -1,0 +1,248 @@
+Option Strict Off
+Option Explicit On
+
+Imports Crisis.GeneralFunctions
+Imports Crisis.Attenuation
+Imports WELTEZO.RandomFunctions
+Imports System.Math
+Imports System.IO
+
+Partial Public Class frmBatch
+
+    Public Sub New()
+        InitializeComponent()
+        AddHandler cmdRun.Click, AddressOf Ejecutar
+    End Sub
+
+    Private Sub Cargar(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim NumFichero As Integer
+        Dim Linea As String
+        If Not My.Computer.FileSystem.FileExists(HM.BatchFile) Then
+            MsgBox("Data file for batch run " & HM.BatchFile & " does not exist", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Reading batch data file")
+            Me.Close()
+            Exit Sub
+        End If
+        hlp.HelpNamespace = modHelp.HELPNAMESPACE
+        Me.hlp.SetHelpKeyword(Me, CByte(45).ToString())
+        Me.hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
+        Me.hlp.SetShowHelp(Me, True)
+        cmdRun.Enabled = True
+
+        cmdExit.Enabled = True
+        cmdCancel.Enabled = False
+        ListLog.Items.Clear()
+        Me.Text = "BATCH RUN - " & NOMBRE_VER & " " & HM.BatchFile
+
+        listDataFiles.Items.Clear()
+
+        NumFichero = FreeFile()
+        FileOpen(NumFichero, HM.BatchFile, OpenMode.Input)
+        ' Every line, blank ones included, becomes one list entry.
+        While Not EOF(NumFichero)
+            Linea = LineInput(NumFichero)
+            listDataFiles.Items.Add(Linea)
+        End While
+        FileClose(NumFichero)
+    End Sub
+    Private Sub Salir(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
+        Me.Close()
+    End Sub
+    Sub PreparaSalida(ByVal NumArchivos As Integer, ByVal Ifile() As Integer, ByVal Ifile0 As Integer)
+        Dim I As Integer
+
+        cmdCancel.Enabled = False
+        cmdRun.Enabled = False
+        cmdExit.Enabled = True
+
+        For I = 1 To NumArchivos
+            FileClose(Ifile(I))
+        Next
+
+        FileClose(Ifile0)
+    End Sub
+
+    Private Sub Cancelar(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+        Dim Resp As MsgBoxResult
+
+        Dim Titulo As Integer = 1
+
+        Resp = MsgBox("Do you really want to cancel this run?", MsgBoxStyle.YesNo + MsgBoxStyle.Question)
+
+        If Resp = MsgBoxResult.Yes Then
+            ' Only raises the stop flag. The running computation must poll MATAR_CRISIS, and
+            ' DoEvents lets pending messages be handled first.
+            MATAR_CRISIS = True
+            System.Windows.Forms.Application.DoEvents()
+        End If
+
+    End Sub
+    Private Function CalcularGra(ByVal ArchDat As String) As Boolean
+        Dim ArchGra As String
+        Dim Extension As String
+        Dim FechaGra As Date
+        Dim FechaDat As Date
+
+        ArchGra = Path.GetFileNameWithoutExtension(ArchDat)
+
+        Extension = Path.GetDirectoryName(ArchDat) + "\" + ArchGra + ".gra"
+
+        ' Hazard is recomputed when the .gra file is missing or is not strictly newer than the
+        ' data file, so equal timestamps also recompute.
+        If Not File.Exists(Extension) Then
+            Return True 'Si no existe el fichero, se calcula el peligro
+        Else
+            FechaDat = File.GetLastWriteTime(ArchDat)
+            FechaGra = File.GetLastWriteTime(Extension)
+            If FechaDat < FechaGra Then
+                Return False
+            Else
+                Return True
+            End If
+        End If
+
+
+    End Function
+
+    ''' <summary>
+    ''' Merges the .gra results of several branches, weighting each branch's mean and second moment
+    ''' by Prob(I), and writes mean, variance and lognormal percentiles. ArchivosDat and Prob are
+    ''' read from index 1 to UBound; index 0 is ignored. Prob is used as given and is not
+    ''' normalised.
+    ''' </summary>
+    Private Function LogicTreeCombination(ByVal ArchResAgr As String, ByVal ArchivosDat() As String, ByVal Prob() As Double) As String
+        Dim I As Integer
+        Dim J As Integer
+        Dim K As Integer
+        Dim n As Integer
+        Dim N1 As Integer
+        Dim Intensidades(,) As Double
+        Dim Lambda1(,) As Double
+        Dim Lambda2(,) As Double
+        Dim Mu As Double
+        Dim Sigma2 As Double
+        Dim Sigma As Double
+        Dim SigmaLn As Double
+        Dim Mediana As Double
+        Dim SG05 As Double
+        Dim SG16 As Double
+        Dim SG50 As Double
+        Dim SG84 As Double
+        Dim SG95 As Double
+        Dim M1 As Double, M2 As Double, Vari As Double
+
+        Dim Ifile() As Integer, IFile0 As Integer
+        Dim Linea As String = ""
+        Const Titulo As Integer = 7
+        Dim Celdas As Integer
+
+        Celdas = UBound(ArchivosDat, 1)
+        IFile0 = FreeFile()
+        FileOpen(IFile0, ArchResAgr, OpenMode.Output)
+
+        ReDim Ifile(Celdas)
+
+        ' All branch files are opened at once and read in step, so they must share the same grid,
+        ' intensity count and ordinates. Only the first file's 7 header lines are copied.
+        For I = 1 To Celdas
+            Ifile(I) = FreeFile()
+            FileOpen(Ifile(I), Crisis.GeneralFunctions.Text.QuitaExtension(ArchivosDat(I)) & ".gra", OpenMode.Input)
+            For J = 1 To Titulo
+                Linea = LineInput(Ifile(I))
+                If I = 1 Then
+                    PrintLine(IFile0, Linea)
+                End If
+            Next
+        Next
+
+        Try
+            ReDim Intensidades(Crisis.Attenuation.Attenuation.Ordenadas.NA, HM.NT)
+            For n = 1 To HM.MALLA.Nla
+                For N1 = 1 To HM.MALLA.Nlo
+                    ReDim Lambda1(Crisis.Attenuation.Attenuation.Ordenadas.NA, HM.NT)
+                    ReDim Lambda2(Crisis.Attenuation.Attenuation.Ordenadas.NA, HM.NT)
+
+                    For I = 1 To Crisis.Attenuation.Attenuation.Ordenadas.NA
+                        For J = 1 To HM.NT
+                            Lambda1(I, J) = 0.0
+                            Lambda2(I, J) = 0.0
+                        Next
+                    Next
+
+                    ' For each grid point, each file has one point line and then, per intensity, a
+                    ' label line followed by NA triples of ordinate, mean and variance. Only the
+                    ' first file's point line is written.
+                    For I = 1 To Celdas
+                        Linea = LineInput(Ifile(I))
+                        If I = 1 Then
+                            PrintLine(IFile0, Linea)
+                        End If
+                        For J = 1 To HM.NT
+                            Linea = LineInput(Ifile(I))
+                            For K = 1 To Crisis.Attenuation.Attenuation.Ordenadas.NA
+                                ' Each file overwrites the ordinate, so the value written is the
+                                ' last branch's, which assumes all branches use the same
+                                ' ordinates.
+                                Input(Ifile(I), Intensidades(K, J))
+                                Input(Ifile(I), M1)
+                                Input(Ifile(I), Vari)
+                                ' The second moment is variance plus mean squared. Averaging it
+                                ' over branches keeps the spread between branch means in the
+                                ' combined variance.
+                                M2 = Vari + M1 * M1
+
+                                Lambda1(K, J) = Lambda1(K, J) + (M1 * Prob(I))
+                                Lambda2(K, J) = Lambda2(K, J) + (M2 * Prob(I))
+                            Next
+                        Next
+                    Next
+
+                    For J = 1 To HM.NT
+                        PrintLine(IFile0, "INTENSITY " & J)
+                        For K = 1 To Crisis.Attenuation.Attenuation.Ordenadas.NA
+                            Mu = Lambda1(K, J)
+                            ' Mixture variance. For example, weights 0.5 and 0.5 with means 1 and
+                            ' 3 and variances 0 give Mu = 2, Lambda2 = 5 and Sigma2 = 1.
+                            Sigma2 = Lambda2(K, J) - Mu * Mu
+                            ' Sigma here is the squared coefficient of variation, not a standard
+                            ' deviation.
+                            Sigma = Sigma2 / Mu / Mu
+
+                            ' Lognormal fit with the same mean and variance. For Sigma = 0.25,
+                            ' SigmaLn = sqrt(ln 1.25) ≈ 0.472, and with Mu = 2 the median ≈
+                            ' 2·e^-0.112 ≈ 1.79.
+                            SigmaLn = Sqrt(Log(1 + Sigma))
+                            Mediana = Mu * Exp(-(SigmaLn ^ 2) / 2)
+
+                            SG05 = Mediana * Exp(VariableAleatoria.FNorInv(0.05) * SigmaLn)
+                            SG16 = Mediana * Exp(VariableAleatoria.FNorInv(0.16) * SigmaLn)
+                            SG50 = Mediana
+                            SG84 = Mediana * Exp(VariableAleatoria.FNorInv(0.84) * SigmaLn)
+                            SG95 = Mediana * Exp(VariableAleatoria.FNorInv(0.95) * SigmaLn)
+
+                            PrintLine(IFile0, String.Concat(Format(Intensidades(K, J), "0.00000E+00"), "  ", Format(Mu, "0.00000E+00"), "  ", Format(Sigma2, "0.00000E+00"), "  ", _
+                            Format(SG05, "0.00000E+00"), "  ", Format(SG16, "0.00000E+00"), "  ", _
+                            Format(SG50, "0.00000E+00"), "  ", Format(SG84, "0.00000E+00"), "  ", _
+                            Format(SG95, "0.00000E+00"), "  "))
+                        Next
+                    Next
+                Next
+            Next
+            ' Both the success and failure paths close every file and leave Run disabled.
+            Call PreparaSalida(Celdas, Ifile, IFile0)
+            LogicTreeCombination = ""
+        Catch ex As Exception
+            Call PreparaSalida(Celdas, Ifile, IFile0)
+            LogicTreeCombination = "Errors while computing logic-tree combination: " & ex.Message
+        End Try
+
+    End Function
+
+
+    Private Sub Terminamos()
+        ' Selecting the last entry scrolls the log to the newest message.
+        ListLog.SelectedIndex = ListLog.Items.Count - 1
+        cmdCancel.Enabled = False
+        cmdRun.Enabled = False
+        cmdExit.Enabled = True
+    End Sub
+End Class

@@ -1,0 +1,900 @@
+#Region "Imports directives"
+Imports Crisis.GeneralClasses.Clases
+Imports Crisis.Geometry
+Imports ERN.FileTypes
+Imports ERN.RandomFunctions
+Imports ERN.FileTypes.Enumeraciones
+Imports Crisis.GeneralFunctions.Enumerations
+Imports ERN.HazardGrid
+Imports ERN.MetadatosCAPRA
+Imports Crisis.Tsunami
+#End Region
+
+Public Class frmCAPRA
+
+#Region "Class variables"
+    Private G_PicMapa As Crisis.Graph.Graficas.GRAPH_MOS
+#End Region
+
+    Public Sub New()
+        InitializeComponent()
+        AddHandler Me.Load, AddressOf CargarForma
+        ' Both buttons share one handler. CreaMetadatos tells them apart by the button name passed
+        ' as boton.
+        AddHandler cmdCompute.Click, AddressOf Calcular
+        AddHandler cmdGenerate.Click, AddressOf Calcular
+    End Sub
+
+#Region "Tsunami functions"
+    Public Function IniciaTsunami(ByVal Mmin As Double, ByVal NmagCal As Integer, ByVal TamMin As Double, _
+                                  ByVal Dlong As Double, ByVal Dlat As Double, ByVal SoloMar As Boolean, _
+                                  ByVal ArchivoSitios As String, _
+                                  ByVal archivoTopo As String, ByVal archivoBati As String, _
+                                  ByVal AMEName As String, ByVal metaData As MetaDatosCAPRA, ByVal NPPorSeccion As Integer) _
+                                  As String
+        Dim AME As AMELineal
+        Dim Batimetria As New ERN.FileTypes.ModGRN(TipoVariable.Intensidad)
+
+        'Lee grid de batimetría
+        Batimetria.ReadGRNFromFile(archivoBati)
+
+        Dim Esce() As EscenarioSismico
+        Dim EscenarioDesplazamientoInicial As EscenarioTsunami
+        Dim ListaDeProblemas As ArrayList
+        Dim Tsunami As Tsunami
+        Dim Topo As New ERN.FileTypes.ModGRN(TipoVariable.Intensidad)
+
+        'Lee grid de topografía
+        Topo.ReadGRNFromFile(archivoTopo)
+
+        Tsunami = New Tsunami
+        ' The sites are read against the topography grid, so the topography must be loaded first.
+        ' Slopes are computed from the bathymetry only after the sites exist.
+        ListaDeProblemas = Tsunami.LeeSitiosTsunami(ArchivoSitios, Topo)
+
+        Dim i, RegionOrigen As Integer
+        Dim PT1, PK, PT0 As PointType
+        Dim SalidaLineal As EscenarioLineal
+
+        ' Any problem reading the sites aborts before the output AME is opened. The problems are
+        ' listed and the message is returned, while success returns "".
+        If ListaDeProblemas.Count > 0 Then
+            List1.Items.AddRange(ListaDeProblemas.ToArray())
+            Return "Error en la lectura de sitios de cálculo"
+        End If
+
+        'Calcula pendientes
+        Tsunami.CalculaPendientes(Batimetria)
+
+
+        'Generando escenarios
+
+        'Calcula hipocentros en tierra y en zonas de colisión
+        Esce = GeneraEscenariosMultiples(Mmin, NmagCal, TamMin)
+
+        'Abre archivo AME de salida
+        AME = New AMELineal(1, 2, TipoAmenaza.Inundacion, TipoDistribucion.Station, metaData)
+        ' The linear AME holds one intensity, water depth, with two values per site.
+        AME.OpenWrite(AMEName)
+        EscenarioDesplazamientoInicial = New EscenarioTsunami
+        For i = 1 To UBound(Esce)
+            RegionOrigen = Esce(i).RegionOrigen
+            PT0 = New PointType
+            PT0.IgualaCon(HM.Reg(RegionOrigen).Vertices.Vertice(1))
+            PK = New PointType(Esce(i).Foco.Centro.x, Esce(i).Foco.Centro.y, 0)
+            PT1 = New PointType
+            PT1.IgualaCon(PK.DesKiloNormaliza(PT0))
+            ' Scenarios pass only with PT1.z below 60 and magnitude above 6. All others are marked
+            ' inactive and left out of the AME and the .ESC and shape files.
+            If PT1.z < 60 And Esce(i).Magnitud > 6 Then
+                If Not SoloMar Then
+                    'Se incluye el escenarios independientemente de donde caiga el
+                    'hipocentro
+                    Esce(i).Active = True
+                    'Genera campo de despcalzamiento del fondo por el sismo
+                    EscenarioDesplazamientoInicial = New EscenarioTsunami(PT1, Esce(i).Magnitud, Esce(i).FrecuenciaAnual, Esce(i).Nombre)
+
+                Else
+                    ' Revisa si el punto está en tierra
+                    If Batimetria.InsideGrid(PT1) Then
+                        ' A positive bathymetry value at the hypocenter is treated as land, so
+                        ' that scenario is dropped when only hypocenters at sea are allowed.
+                        If Batimetria.GetZValue(PT1, TipoInterpolacion.BIL) > 0 Then
+                            Esce(i).Active = False
+                        Else
+                            Esce(i).Active = True
+                            EscenarioDesplazamientoInicial = New EscenarioTsunami(PT1, Esce(i).Magnitud, Esce(i).FrecuenciaAnual, Esce(i).Nombre)
+                        End If
+                    Else
+                        List1.Items.Add("******************************************************************************************")
+                        List1.Items.Add("Warning: hypocenter " & CStr(i) & " is outside the batimetry; it will not be included in the AME")
+                        List1.Items.Add("******************************************************************************************")
+                        Esce(i).Active = False
+                    End If
+                End If
+            Else
+                List1.Items.Add("******************************************************************************************")
+                List1.Items.Add("Warning: hypocenter " & CStr(i) & " does not meet depth-magnitude criteria; it will not be included in the AME")
+                List1.Items.Add("******************************************************************************************")
+                Esce(i).Active = False
+            End If
+            ' DoEvents lets the form repaint and update the log during long scenario loops.
+            My.Application.DoEvents()
+            If Esce(i).Active Then
+
+                'Calcula desplazamiento de agua
+
+                SalidaLineal = Tsunami.CalculaMallasTsunamiCRISIS(EscenarioDesplazamientoInicial, Topo, Batimetria, _
+                                                                  NPPorSeccion)
+
+                'Añade escenario al archivo AME lineal
+
+                AME.AddScenario(SalidaLineal)
+
+                'Despliega escenario
+                List1.Items.Add("Grid for secenario " & CStr(i) & " has been generated")
+                List1.SelectedIndex = List1.Items.Count - 1
+                List1.Refresh()
+                My.Application.DoEvents()
+            End If
+        Next
+
+        'Termina escenarios multiples
+        ImprimeEscenariosValidos(Esce)
+
+        'Cierra AME
+        AME.Close()
+
+        List1.Items.Add("Sucessful scenario generation")
+        List1.SelectedIndex = List1.Items.Count - 1
+        List1.Refresh()
+
+        Return ""
+    End Function
+
+    Private Sub ImprimeEscenariosValidos(ByVal Esce() As EscenarioSismico)
+
+        ' Abre archivo de escenarios validos
+        Dim NumArchivoESC As Integer
+        Dim i As Integer
+        Dim PC, PP, PN As PointType
+        Dim RegionOrigen As Integer
+
+        'Abre archivo de escenarios
+        NumArchivoESC = FreeFile()
+        FileOpen(NumArchivoESC, HM.NomSinExt & ".ESC", OpenMode.Output)
+
+        Print(NumArchivoESC, " 1   1   1")
+        ' The count line is UBound(Esce), the total of all scenarios. Only active scenarios are
+        ' written as rows.
+        PrintLine(NumArchivoESC, UBound(Esce))
+
+        'Escritura
+        List1.Items.Add("Generating scenario description file...")
+        For i = 1 To UBound(Esce)
+            If Esce(i).Active Then
+                PC = Esce(i).Foco.Centro       'Se calcula la región origen
+                Print(NumArchivoESC, Esce(i).Nombre & ", ")
+                Print(NumArchivoESC, CStr(Esce(i).FrecuenciaAnual) & ", ")
+                RegionOrigen = Esce(i).RegionOrigen
+                PP = HM.Reg(RegionOrigen).Vertices.Vertice(1)
+                ' Foci are stored in kilometre coordinates relative to the first vertex of their
+                ' origin region. They are converted back to geographic ones before writing.
+                PN = PC.DesKiloNormaliza(PP)
+                PrintLine(NumArchivoESC, PN.x.ToString & ", " & PN.y.ToString & ", " & PN.z.ToString)
+
+                My.Application.DoEvents()
+            End If
+        Next
+
+        ' Cierra archivo de escenarios
+        FileClose(NumArchivoESC)
+
+        List1.Items.Add("Scenario description file has been generated")
+
+        'Crea shape file de escenarios válidos
+
+        Dim ShapeFile As New Shape
+        Dim RecShape As ShapeRecord
+        Dim DBFFile As DBFRecord
+        ' The descriptors are 1-based. Slot 0 is left empty, and the two fields are NOMBRE and
+        ' MAG.
+        Dim DBFDes(2) As DBFFieldDescriptor
+
+        DBFDes(1) = New DBFFieldDescriptor("NOMBRE", "C"c, CByte(50), CByte(0))
+        DBFDes(2) = New DBFFieldDescriptor("MAG", "N"c, CByte(10), CByte(3))
+
+        ShapeFile.OpenCreate(HM.NomSinExt, 1, DBFDes)
+
+        List1.Items.Add("Generating scenario shape file...")
+        For i = 1 To UBound(Esce)
+            If Esce(i).Active Then
+                RecShape = New ShapeRecord(1)
+                ' The record carries 2 fields, matching the two descriptors above.
+                DBFFile = New DBFRecord(True, 2)
+                PC = Esce(i).Foco.Centro       'Se calcula la región origen
+                RegionOrigen = Esce(i).RegionOrigen
+                PP = HM.Reg(RegionOrigen).Vertices.Vertice(1)
+                PN = PC.DesKiloNormaliza(PP)
+                RecShape.AddPoint(PN, 0)
+                DBFFile.Valor(1) = Esce(i).Nombre
+                DBFFile.Valor(2) = Esce(i).Magnitud
+                ShapeFile.AddRecord(DBFFile, RecShape)
+                My.Application.DoEvents()
+            End If
+        Next
+        List1.Items.Add("Scenario shape file has been generated")
+        ShapeFile.Close()
+
+    End Sub
+
+    Private Function GeneraEscenarioSimple() As EscenarioSismico()
+        Dim EsceSismico(0) As EscenarioSismico
+        Dim RegionOrigen As Integer
+        Dim PN, Ps As PointType
+        Dim Mw, Mu, M0 As Double
+        Dim encontrado As Boolean
+        Dim u As Integer
+        Dim TR As Triangulo
+
+        RegionOrigen = GetRegionNumber()
+
+        If RegionOrigen <= 0 Then
+            MsgBox("Point does not belong to an active source", MsgBoxStyle.Critical)
+            ' On failure a one-slot array (index 0 only) is returned. UBound is then 0, so every
+            ' loop running from 1 To UBound(Esce) does nothing.
+            Return EsceSismico
+        End If
+        Select Case HM.Reg(RegionOrigen).Model
+            Case 1
+                M0 = HM.Reg(RegionOrigen).DatPoiss.M0
+                Mu = HM.Reg(RegionOrigen).DatPoiss.Emu
+            Case 2
+                M0 = HM.Reg(RegionOrigen).DatCarac.M0
+                Mu = HM.Reg(RegionOrigen).DatCarac.Mu
+            Case Else
+                ' Models other than 1 and 2 give the range 0 to 0. Any nonzero magnitude is then
+                ' rejected below.
+                M0 = 0
+                Mu = 0
+        End Select
+
+        Mw = CDbl(txtMag.Text)
+
+        If Mw < M0 Or Mw > Mu Then
+            MsgBox("Invalid magnitude value", MsgBoxStyle.Critical)
+            Return EsceSismico
+        End If
+
+
+        TR = New Triangulo
+        encontrado = False
+        PN = HM.Reg(RegionOrigen).Vertices.Vertice(1)
+        Ps = New PointType(CDbl(txtLong.Text), CDbl(txtLat.Text), 0)
+        Ps = Ps.KiloNormaliza(PN)
+
+        'Construye triangulación
+        HM.Reg(RegionOrigen).Triangula()
+
+        ' A region with Nver vertices is split into Nver - 2 triangles. The first triangle that
+        ' contains the site also gives its depth from the triangle plane.
+        For u = 1 To HM.Reg(RegionOrigen).Vertices.Nver - 2
+            TR.Iguala(HM.Reg(RegionOrigen).TriKN(u))
+            If TR.InsideTriangulo(Ps) Then
+                encontrado = True
+                Ps.z = TR.CalculaH(Ps.x, Ps.y)
+                Exit For
+            End If
+        Next
+
+        If Not encontrado Then
+            MsgBox("Site does not belong to any triangle. Computations stopped", MsgBoxStyle.Critical)
+            Return EsceSismico
+        End If
+
+        ReDim EsceSismico(1)
+        EsceSismico(1).Foco = New ParamJB(TR.SacaVectoresUnitarios(), Ps, 0, 0, 0, 1)
+        ' A single placed earthquake gets unit annual frequency.
+        EsceSismico(1).FrecuenciaAnual = 1
+        EsceSismico(1).Magnitud = Mw
+        EsceSismico(1).Nombre = HM.Reg(RegionOrigen).NombreReg & ", M=" & CStr(Mw)
+        EsceSismico(1).RegionOrigen = RegionOrigen
+        Return EsceSismico
+
+    End Function
+
+    Public Function GeneraAMESismo(ByVal Esce() As EscenarioSismico, ByVal Dlong As Double, ByVal Dlat As Double, ByVal Parametrico As Boolean, ByVal AMEName As String, ByVal metaData As MetaDatosCAPRA) As Boolean
+
+        Dim NumEsc As Integer
+        Dim i, RegionOrigen As Integer
+        Dim ED As DatosExtraParametrico
+        Dim EA As AMEParametrico
+        Dim EN As AMENormal
+        Dim EP As EscenarioParametrico
+        Dim EncabSal As GridHeader
+        Dim EN2 As EscenarioNormal
+        Dim NX, NY As Short
+        Dim Tper() As Double
+        Dim tjb As Integer
+        Dim Xmin, Xmax, Ymin, Ymax As Double
+        Dim ProfH, Rrup As Double
+        Dim Atenuacion As VariableAleatoria
+
+        NumEsc = UBound(Esce)
+        ' Tper is 1-based with HM.NT periods, and slot 0 is unused.
+        ReDim Tper(HM.NT)
+        For i = 1 To HM.NT
+            Tper(i) = HM.Ospec(i).T
+        Next
+
+        ' Both writers are created so that neither variable is Nothing. Only the one chosen by
+        ' Parametrico is opened, filled and closed.
+        EA = New AMEParametrico
+        EN = New AMENormal
+        ED = New DatosExtraParametrico(HM.AttMod, Tper)
+
+        If Parametrico Then
+            EA = New AMEParametrico(metaData, HM.AttMod, Tper)
+            EA.OpenWrite(AMEName)
+        Else
+            EN = New AMENormal(TipoAmenaza.Sismo, HM.NT, 2, TipoDistribucion.Normal, TipoVariable.Intensidad, metaData)
+            EN.OpenWrite(AMEName)
+        End If
+
+        'Para cada escenario genera los grids
+        Dim Delta_P As New PointType
+        Dim Delta_PN As New PointType
+        Dim PC As New PointType
+        Dim PMinDES As New PointType
+        Dim PMaxDES As New PointType
+        Dim PMinDESKN As New PointType
+        Dim PMaxDESKN As New PointType
+
+        For i = 1 To NumEsc
+            My.Application.DoEvents()
+
+            RegionOrigen = Esce(i).RegionOrigen
+            Delta_P = HM.Reg(RegionOrigen).Vertices.Vertice(1)
+            PC = Esce(i).Foco.Centro
+            ' The grid is a square of half-width HM.RMAX around the rupture centre. Its corners
+            ' are converted from kilometre coordinates back to geographic ones relative to the
+            ' first vertex of the origin region.
+            Xmin = PC.x - HM.RMAX
+            Xmax = PC.x + HM.RMAX
+            Ymin = PC.y - HM.RMAX
+            Ymax = PC.y + HM.RMAX
+
+            PMinDES = New PointType(Xmin, Ymin, 0)
+            PMaxDES = New PointType(Xmax, Ymax, 0)
+
+            PMinDESKN = PMinDES.DesKiloNormaliza(Delta_P)
+            PMaxDESKN = PMaxDES.DesKiloNormaliza(Delta_P)
+
+            ' Nodes per side include both edges. For example, a span of 4.0 with Dlong 0.1 gives
+            ' 40 + 1 = 41 nodes. CShort rounds to the nearest integer and throws OverflowException
+            ' above 32767.
+            NX = CShort((PMaxDESKN.x - PMinDESKN.x) / Dlong + 1)
+            NY = CShort((PMaxDESKN.y - PMinDESKN.y) / Dlat + 1)
+
+            If Parametrico Then
+                EncabSal = New GridHeader(NX, NY, PMinDESKN.x, PMaxDESKN.x, PMinDESKN.y, PMaxDESKN.y, 0, 0)
+
+                EP = New EscenarioParametrico(EncabSal, Esce(i).Foco, Delta_P, Esce(i).Magnitud, HM.Reg(RegionOrigen).TipoFuente, HM.Reg(RegionOrigen).Rrup_K1, HM.Reg(RegionOrigen).Rrup_K2, HM.Reg(RegionOrigen).Npolate, HM.Reg(RegionOrigen).Imo, HM.Reg(RegionOrigen).PolAte, ED, Esce(i).FrecuenciaAnual, Esce(i).Nombre)
+
+                EA.AddScenario(EP)
+
+            Else
+                EN2 = New EscenarioNormal(HM.NT, 2, Esce(i).FrecuenciaAnual, Esce(i).Nombre)
+
+                For tjb = 1 To HM.NT
+                    ' Each period gets two grids with the same extent and node count as the
+                    ' scenario box.
+                    EN2.mvarGrids(tjb, 1) = New ModGRN(TipoVariable.Intensidad, NX, NY, PMinDESKN.x, PMaxDESKN.x, PMinDESKN.y, PMaxDESKN.y, 0, 0)
+                    EN2.mvarGrids(tjb, 2) = New ModGRN(TipoVariable.Intensidad, NX, NY, PMinDESKN.x, PMaxDESKN.x, PMinDESKN.y, PMaxDESKN.y, 0, 0)
+                Next tjb
+
+                Dim KDESP, K_PS As New PointType
+                Dim tmin As Integer
+                Dim TMIN2 As Integer = 0
+                Dim ii, j As Integer
+
+                For ii = 1 To NY
+                    For j = 1 To NX
+                        K_PS = EN2.mvarGrids(1, 1).GetCoordinates(j, ii)
+                        ' The grid node is geographic. The distance and depth routines below take
+                        ' the kilometre-normalised point, while the polygon test uses the
+                        ' geographic one.
+                        KDESP = K_PS.KiloNormaliza(Delta_P)
+
+
+                        TMIN2 = Poligono.InsideArrayOfPolygons(K_PS, HM.Reg(RegionOrigen).PolAte, False)
+                        ' A node inside one of the region's PolAte polygons uses that polygon's
+                        ' attenuation model index. Any other node falls back to Imo(0).
+                        If TMIN2 >= 0 Then
+                            tmin = HM.Reg(RegionOrigen).Imo(TMIN2)
+                        Else
+                            tmin = HM.Reg(RegionOrigen).Imo(0)
+                        End If
+
+                        ProfH = Esce(i).Foco.SacaProf(KDESP)
+                        Rrup = Esce(i).Foco.SacaRDCalaca(HM.Reg(RegionOrigen).TipoFuente, HM.Reg(RegionOrigen).Rrup_K1, HM.Reg(RegionOrigen).Rrup_K2, HM.AttMod(tmin).TipoDis, KDESP, Esce(i).Magnitud, HM.DIST_DES, True)
+
+
+                        For tjb = 1 To HM.NT
+                            Atenuacion = HM.AttMod(tmin).Calaca(HM.Ospec(tjb).T, Esce(i).Magnitud, Rrup, ProfH)
+                            ' Grid slot 1 holds the central value and slot 2 the dispersion for
+                            ' each spectral period.
+                            EN2.mvarGrids(tjb, 1).SetZValue(j, ii, Atenuacion.Central)
+                            EN2.mvarGrids(tjb, 2).SetZValue(j, ii, Atenuacion.Dispersion)
+                        Next tjb
+                    Next j
+                Next ii
+
+                'Añade escenario al archivo AME
+                EN.AddScenario(EN2)
+
+            End If
+
+            ' The log is cleared above 10000 lines so the list box stays bounded on runs with many
+            ' scenarios.
+            If List1.Items.Count > 10000 Then List1.Items.Clear()
+
+            List1.Items.Add("Grid for secenario " & CStr(i) & " has been generated")
+
+            List1.SelectedIndex = List1.Items.Count - 1
+            List1.Refresh()
+
+            My.Application.DoEvents()
+        Next
+
+        If Parametrico Then
+            EA.Close()
+        Else
+            EN.Close()
+        End If
+
+        List1.Items.Add("Sucessful scenario generation")
+        List1.SelectedIndex = List1.Items.Count - 1
+        List1.Refresh()
+
+        System.Windows.Forms.Cursor.Current = Cursors.Default
+
+    End Function
+
+    Public Function CreaMetadatos(ByVal boton As String, ByVal comando As String) As ERN.MetadatosCAPRA.MetaDatosCAPRA
+
+        Dim metadata As New MetaDatosCAPRA
+        Dim DescripcionAdicional As ArrayList
+        Dim obj As MDIntensidades
+        Dim i As Integer
+
+
+        metadata.Title = "AME file associated to CRISIS model " & HM.NomSinPathNiExt
+        DescripcionAdicional = New ArrayList
+        DescripcionAdicional.Add("AME file created by program " & NOMBRE_VER)
+        DescripcionAdicional.Add("AME file associated to CRISIS model " & HM.NomSinPathNiExt)
+        DescripcionAdicional.Add("Original AME file name: " & System.IO.Path.GetFileName(txtAME.Text))
+        ' boton is compared with control names, so callers must pass the Name of the button that
+        ' started the run.
+        Select Case boton
+            Case cmdCompute.Name
+
+                Select Case OpcionSeleccionada()
+                    Case "optSismoNormal"
+                        DescripcionAdicional.Add("Multi-scenario earthquake AME of normal type")
+                        metadata.NumInt = HM.NT
+                        obj = New MDIntensidades
+                        For i = 1 To HM.NT
+                            obj.Descripcion = "T=" & Format(HM.Ospec(i).T, "0.000")
+                            obj.Unidades = HM.Ospec(i).Unidades
+                            metadata.Intensidades(i) = obj
+                        Next
+
+
+                    Case "optSismoParametrico"
+                        DescripcionAdicional.Add("Multi-scenario earthquake AME of parametric type")
+                        metadata.NumInt = HM.NT
+                        obj = New MDIntensidades
+                        For i = 1 To HM.NT
+                            obj.Descripcion = "T=" & Format(HM.Ospec(i).T, "0.000")
+                            obj.Unidades = HM.Ospec(i).Unidades
+                            metadata.Intensidades(i) = obj
+                        Next
+
+                    Case "optTsunami"
+                        DescripcionAdicional.Add("Multi-scenario tsunami AME of linear type")
+                        DescripcionAdicional.Add("Tsunami site list: " & System.IO.Path.GetFileName(txtTsunamiList.Text))
+                        DescripcionAdicional.Add("Detailed topography file: " & System.IO.Path.GetFileName(txtTopography.Text))
+                        DescripcionAdicional.Add("General bathimetry file: " & System.IO.Path.GetFileName(txtBatimetry.Text))
+                        DescripcionAdicional.Add("Only hypocenters as sea: " & CStr(IIf(chkHypocenters.Checked, "Yes", "No")))
+                        ' The number of points per cross section is recorded as typed, without
+                        ' parsing.
+                        DescripcionAdicional.Add("Number of points per cross section: " & txtNPPS.Text)
+                        metadata.NumInt = 1
+                        Dim obj2 As MDIntensidades
+                        obj2 = New MDIntensidades
+                        obj2.Descripcion = "Water depth"
+                        obj2.Unidades = "m"
+                        metadata.Intensidades(1) = obj2
+                End Select
+            Case cmdGenerate.Name
+                DescripcionAdicional.Add("Single-scenario earthquake AME of parametric type")
+                metadata.NumInt = HM.NT
+                obj = New MDIntensidades
+                For i = 1 To HM.NT
+                    obj.Descripcion = "T=" & Format(HM.Ospec(i).T, "0.000")
+                    obj.Unidades = HM.Ospec(i).Unidades
+                    metadata.Intensidades(i) = obj
+                Next
+        End Select
+
+        DescripcionAdicional.Add("Minimun magnitude: " & txtMmin.Text)
+        DescripcionAdicional.Add("Number of magnitudes: " & txtNM.Text)
+        DescripcionAdicional.Add("Sub-source size (km): " & txtTamMin.Text)
+        DescripcionAdicional.Add("DLong: " & txtDX.Text)
+        DescripcionAdicional.Add("DLat: " & txtDy.Text)
+
+        metadata.Abstract = ""
+        ' DescripcionAdicional is 0-based, hence i - 1. Each entry becomes one line of the
+        ' abstract.
+        For i = 1 To DescripcionAdicional.Count
+            metadata.Abstract += DescripcionAdicional(i - 1).ToString & vbNewLine
+        Next
+
+        metadata.IndividualName = "Crisis team"
+        metadata.Organization = "Example Organization"
+        metadata.PositionName = "CRISIS operator"
+        metadata.Phone = "+00(00)00000000"
+        metadata.Fax = "+00(00)00000000"
+        metadata.Address = "100 Example Street"
+        metadata.City = "Example City"
+        metadata.AdministrativeArea = "Example District"
+        metadata.ZipCode = "00000"
+        metadata.Country = "Example Country"
+        metadata.Email = "contact@company.example"
+        metadata.KeyWord = "AME file"
+        metadata.AccessConstrains = "None"
+        metadata.UseConstrains = "Please, quote the information source"
+        metadata.Language = "Español"
+        metadata.CharacterSet = "-"
+
+        ' The bounds start as an inverted box: north below south and east below west.
+        metadata.NorthBound = -1.0E+20
+        metadata.SouthBound = 1.0E+20
+        metadata.WestBound = 1.0E+20
+        metadata.EastBound = -1.0E+20
+        metadata.Url = "http://www.company.example/"
+
+        Return metadata
+
+    End Function
+
+    Private Sub Opciones(ByVal sender As Object, ByVal e As System.EventArgs) Handles optSismoNormal.CheckedChanged, optSismoParametrico.CheckedChanged, optTsunami.CheckedChanged
+        Dim opt As RadioButton
+        Dim opcion As String
+
+        opt = CType(sender, RadioButton)
+        ' CheckedChanged fires for the button being cleared as well as the one being set. Leaving
+        ' early on the cleared one makes each switch run only once.
+        If Not opt.Checked Then Exit Sub
+        opcion = opt.Name
+
+        Select Case opcion
+            Case "optSismoNormal"
+                grpTsunamiData.Visible = False
+                GroupBox1.Visible = True
+                GroupBox1.BringToFront()
+                txtAME.Text = HM.NomSinExt & "_Normal.AME"
+            Case "optSismoParametrico"
+                grpTsunamiData.Visible = False
+                GroupBox1.Visible = False
+                txtAME.Text = HM.NomSinExt & "_Parametrico.AME"
+            Case "optTsunami"
+                grpTsunamiData.Visible = True
+                GroupBox1.Visible = False
+                txtAME.Text = HM.NomSinExt & "_Tsunami.AME"
+                grpTsunamiData.BringToFront()
+        End Select
+    End Sub
+
+    Private Function OpcionSeleccionada() As String
+        If optSismoNormal.Checked Then Return optSismoNormal.Name
+        If optSismoParametrico.Checked Then Return optSismoParametrico.Name
+        If optTsunami.Checked Then Return optTsunami.Name
+        Return ""
+    End Function
+
+    Private Sub txtTsunamiList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTsunamiList.DoubleClick
+        Dim val As DialogResult
+
+        dial1.CheckFileExists = True
+        dial1.FileName = "*.tsu"
+        val = dial1.ShowDialog()
+        ' Both OK and Yes count as acceptance, and any other result leaves the path unchanged.
+        If val <> Windows.Forms.DialogResult.OK And val <> Windows.Forms.DialogResult.Yes Then Exit Sub
+        txtTsunamiList.Text = dial1.FileName
+    End Sub
+
+    Private Sub txtTopography_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTopography.DoubleClick
+        Dim val As DialogResult
+
+        dial1.CheckFileExists = True
+        dial1.FileName = "*.grd"
+        val = dial1.ShowDialog()
+        If val <> Windows.Forms.DialogResult.OK And val <> Windows.Forms.DialogResult.Yes Then Exit Sub
+        txtTopography.Text = dial1.FileName
+    End Sub
+
+    Private Sub txtBatimetry_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBatimetry.DoubleClick
+        Dim val As DialogResult
+
+        dial1.CheckFileExists = True
+        dial1.FileName = "*.grd"
+        val = dial1.ShowDialog()
+        If val <> Windows.Forms.DialogResult.OK And val <> Windows.Forms.DialogResult.Yes Then Exit Sub
+        txtBatimetry.Text = dial1.FileName
+    End Sub
+
+#Region "Map handling"
+    Private Sub SiteSelection(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picMapa.MouseClick
+        Dim X As Double
+        Dim Y As Double
+
+        ' Map coordinates are rounded to 5 decimals before they are shown and copied to the text
+        ' boxes.
+        X = System.Math.Round(G_PicMapa.PixToLogX(e.X), 5)
+        Y = System.Math.Round(G_PicMapa.PixToLogY(e.Y), 5)
+        ToolTip1.SetToolTip(picMapa, "X= " & CStr(X) & ", Y= " & CStr(Y))
+
+        txtLong.Text = CStr(X)
+        txtLat.Text = CStr(Y)
+        cmdGenerate.Enabled = False
+        listSources.Items.Clear()
+        ' The click only fills the coordinates and then runs the same source search as the Locate
+        ' button.
+        Locate("Desde Site Selection", New System.EventArgs())
+
+
+    End Sub
+
+    Private Sub picMapa_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picMapa.MouseMove
+        Dim X As Double
+        Dim Y As Double
+
+        X = System.Math.Round(G_PicMapa.PixToLogX(e.X), 5)
+        Y = System.Math.Round(G_PicMapa.PixToLogY(e.Y), 5)
+        ToolTip1.SetToolTip(picMapa, "X= " & CStr(X) & ", Y= " & CStr(Y))
+
+    End Sub
+
+    Private Sub picMapa_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picMapa.Paint
+
+        ' Nothing is drawn until the map bitmap exists. Only the clipped area is copied, using the
+        ' same pixel rectangle on both sides.
+        If G_PicMapa.BM Is Nothing Then Exit Sub
+        e.Graphics.DrawImage(G_PicMapa.BM, e.ClipRectangle, e.ClipRectangle, GraphicsUnit.Pixel)
+
+    End Sub
+
+    Private Sub Locate(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLocate.Click
+
+        Dim EQ_Location As New PointType
+        Dim NumReg As Integer
+        Dim MensajeAMostrar As String
+
+        EQ_Location.x = CDbl(txtLong.Text)
+        EQ_Location.y = CDbl(txtLat.Text)
+        cmdGenerate.Enabled = False
+        listSources.Items.Clear()
+
+        For NumReg = 1 To HM.Nreg
+            ' Only active seismogenic sources are candidates for a single scenario.
+            If HM.Reg(NumReg).Activa And HM.Reg(NumReg).TipoFuente = TipoSource.Fuente_Sismogenica Then
+                If HM.Reg(NumReg).Vertices.InsidePol(EQ_Location) Then
+                    listSources.Items.Add(HM.Reg(NumReg).NombreReg & " Source " & CStr(NumReg))
+                End If
+            End If
+        Next
+
+        MensajeAMostrar = ""
+        ' With several matching sources nothing is preselected, although Generate is enabled.
+        ' GetRegionNumber then returns 0 until the user picks one.
+        Select Case listSources.Items.Count
+            Case 0
+                MensajeAMostrar = "Selected location is not inside a model source"
+                cmdGenerate.Enabled = False
+            Case 1
+                MensajeAMostrar = ""
+                listSources.SelectedIndex = 0
+                cmdGenerate.Enabled = True
+            Case Else
+                MensajeAMostrar = "Selected location is inside several model sources. Please select one"
+                cmdGenerate.Enabled = True
+        End Select
+
+        If MensajeAMostrar <> "" Then MsgBox(MensajeAMostrar, MsgBoxStyle.Information, "Selecting EQ location")
+
+    End Sub
+
+    Public Function GetRegionNumber() As Integer
+        Dim f As Integer
+        Dim RN As Integer
+        Dim Reg As String
+
+        Reg = CStr(listSources.SelectedItem)
+        If Reg = "" Then
+            GetRegionNumber = 0
+            Exit Function
+        End If
+        f = InStrRev(Reg, "Source")
+        ' The region number is the text after the last "Source" in the list entry. For example
+        ' "Coast Source 12" gives Mid(...) = " 12", so CInt returns 12. InStrRev keeps a source
+        ' name that itself contains "Source" from being misread.
+        RN = CInt(Mid(Reg, f + 6))
+        GetRegionNumber = RN
+
+    End Function
+
+    Private Sub listSources_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles listSources.SelectedIndexChanged
+        Dim Mu, M0 As Double
+        Dim RegionOrigen As Integer
+
+        RegionOrigen = GetRegionNumber()
+        If RegionOrigen <= 0 Then Exit Sub
+        Select Case HM.Reg(RegionOrigen).Model
+            Case 1
+                M0 = HM.Reg(RegionOrigen).DatPoiss.M0
+                Mu = HM.Reg(RegionOrigen).DatPoiss.Emu
+            Case 2
+                M0 = HM.Reg(RegionOrigen).DatCarac.M0
+                Mu = HM.Reg(RegionOrigen).DatCarac.Mu
+            Case Else
+                M0 = 0
+                Mu = 0
+        End Select
+        lblMinMax.Text = "Mmin= " & CStr(M0) & ", Mmax=" & CStr(Mu)
+        ' The magnitude defaults to the source's maximum, which is inside the range checked in
+        ' GeneraEscenarioSimple.
+        txtMag.Text = CStr(Mu)
+
+    End Sub
+
+
+#End Region
+
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
+        ' The default AME file name follows the active tab and, on the multi-scenario tab, the
+        ' selected scenario type.
+        Select Case TabControl1.SelectedTab.Name
+            Case "Uni"
+                txtAME.Text = HM.NomSinExt & "_Escenario.AME"
+
+            Case "Multi"
+                Dim i As String
+                i = OpcionSeleccionada()
+                Select Case i
+                    Case optSismoNormal.Name
+                        txtAME.Text = HM.NomSinExt & "_Normal.AME"
+                    Case optSismoParametrico.Name
+                        txtAME.Text = HM.NomSinExt & "_Parametrico.AME"
+                    Case optTsunami.Name
+                        txtAME.Text = HM.NomSinExt & "_Tsunami.AME"
+                End Select
+
+        End Select
+
+    End Sub
+
+
+#End Region
+
+#Region "Saving data to  file"
+    ''' <summary>
+    ''' Only controls stored here are saved and restored. Entries are keyed by control name, which
+    ''' ReadData matches against the names in the file.
+    ''' </summary>
+    Private CC As New Hashtable
+
+    Private Sub SaveData(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSaveFile.Click
+        Dim NumArch As Integer
+        Dim Entrada As DictionaryEntry
+        Dim valor As TextBox
+        Dim valor2 As RadioButton
+        Dim valor3 As CheckBox
+        Dim ide As System.Collections.IDictionaryEnumerator
+
+        If txtCAPRADataFile.Text = "" Then
+            MsgBox("Please give a name for the CAPRA data file")
+            Exit Sub
+        End If
+
+        ' Guarda archivo de  datos
+        NumArch = FreeFile()
+        FileOpen(NumArch, txtCAPRADataFile.Text, OpenMode.Output, OpenAccess.Write)
+
+        ide = CC.GetEnumerator
+        While ide.MoveNext
+            Entrada = CType(ide.Current, DictionaryEntry)
+
+            If TypeOf Entrada.Value Is TextBox Then
+                valor = CType(Entrada.Value, TextBox)
+                WriteLine(1, valor.Name, valor.Text)
+            End If
+
+            If TypeOf Entrada.Value Is RadioButton Then
+                valor2 = CType(Entrada.Value, RadioButton)
+                WriteLine(1, valor2.Name, valor2.Checked)
+            End If
+
+            If TypeOf Entrada.Value Is CheckBox Then
+                valor3 = CType(Entrada.Value, CheckBox)
+                WriteLine(1, valor3.Name, valor3.Checked)
+            End If
+        End While
+
+        FileClose(NumArch)
+
+    End Sub
+
+    Private Sub ReadData(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCAPRADataFile.DoubleClick
+        Dim ent As String
+        Dim valor As Object
+        Dim NumArchLec As Integer
+        Dim val As DialogResult
+        Dim valor1 As TextBox
+        Dim valor_2 As RadioButton
+        Dim valor_3 As CheckBox
+
+
+        dial1.CheckFileExists = True
+        dial1.FileName = "*.dac"
+        val = dial1.ShowDialog()
+
+        If val <> Windows.Forms.DialogResult.OK And val <> Windows.Forms.DialogResult.Yes Then
+            Exit Sub
+        End If
+
+        txtCAPRADataFile.Text = dial1.FileName
+        ent = ""
+        valor = ""
+
+        ' Abre archivo de datos
+        NumArchLec = FreeFile()
+        FileOpen(NumArchLec, txtCAPRADataFile.Text, OpenMode.Input, OpenAccess.Read)
+
+        ' The file holds name/value pairs, and Input reads two fields per entry. Names not found
+        ' in CC are read and skipped.
+        While Not EOF(NumArchLec)
+            Input(NumArchLec, ent)
+            Input(NumArchLec, valor)
+
+            If CC.ContainsKey(ent) Then
+                'la entrada existe
+                If TypeOf CC(ent) Is TextBox Then
+                    valor1 = CType(CC(ent), TextBox)
+                    valor1.Text = CStr(valor)
+                End If
+
+                If TypeOf CC(ent) Is RadioButton Then
+                    valor_2 = CType(CC(ent), RadioButton)
+                    ' Radio buttons and check boxes are stored as booleans and restored with
+                    ' CBool.
+                    valor_2.Checked = CBool(valor)
+                End If
+
+                If TypeOf CC(ent) Is CheckBox Then
+                    valor_3 = CType(CC(ent), CheckBox)
+                    valor_3.Checked = CBool(valor)
+                End If
+
+
+            End If
+        End While
+
+        FileClose(NumArchLec)
+
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,623 @@
+Imports Crisis.GeneralClasses
+Imports Crisis.GeneralFunctions.Enumerations
+Imports Crisis.Geometry
+Imports System.IO
+Partial Friend Class frmGeom
+	Inherits System.Windows.Forms.Form
+
+
+	''' <summary>
+	''' One graph object per picture box. Each Paint handler copies from that object's bitmap, so
+	''' the boxes show nothing until the bitmap exists.
+	''' </summary>
+	Dim G_PicFuente As Crisis.Graph.Graficas.GRAPH_MOS
+	Dim G_PicActual As Crisis.Graph.Graficas.GRAPH_MOS
+	Dim G_PicGlobal As Crisis.Graph.Graficas.GRAPH_MOS
+	Dim G_PicHx As Crisis.Graph.Graficas.GRAPH_MOS
+	Dim G_PicHy As Crisis.Graph.Graficas.GRAPH_MOS
+	''' <summary>
+	''' One-based index of the active source into HM.Reg; the combo index is always regActiva - 1.
+	''' It is 0 when there are no sources.
+	''' </summary>
+	Dim regActiva As Short
+	''' <summary>
+	''' While 0, the checkbox, option and tab handlers skip their redraw. It stays 0 from form
+	''' creation until ArregloApantalla runs with at least one source.
+	''' </summary>
+	Dim cargaforma As Short
+
+	''' <summary>
+	''' Loads the active source from HM into the controls. With no sources it disables editing,
+	''' clears the grid and the combo, and returns before any HM.Reg access.
+	''' </summary>
+	Public Sub ArregloApantalla()
+		If HM.Nreg > 0 Then
+			Comnewname.Enabled = True
+			Newdraw.Enabled = True
+			cmdDel.Enabled = True
+			Combonom.Enabled = True
+            Grid.Enabled = True
+            txtNV.Enabled = True
+            Frame1.Enabled = True
+            Frame2.Enabled = True
+            Rangeframe.Enabled = True
+        Else
+			Comnewname.Enabled = False
+			Newdraw.Enabled = False
+			cmdDel.Enabled = False
+			Combonom.Enabled = False
+            Grid.Enabled = False
+            txtNV.Enabled = False
+            Frame1.Enabled = False
+            Frame2.Enabled = False
+            Rangeframe.Enabled = False
+            TxtNreg.Text = HM.Nreg
+            Txtregactiva.Text = 0
+            txtNV.Text = 0
+            Grid.RowCount = 0
+            Combonom.Items.Clear()
+            Exit Sub
+        End If
+
+        ' Area and fault sources share the Rrup_K1/Rrup_K2 fields. Area shows them in txtK1/txtK2,
+        ' fault in txtK3/txtK4.
+        Select Case HM.Reg(regActiva).TipoFuente
+            Case TipoSource.Area
+                Me.Option1.Checked = True
+                Me.txtK1.Text = HM.Reg(regActiva).Rrup_K1
+                Me.txtK2.Text = HM.Reg(regActiva).Rrup_K2
+            Case TipoSource.Line
+                Me.Option2.Checked = True
+                Me.txtK3.Text = HM.Reg(regActiva).Rrup_K1
+                Me.txtK4.Text = HM.Reg(regActiva).Rrup_K2
+            Case TipoSource.Point
+                Me.Option3.Checked = True
+                Me.frameArea.Visible = False
+                Me.frameLinea.Visible = False
+        End Select
+        ' Suppresses the redraw that chkViva_CheckStateChanged would start while the stored value
+        ' is loaded.
+        cargaforma = 0
+        Me.chkViva.Checked = HM.Reg(regActiva).Activa
+        cargaforma = 1
+
+		TxtNreg.Text = HM.Nreg
+		Txtregactiva.Text = regActiva
+		txtNV.Text = HM.Reg(regActiva).Vertices.Nver
+
+		Grid.RowCount = HM.Reg(regActiva).Vertices.Nver
+
+		' Vertices are one-based and grid rows are zero-based, so vertex i goes to row i - 1.
+		For i As Integer = 1 To HM.Reg(regActiva).Vertices.Nver
+			Grid.Item("Longitude", i - 1).Value = HM.Reg(regActiva).Vertices.Vertice(i).x
+			Grid.Item("Latitude", i - 1).Value = HM.Reg(regActiva).Vertices.Vertice(i).y
+			Grid.Item("Depth", i - 1).Value = HM.Reg(regActiva).Vertices.Vertice(i).z
+		Next i
+
+		Combonom.Items.Clear()
+		For i As Integer = 1 To HM.Nreg
+			Combonom.Items.Add(HM.Reg(i).NombreReg)
+		Next i
+
+		' This raises Combonom_SelectedIndexChanged, which returns at once because the index
+		' already matches regActiva.
+		Combonom.SelectedIndex = regActiva - 1
+    End Sub
+    ''' <summary>
+    ''' Copies the controls back into the active source. The vertex-count warnings only inform the
+    ''' user; saving goes on regardless.
+    ''' </summary>
+    Public Sub PantallaAarreglo()
+        If HM.Nreg <= 0 Then Exit Sub
+        Dim nv As Integer = txtNV.Text
+        Select Case HM.Reg(regActiva).TipoFuente
+            Case TipoSource.Area
+                If nv < 3 Then MsgBox("Wrong number of vertex to do an area source", vbCritical, "Important")
+            Case TipoSource.Line
+                If nv < 2 Then MsgBox("Wrong number of vertex to do a line source", vbCritical, "Important")
+            Case TipoSource.Point
+                If nv < 1 Then MsgBox("There is not any point in the active source", vbCritical, "Important")
+        End Select
+
+        HM.Reg(regActiva).Activa = Me.chkViva.Checked
+
+        ' The K pair is read from the text boxes of the checked type only. A point source keeps
+        ' whatever K values it had.
+        If Me.Option1.Checked = True Then
+            HM.Reg(regActiva).TipoFuente = TipoSource.Area
+            HM.Reg(regActiva).Rrup_K1 = Me.txtK1.Text
+            HM.Reg(regActiva).Rrup_K2 = Me.txtK2.Text
+        End If
+        If Me.Option2.Checked = True Then
+            HM.Reg(regActiva).TipoFuente = TipoSource.Line
+            HM.Reg(regActiva).Rrup_K1 = Me.txtK3.Text
+            HM.Reg(regActiva).Rrup_K2 = Me.txtK4.Text
+        End If
+        If Me.Option3.Checked = True Then
+            HM.Reg(regActiva).TipoFuente = TipoSource.Point
+        End If
+
+        ' The grid row count, not the label, decides how many vertices are written.
+        nv = CShort(Grid.RowCount)
+        Dim emensj As String = ""
+
+        ' A row whose cell text is not numeric makes CDbl throw. That vertex is not stored, and
+        ' the loop goes on to the next row.
+        For j As Integer = 1 To nv
+            Try
+                HM.Reg(regActiva).Vertices.AddVertice(j, New PointType(CDbl(Grid.Item("Longitude", j - 1).Value), CDbl(Grid.Item("Latitude", j - 1).Value), CDbl(Grid.Item("Depth", j - 1).Value)))
+            Catch ex As Exception
+                ' Failures are collected so that one message lists every bad vertex.
+                emensj += "Please give valid coordinates to vertex " & j & vbCrLf
+            End Try
+        Next j
+        If emensj <> "" Then
+            MsgBox(emensj, vbCritical, "Invalid vertex coordinates")
+        End If
+
+    End Sub
+
+	Private Sub cmdAdd_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAdd.Click
+		Dim nombre As Short
+		' The limit is checked before anything is saved or added.
+		If HM.Nreg >= HazardModel.NREGMAX Then
+			MsgBox(" The number of sources exceeds the limit equal to " & HazardModel.NREGMAX, vbExclamation, "Important")
+			Exit Sub
+        End If
+        ' Saves the edits of the current source before the new one becomes active.
+        PantallaAarreglo()
+
+		HM.AddRegion(New Clases.RegionSismo(0, 0))
+		regActiva = HM.Nreg
+		nombre = regActiva
+		' Str puts a leading space before positive numbers, and Trim removes it. For example, a
+		' fifth source gets the name "Source 5".
+		HM.Reg(regActiva).NombreReg = "Source " & Trim(Str(nombre))
+
+		ArregloApantalla()
+	End Sub
+
+	Private Sub cmdDel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdDel.Click
+		Dim Resp As MsgBoxResult
+		If HM.Nreg = 0 Then
+			Exit Sub
+		End If
+		Resp = MsgBox("Do you really want to delete the active source?", MsgBoxStyle.YesNo, "Confirmation")
+		If Resp <> MsgBoxResult.Yes Then
+			Exit Sub
+		End If
+
+		' The next lines keep regActiva in 1..Nreg, or 0 when empty. For example, deleting source
+		' 3 of 3 leaves Nreg 2 and regActiva 2.
+		HM.DeleteRegion(regActiva)
+
+        If HM.Nreg = 0 Then
+            regActiva = 0
+        End If
+		If regActiva > HM.Nreg Then
+			regActiva = HM.Nreg
+        End If
+		ArregloApantalla()
+        Newdraw_Click(Newdraw, New System.EventArgs())
+	End Sub
+
+	Private Sub Combonom_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Combonom.SelectedIndexChanged
+		Dim regant As Short
+
+        regant = Combonom.SelectedIndex + 1
+        ' Returns early when the index was set by code to the current source, so the screen is not
+        ' saved and reloaded over itself.
+        If regant = regActiva Then Exit Sub
+        ' Must run before regActiva changes, or the grid edits would be written into the newly
+        ' selected source.
+        PantallaAarreglo()
+
+        regActiva = regant
+        ArregloApantalla()
+
+        Txtregactiva.Text = regActiva
+        txtNV.Text = HM.Reg(regActiva).Vertices.Nver
+
+        Newdraw_Click(Newdraw, New System.EventArgs())
+    End Sub
+
+    Private Sub Checkcity_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Checkcity.CheckStateChanged
+        If cargaforma = 0 Then Exit Sub
+        Newdraw_Click(Newdraw, New System.EventArgs())
+    End Sub
+
+    Private Sub Checkgrid_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Checkgrid.CheckStateChanged
+        If cargaforma = 0 Then Exit Sub
+        Newdraw_Click(Newdraw, New System.EventArgs())
+    End Sub
+
+    Private Sub Checkmap_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Checkmap.CheckStateChanged
+        If cargaforma = 0 Then Exit Sub
+        Newdraw_Click(Newdraw, New System.EventArgs())
+    End Sub
+
+    Private Sub checkTrian_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles checkTrian.CheckStateChanged
+		If cargaforma = 0 Then
+            Exit Sub
+        End If
+        Newdraw_Click(Newdraw, New System.EventArgs())
+	End Sub
+
+	Private Sub Comnewname_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Comnewname.Click
+		Dim Nom, Nomsal As String
+		Dim IPos As Integer
+
+		If Combonom.Items.Count <= 0 Then
+			Exit Sub
+		End If
+		Nomsal = HM.Reg(regActiva).NombreReg
+
+		' InputBox returns "" on Cancel, so the name is left unchanged.
+		Nom = InputBox("Give the new source name: ", "Renaming source", HM.Reg(regActiva).NombreReg)
+		If Nom = "" Then
+			Exit Sub
+		End If
+		' Names with a comma are refused, and the old name is kept.
+		IPos = InStr(1, Nom, ",")
+		If IPos <> 0 Then
+			MsgBox("Please enter the name of the source without the comma sign(,)", MsgBoxStyle.Critical, "Important")
+			Nom = Nomsal
+		End If
+		HM.Reg(regActiva).NombreReg = Nom
+
+		' Replaces the entry in place to keep combo positions aligned with source numbers, then
+		' reselects the active source.
+		Combonom.Items.RemoveAt(regActiva - 1)
+		Combonom.Items.Insert(regActiva - 1, HM.Reg(regActiva).NombreReg)
+
+		Combonom.SelectedIndex = regActiva - 1
+
+
+	End Sub
+
+
+	''' <summary>
+	''' One handler for all three buttons. It runs for the unchecked button as well as the checked
+	''' one, so it tests each Checked state.
+	''' </summary>
+	Private Sub Option1_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option3.CheckedChanged, Option2.CheckedChanged, Option1.CheckedChanged
+        If Option1.Checked Then
+            Label2.Text = "Vertex"
+            Me.frameArea.Visible = True
+            Me.frameLinea.Visible = False
+            Me.txtK1.Text = HM.Reg(regActiva).Rrup_K1
+            Me.txtK2.Text = HM.Reg(regActiva).Rrup_K2
+        End If
+        If Option2.Checked Then
+            Label2.Text = "Vertex"
+            Me.frameArea.Visible = False
+            Me.frameLinea.Visible = True
+            Me.txtK3.Text = HM.Reg(regActiva).Rrup_K1
+            Me.txtK4.Text = HM.Reg(regActiva).Rrup_K2
+        End If
+        If Option3.Checked Then
+            Label2.Text = "Points"
+            Me.frameArea.Visible = False
+            Me.frameLinea.Visible = False
+        End If
+	End Sub
+
+	Private Sub Optrange_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Optrange.CheckedChanged
+		If cargaforma = 0 Then
+            Exit Sub
+        Else
+            If Optrange.Checked = True Then
+                TxtNRI.Enabled = True
+                TxtNRF.Enabled = True
+                Newdraw_Click(Newdraw, New System.EventArgs())
+            End If
+		End If
+	End Sub
+
+	Private Sub Optregactiva_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Optregactiva.CheckedChanged
+		If cargaforma = 0 Then
+            Exit Sub
+        Else
+            If Optregactiva.Checked = True Then
+                TxtNRI.Enabled = False
+                TxtNRF.Enabled = False
+                Newdraw_Click(Newdraw, New System.EventArgs())
+            End If
+		End If
+	End Sub
+
+	Private Sub Optselection_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Optselection.CheckedChanged
+		Dim i As Integer
+		If HM.Nreg < 1 Or cargaforma = 0 Then
+            Exit Sub
+        Else
+            If Me.Optselection.Checked = True Then
+                TxtNRI.Enabled = False
+                TxtNRF.Enabled = False
+                ' Modal; the selection comes back through the Seleccionada flags. If none is set,
+                ' the mode falls back to Active, whose handler redraws.
+                frmselfuentes.ShowDialog()
+                Dim nsel As Integer = 0
+                For i = 1 To HM.Nreg
+                    If HM.Reg(i).Seleccionada Then
+                        nsel = 1
+                        Exit For
+                    End If
+                Next i
+                If nsel > 0 Then
+                    Newdraw_Click(Newdraw, New System.EventArgs())
+                Else
+                    Optregactiva.Checked = True
+                End If
+			End If
+		End If
+	End Sub
+
+	Private Sub Picglobal_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Picglobal.MouseMove
+		Dim x, y As Double
+		' Pixel position converted to plot coordinates and rounded to 5 decimals for the tooltip.
+		x = CDbl(G_PicGlobal.PixToLogX(eventArgs.X))
+		x = System.Math.Round(x, 5)
+		y = CDbl(G_PicGlobal.PixToLogY(eventArgs.Y))
+		y = System.Math.Round(y, 5)
+		ToolTip1.SetToolTip(Picglobal, "X= " & x & ", Y= " & y)
+	End Sub
+
+	Private Sub Pichx_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Pichx.MouseMove
+		Dim x, y As Double
+		x = CDbl(G_PicHx.PixToLogX(eventArgs.X))
+		x = System.Math.Round(x, 5)
+		y = CDbl(G_PicHx.PixToLogY(eventArgs.Y))
+		y = System.Math.Round(y, 5)
+		ToolTip1.SetToolTip(Pichx, "X= " & x & ", Y= " & y)
+	End Sub
+
+	Private Sub pichy_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Pichy.MouseMove
+		Dim x, y As Double
+		x = CDbl(G_PicHy.PixToLogX(eventArgs.X))
+		x = System.Math.Round(x, 5)
+		y = CDbl(G_PicHy.PixToLogY(eventArgs.Y))
+		y = System.Math.Round(y, 5)
+		ToolTip1.SetToolTip(Pichy, "X= " & x & ", Y= " & y)
+	End Sub
+
+	Private Sub PicFuente_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PicFuente.Paint
+		If G_PicFuente.BM Is Nothing Then Exit Sub
+		' Source and destination use the same clip rectangle, so the bitmap is drawn pixel for
+		' pixel at the box origin.
+		e.Graphics.DrawImage(G_PicFuente.BM, e.ClipRectangle, e.ClipRectangle, System.Drawing.GraphicsUnit.Pixel)
+	End Sub
+
+	Private Sub Picactual_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Picactual.Paint
+		If G_PicActual.BM Is Nothing Then Exit Sub
+		e.Graphics.DrawImage(G_PicActual.BM, e.ClipRectangle, e.ClipRectangle, System.Drawing.GraphicsUnit.Pixel)
+	End Sub
+
+	Private Sub Picglobal_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Picglobal.Paint
+		If G_PicGlobal.BM Is Nothing Then Exit Sub
+		e.Graphics.DrawImage(G_PicGlobal.BM, e.ClipRectangle, e.ClipRectangle, System.Drawing.GraphicsUnit.Pixel)
+	End Sub
+
+	Private Sub Pichx_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Pichx.Paint
+		If G_PicHx.BM Is Nothing Then Exit Sub
+		e.Graphics.DrawImage(G_PicHx.BM, e.ClipRectangle, e.ClipRectangle, System.Drawing.GraphicsUnit.Pixel)
+	End Sub
+
+	Private Sub Pichy_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Pichy.Paint
+		If G_PicHy.BM Is Nothing Then Exit Sub
+		e.Graphics.DrawImage(G_PicHy.BM, e.ClipRectangle, e.ClipRectangle, System.Drawing.GraphicsUnit.Pixel)
+	End Sub
+
+    Private Sub InsertRow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles InsertRow.Click
+        ' Inserts after the current row, or appends when there is none. The count may not exceed
+        ' Max_Vertices.
+        If Grid.RowCount >= Clases.RegionSismo.Max_Vertices Then
+            MsgBox("Sources can have only up to " & Clases.RegionSismo.Max_Vertices & " vertex", MsgBoxStyle.Critical, "Adding vertex") : Exit Sub
+        End If
+        If Grid.CurrentRow Is Nothing Then
+            Grid.Rows.Add()
+        Else
+            Grid.Rows.Insert(Grid.CurrentRow.Index + 1)
+        End If
+
+        txtNV.Text = Grid.RowCount
+        ' Only resizes the vertex storage. Coordinates reach HM only in PantallaAarreglo.
+        HM.Reg(regActiva).RedimVertices(txtNV.Text)
+    End Sub
+
+    Private Sub DeleteRow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteRow.Click
+        ' At least one row is always kept.
+        If Grid.RowCount = 1 Then Exit Sub
+        Grid.Rows.Remove(Grid.CurrentRow)
+        txtNV.Text = Grid.RowCount
+        HM.Reg(regActiva).RedimVertices(txtNV.Text)
+    End Sub
+
+    Private Sub chkViva_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkViva.CheckStateChanged
+        If cargaforma = 0 Then Exit Sub
+        Newdraw_Click(Newdraw, New System.EventArgs())
+    End Sub
+
+    Private Sub Grid_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Grid.MouseClick
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+            mnuEditar.Show(Grid, e.Location)
+        End If
+    End Sub
+
+    Private Sub tabPlanes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabPlanes.Click
+        If cargaforma = 0 Then Exit Sub
+        Newdraw_Click(Newdraw, New System.EventArgs())
+    End Sub
+
+    Private Sub cmdBrune_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+
+    End Sub
+
+    Private Sub cmdChooseRA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdChooseRA.Click
+
+        Dim elem As Control
+        Dim opt As RadioButton
+        Dim irsp As Integer
+
+        Dim Aa As Double()
+        Dim Ka As Double()
+
+        ' The arrays are sized 7 and index 0 is unused. The position of each pair must match the
+        ' Tag value the dialog returns for its option.
+        ReDim Aa(6)
+        ReDim Ka(6)
+        Aa(1) = 0.005642
+        Ka(1) = 1.1513
+        Aa(2) = 0.003809
+        Ka(2) = 1.1513
+        Aa(3) = 0.011
+        Ka(3) = 1.036
+        Aa(4) = 0.00571
+        Ka(4) = 1.128
+        Aa(5) = 0.0207
+        Ka(5) = 0.944
+        Aa(6) = 0.0101
+        Ka(6) = 1.048
+
+        ' Clears every option first, so that at most the option matching the stored pair is
+        ' preselected.
+        For Each elem In frmRuptureArea.Controls
+            If TypeOf elem Is RadioButton Then
+                opt = CType(elem, RadioButton)
+                opt.Checked = False
+            End If
+        Next elem
+
+        ' Exact Double comparison: a pair typed by hand that differs in any digit preselects no
+        ' option.
+        If HM.Reg(regActiva).Rrup_K1 = Aa(1) And HM.Reg(regActiva).Rrup_K2 = Ka(1) Then frmRuptureArea.optSKS.Checked = True
+        If HM.Reg(regActiva).Rrup_K1 = Aa(2) And HM.Reg(regActiva).Rrup_K2 = Ka(2) Then frmRuptureArea.optBrune.Checked = True
+        If HM.Reg(regActiva).Rrup_K1 = Aa(3) And HM.Reg(regActiva).Rrup_K2 = Ka(3) Then frmRuptureArea.optWC_SS.Checked = True
+        If HM.Reg(regActiva).Rrup_K1 = Aa(4) And HM.Reg(regActiva).Rrup_K2 = Ka(4) Then frmRuptureArea.optWC_R.Checked = True
+        If HM.Reg(regActiva).Rrup_K1 = Aa(5) And HM.Reg(regActiva).Rrup_K2 = Ka(5) Then frmRuptureArea.optWC_N.Checked = True
+        If HM.Reg(regActiva).Rrup_K1 = Aa(6) And HM.Reg(regActiva).Rrup_K2 = Ka(6) Then frmRuptureArea.optWC_G.Checked = True
+
+        frmRuptureArea.ShowDialog()
+        ' A Tag of 0 or less means no choice was made, and the K values stay as they are.
+        irsp = frmRuptureArea.Tag
+        If irsp > 0 Then
+            Me.txtK1.Text = Aa(irsp)
+            Me.txtK2.Text = Ka(irsp)
+            HM.Reg(regActiva).Rrup_K1 = Aa(irsp)
+            HM.Reg(regActiva).Rrup_K2 = Ka(irsp)
+        End If
+
+
+    End Sub
+
+    Private Sub cmdChooseRL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdChooseRL.Click
+        Dim elem As Control
+        Dim opt As RadioButton
+        Dim irsp As Integer
+
+        Dim Aa As Double()
+        Dim Ka As Double()
+
+        ' Same layout as in cmdChooseRA_Click: eight pairs, index 0 unused, positions matching the
+        ' dialog's Tag values.
+        ReDim Aa(8)
+        ReDim Ka(8)
+        Aa(1) = 0.0002818
+        Ka(1) = 1.7039
+        Aa(2) = 0.0013804
+        Ka(2) = 1.4506
+        Aa(3) = 0.0097724
+        Ka(3) = 1.1513
+        Aa(4) = 0.0006026
+        Ka(4) = 1.5888
+        Aa(5) = 0.0026915
+        Ka(5) = 1.4276
+        Aa(6) = 0.0038019
+        Ka(6) = 1.3355
+        Aa(7) = 0.0131826
+        Ka(7) = 1.1513
+        Aa(8) = 0.0036308
+        Ka(8) = 1.3585
+
+        For Each elem In frmRuptureLength.Controls
+            If TypeOf elem Is RadioButton Then
+                opt = CType(elem, RadioButton)
+                opt.Checked = False
+            End If
+        Next elem
+
+        If HM.Reg(regActiva).Rrup_K1 = Aa(1) And HM.Reg(regActiva).Rrup_K2 = Ka(1) Then frmRuptureLength.opt_WC_SRL_SS.Checked = True
+        If HM.Reg(regActiva).Rrup_K1 = Aa(2) And HM.Reg(regActiva).Rrup_K2 = Ka(2) Then frmRuptureLength.opt_WC_SRL_R.Checked = True
+        If HM.Reg(regActiva).Rrup_K1 = Aa(3) And HM.Reg(regActiva).Rrup_K2 = Ka(3) Then frmRuptureLength.opt_WC_SRL_N.Checked = True
+        If HM.Reg(regActiva).Rrup_K1 = Aa(4) And HM.Reg(regActiva).Rrup_K2 = Ka(4) Then frmRuptureLength.opt_WC_SRL_G.Checked = True
+        If HM.Reg(regActiva).Rrup_K1 = Aa(5) And HM.Reg(regActiva).Rrup_K2 = Ka(5) Then frmRuptureLength.opt_WC_RLD_SS.Checked = True
+        If HM.Reg(regActiva).Rrup_K1 = Aa(6) And HM.Reg(regActiva).Rrup_K2 = Ka(6) Then frmRuptureLength.opt_WC_RLD_R.Checked = True
+        If HM.Reg(regActiva).Rrup_K1 = Aa(7) And HM.Reg(regActiva).Rrup_K2 = Ka(7) Then frmRuptureLength.opt_WC_RLD_N.Checked = True
+        If HM.Reg(regActiva).Rrup_K1 = Aa(8) And HM.Reg(regActiva).Rrup_K2 = Ka(8) Then frmRuptureLength.opt_WC_RLD_G.Checked = True
+
+        frmRuptureLength.ShowDialog()
+        irsp = frmRuptureLength.Tag
+        If irsp > 0 Then
+            Me.txtK3.Text = Aa(irsp)
+            Me.txtK4.Text = Ka(irsp)
+            HM.Reg(regActiva).Rrup_K1 = Aa(irsp)
+            HM.Reg(regActiva).Rrup_K2 = Ka(irsp)
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Leaving either box writes both values, so the stored pair always matches the fault boxes.
+    ''' </summary>
+    Private Sub txtK3_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtK3.Leave, txtK4.Leave
+        HM.Reg(regActiva).Rrup_K1 = Me.txtK3.Text
+        HM.Reg(regActiva).Rrup_K2 = Me.txtK4.Text
+    End Sub
+
+    ''' <summary>
+    ''' Leaving either box writes both values, so the stored pair always matches the area boxes.
+    ''' </summary>
+    Private Sub txtK1_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtK2.Leave, txtK1.Leave
+        HM.Reg(regActiva).Rrup_K1 = Me.txtK1.Text
+        HM.Reg(regActiva).Rrup_K2 = Me.txtK2.Text
+    End Sub
+
+    Private Sub ImpShape(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSHP.Click
+        Dim nRegOld As Short = HM.Nreg
+        importShape.Importa("Fuentes", regActiva)
+
+        ' After the import the last source becomes active.
+        regActiva = HM.Nreg
+        ArregloApantalla()
+
+        Newdraw_Click("Desde cmdSHP", New System.EventArgs())
+
+    End Sub
+
+    Private Sub ExpShape(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdExpSHP.Click
+        ' Saves the screen first, so the export includes edits not yet written to HM.
+        PantallaAarreglo()
+
+        If HM.Nreg <= 0 Then
+            MsgBox("There are no regions to export", MsgBoxStyle.Information, "Exporting SHP file")
+            Exit Sub
+        End If
+        Dim NomShapeSal As String
+        Dim nShape As String = HM.NomSinPathNiExt
+        nShape = InputBox("Give the name (without extension) of the shp file to be created", "Exporting SHP file", nShape)
+        ' An empty name, or Cancel, aborts the export.
+        If nShape = "" Then Exit Sub
+        ' The file is created in the folder of HM.SFILE.
+        NomShapeSal = Path.GetDirectoryName(HM.SFILE) & "\" & nShape
+        Dim mensaje As String = HM.ExportToShape(NomShapeSal)
+        ' ExportToShape returns "" on success, or otherwise the reason for the failure.
+        If mensaje <> "" Then
+            MsgBox("Shape file could not be exported: " & mensaje, MsgBoxStyle.Critical, "Exporting shape file")
+        Else
+            MsgBox("Shape file was exported: " & NomShapeSal, MsgBoxStyle.Information, "Exporting shape file")
+        End If
+
+    End Sub
+
+
+End Class
