@@ -1,7 +1,7 @@
 Imports Crisis.Geometry
-Imports WELTEZO.HazardGrid
-Imports WELTEZO.FileTypes.Enumeraciones
-Imports WELTEZO.FileTypes
+Imports ERN.HazardGrid
+Imports ERN.FileTypes.Enumeraciones
+Imports ERN.FileTypes
 
 Public Class Tsunami
     Public Costa() As SitioTsunami    ' Tablas de puntos

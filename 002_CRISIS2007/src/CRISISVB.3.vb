@@ -1,13 +1,13 @@
 Imports Crisis.GeneralClasses
-Imports WELTEZO.HazardGrid
+Imports ERN.HazardGrid
 Imports Crisis.Math.SpecialFunctions.Gamma
-Imports WELTEZO.RandomFunctions
+Imports ERN.RandomFunctions
 Imports Crisis.GeneralClasses.Clases
 Imports Crisis.GeneralFunctions
 Imports Crisis.GeneralFunctions.Enumerations
 Imports Crisis.GeneralClasses.HazardModel
 Imports Crisis.Geometry
-Imports WELTEZO.FileTypes
+Imports ERN.FileTypes
 
 Partial Module CRISISVB
 #Region "Preparar archivos de salida"

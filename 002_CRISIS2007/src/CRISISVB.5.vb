@@ -4,9 +4,9 @@ Imports Crisis.GeneralClasses
 Imports crisis.GeneralFunctions
 Imports Crisis.GeneralClasses.Clases
 Imports Crisis.GeneralClasses.MathElem
-Imports WELTEZO.FileTypes
+Imports ERN.FileTypes
 Imports Crisis.Attenuation.Attenuation
-Imports WELTEZO.HazardGrid
+Imports ERN.HazardGrid
 Imports Crisis.Geometria
 Imports Crisis.Geometria.Geom
 Partial Module CRISISVB
@@ -19,26 +19,26 @@ Partial Module CRISISVB
     Dim fDEC4 As String = "###0"
     Brinca(ifile, 2)
     PrintLine(ifile, " MAXIMUM VALUES OF PARAMETERS SET IN THE PROGRAM")
-    PrintLine(ifile, " Attenuation Models:               " & TAB(50) & NumberRightJustified(HazardModel.MODMAX, fDEC1, 9))
-    PrintLine(ifile, " Intensity levels:                 " & TAB(50) & NumberRightJustified(Ordenadas.NCMAX, fDEC1, 9))
-    PrintLine(ifile, " Structural periods:               " & TAB(50) & NumberRightJustified(HazardModel.NTMAX, fDEC1, 9))
-    PrintLine(ifile, " Number of regions:                " & TAB(50) & NumberRightJustified(HazardModel.NREGMAX, fDEC1, 9))
-    PrintLine(ifile, " Magnitudes in attenuation models: " & TAB(50) & NumberRightJustified(ModeloAtenuacion.Max_No_Mag, fDEC1, 9))
-    PrintLine(ifile, " Distances in attenuation models:  " & TAB(50) & NumberRightJustified(ModeloAtenuacion.Max_No_R, fDEC1, 9))
-    PrintLine(ifile, " Subsources per region:            " & TAB(50) & NumberRightJustified(RegionSismo.Max_Focos, fDEC1, 9))
+    PrintLine(ifile, " Attenuation Models:               ", TAB(50), NumberRightJustified(HazardModel.MODMAX, fDEC1, 9))
+    PrintLine(ifile, " Intensity levels:                 ", TAB(50), NumberRightJustified(Ordenadas.NCMAX, fDEC1, 9))
+    PrintLine(ifile, " Structural periods:               ", TAB(50), NumberRightJustified(HazardModel.NTMAX, fDEC1, 9))
+    PrintLine(ifile, " Number of regions:                ", TAB(50), NumberRightJustified(HazardModel.NREGMAX, fDEC1, 9))
+    PrintLine(ifile, " Magnitudes in attenuation models: ", TAB(50), NumberRightJustified(ModeloAtenuacion.Max_No_Mag, fDEC1, 9))
+    PrintLine(ifile, " Distances in attenuation models:  ", TAB(50), NumberRightJustified(ModeloAtenuacion.Max_No_R, fDEC1, 9))
+    PrintLine(ifile, " Subsources per region:            ", TAB(50), NumberRightJustified(RegionSismo.Max_Focos, fDEC1, 9))
     Brinca(ifile, 2)
     PrintLine(ifile, " VALUES OF PARAMETERS FOR THE PRESENT PROJECT")
-    PrintLine(ifile, " Number of regions or seismic sources: " & TAB(50) & NumberRightJustified(H.Nreg, fDEC1, 9))
-    PrintLine(ifile, " Number of attenuation models:         " & TAB(50) & NumberRightJustified(H.Nmod, fDEC1, 9))
-    PrintLine(ifile, " Number of structural periods:         " & TAB(50) & NumberRightJustified(H.NT, fDEC1, 9))
-    PrintLine(ifile, " Number of intensity levels:           " & TAB(50) & NumberRightJustified(Ordenadas.NA, fDEC1, 9))
-    PrintLine(ifile, " Number of magnitudes for integration: " & TAB(50) & NumberRightJustified(HazardModel.NM, fDEC1, 9))
+    PrintLine(ifile, " Number of regions or seismic sources: ", TAB(50), NumberRightJustified(H.Nreg, fDEC1, 9))
+    PrintLine(ifile, " Number of attenuation models:         ", TAB(50), NumberRightJustified(H.Nmod, fDEC1, 9))
+    PrintLine(ifile, " Number of structural periods:         ", TAB(50), NumberRightJustified(H.NT, fDEC1, 9))
+    PrintLine(ifile, " Number of intensity levels:           ", TAB(50), NumberRightJustified(Ordenadas.NA, fDEC1, 9))
+    PrintLine(ifile, " Number of magnitudes for integration: ", TAB(50), NumberRightJustified(HazardModel.NM, fDEC1, 9))
     ' Right-aligns the name so it ends in column 58, like the 9-wide numbers starting at column
     ' 50. A 4-letter name gives TAB(55) and fills columns 55 to 58.
-    PrintLine(ifile, " Type of computation sites:            " & TAB(59 - Len(H.MALLA.NombreTipoSitios)) & H.MALLA.NombreTipoSitios)
-    PrintLine(ifile, " Max. dist. of integration:            " & TAB(50) & NumberRightJustified(H.RMAX, "#0.000", 9))
-    PrintLine(ifile, " Min. distance/Triangle size ratio     " & TAB(50) & NumberRightJustified(H.FACT_MIN, "#0.000", 9))
-    PrintLine(ifile, " Minimum triangle size (km)            " & TAB(50) & NumberRightJustified(H.DIST_MIN, "#0.000", 9))
+    PrintLine(ifile, " Type of computation sites:            ", TAB(59 - Len(H.MALLA.NombreTipoSitios)), H.MALLA.NombreTipoSitios)
+    PrintLine(ifile, " Max. dist. of integration:            ", TAB(50), NumberRightJustified(H.RMAX, "#0.000", 9))
+    PrintLine(ifile, " Min. distance/Triangle size ratio     ", TAB(50), NumberRightJustified(H.FACT_MIN, "#0.000", 9))
+    PrintLine(ifile, " Minimum triangle size (km)            ", TAB(50), NumberRightJustified(H.DIST_MIN, "#0.000", 9))
   End Sub
 
   Sub Brinca(ByVal ifile As Integer, ByVal Nblank As Short)
@@ -168,6 +168,10 @@ Partial Module CRISISVB
 		Print(ifile, NumberRightJustified(SP.sMu, "#0.000", 8) & "  ")
 		Print(ifile, NumberRightJustified(SP.M1, "#0.000", 8) & "  ")
 		Print(ifile, NumberRightJustified(SP.M2, "#0.000", 8) & "  ")
+	End Sub
+
+	Public Sub PrintSismicidadCaracteristicaToFile(ByVal ifile As Integer, ByVal SC As SismicidadCaracteristica)
+		Throw New NotImplementedException()
 	End Sub
 #End Region
 

@@ -1088,4 +1088,13 @@ Partial Module CRISISVB
 #End Region
 
 
+
+    Function PercentilesDeCalculo() As Double()
+        Throw New NotImplementedException()
+    End Function
+
+    Function ProbConPercentil(ByVal P As Double, ByVal percentil As Double) As Double
+        Throw New NotImplementedException()
+    End Function
+
 End Module

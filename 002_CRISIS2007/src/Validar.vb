@@ -144,4 +144,9 @@ Private Sub cmdSave_Click(ByVal sender As System.Object, _
 
 End Sub
 
+
+    Private Sub Validate_Load(ByVal sender As Object, ByVal e As EventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
 End Class

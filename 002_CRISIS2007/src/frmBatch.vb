@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports Crisis.GeneralFunctions
 Imports Crisis.Attenuation
-Imports WELTEZO.RandomFunctions
+Imports ERN.RandomFunctions
 Imports System.Math
 Imports System.IO
 
@@ -245,4 +245,9 @@ Partial Public Class frmBatch
         cmdRun.Enabled = False
         cmdExit.Enabled = True
     End Sub
+
+    Private Sub Ejecutar(ByVal sender As Object, ByVal e As EventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
 End Class

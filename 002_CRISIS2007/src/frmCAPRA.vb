@@ -897,4 +897,17 @@ Public Class frmCAPRA
 
 #End Region
 
+
+    Private Sub CargarForma(ByVal sender As Object, ByVal e As EventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
+    Private Sub Calcular(ByVal sender As Object, ByVal e As EventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
+    Private Function GeneraEscenariosMultiples(ByVal Mmin As Double, ByVal NmagCal As Integer, ByVal TamMin As Double) As ERN.HazardGrid.EscenarioSismico()
+        Throw New NotImplementedException()
+    End Function
+
 End Class

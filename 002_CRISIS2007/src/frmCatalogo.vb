@@ -94,4 +94,9 @@ Partial Public Class frmCatalogo
             Return aMensaje
         End Try
     End Function
+
+    Private Sub CalcularPeligro(ByVal sender As Object, ByVal e As EventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
 End Class

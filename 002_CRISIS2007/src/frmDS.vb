@@ -267,4 +267,9 @@ Friend Partial Class frmDS
         Pantalla_a_Arreglo()
         EscribeMomRate()
     End Sub
+
+    Private Sub Dibuja(ByVal sender As Object, ByVal e As EventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
 End Class

@@ -450,4 +450,9 @@ Friend Class frmDesagregar
         Call cmdDraw_Click(cmdSave, New System.EventArgs())
     End Sub
 
+
+    Private Sub cmdDraw_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
 End Class

@@ -1,5 +1,5 @@
 Imports WELTEZO.MiniGraph
-Imports WELTEZO.RandomFunctions
+Imports ERN.RandomFunctions
 
 
 Public Class frmGMPE

@@ -620,4 +620,25 @@ Partial Friend Class frmGeom
     End Sub
 
 
+
+    Private Sub frmGeom_Load(ByVal sender As Object, ByVal e As EventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
+    Private Sub cmdExit_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
+    Private Sub Newdraw_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
+    Private Sub Picfuente_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
+    Private Sub Picactual_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
 End Class

@@ -135,4 +135,9 @@ Partial Friend Class frmModelosOcurrencia
         End If
     End Sub
 
+
+    Private Sub Dibuja()
+        Throw New NotImplementedException()
+    End Sub
+
 End Class

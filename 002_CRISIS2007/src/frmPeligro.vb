@@ -590,4 +590,13 @@ Private Sub AvanceBing(ByVal msg As String, ByVal porC As Double) Handles GBing.
     My.Application.DoEvents()
 
 End Sub
+
+    Private Sub DibujaMapaPeligro(ByVal x1 As Double, ByVal x2 As Double, ByVal y1 As Double, ByVal y2 As Double, ByVal tipo As Integer, ByVal Arch As String)
+        Throw New NotImplementedException()
+    End Sub
+
+    Private Sub GeneraMapasBingV3()
+        Throw New NotImplementedException()
+    End Sub
+
 End Class

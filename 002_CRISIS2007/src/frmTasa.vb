@@ -163,4 +163,9 @@ Public Class frmTasa
         FileClose(FILEINT)
     End Sub
 
+
+    Public Sub Inicializa(ByVal X As Double, ByVal Y As Double, ByVal EscogeTR As Boolean, ByVal a11() As Double, ByVal a12() As Double, ByVal Num1 As Integer, ByVal a21() As Double, ByVal a22() As Double, ByVal Num2 As Integer, ByVal Tdeseado As Integer, ByVal Valor As Double)
+        Throw New NotImplementedException()
+    End Sub
+
 End Class

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports WELTEZO.MiniGraph
-Imports WELTEZO.RandomFunctions
+Imports ERN.RandomFunctions
 Imports Crisis.GeneralClasses.HazardModel
 Imports Crisis.GeneralClasses.Clases
 Imports Crisis.Attenuation.Attenuation
@@ -931,5 +931,14 @@ CuelgaDibuja:
             Return CDbl(txtMag.Text)
         End Get
     End Property
+
+
+    Private Sub Picfuente_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+        Throw New NotImplementedException()
+    End Sub
+
+    Private Sub DibujarMapa(ByVal sender As Object, ByVal e As EventArgs)
+        Throw New NotImplementedException()
+    End Sub
 
 End Class

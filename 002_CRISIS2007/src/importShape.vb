@@ -1,4 +1,4 @@
-Imports WELTEZO.FileTypes
+Imports ERN.FileTypes
 Imports System.Windows.Forms
 Imports Crisis.Geometry
 Imports Crisis.GeneralFunctions.Enumerations

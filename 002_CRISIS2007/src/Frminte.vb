@@ -1,0 +1,3 @@
+Friend Class Frminte
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Friend Class frmDatosMapa
+    Inherits System.Windows.Forms.Form
+End Class

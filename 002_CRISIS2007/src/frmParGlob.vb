@@ -1,0 +1,3 @@
+Friend Class frmParGlob
+    Inherits System.Windows.Forms.Form
+End Class

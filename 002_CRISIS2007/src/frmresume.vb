@@ -1,0 +1,3 @@
+Friend Class frmresume
+    Inherits System.Windows.Forms.Form
+End Class

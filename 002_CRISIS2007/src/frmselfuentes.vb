@@ -1,0 +1,3 @@
+Friend Class frmselfuentes
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Friend Class points
+    Inherits System.Windows.Forms.Form
+End Class
