@@ -86,18 +86,4 @@ Namespace Crisis.Attenuation.Attenuation
     Public Class Sigmas
         Public Valor() As Double
     End Class
-    Public Class Ordenadas
-        Public Shared NA As Integer
-        Public Shared NCMAX As Integer
-        Public T As Double
-        Public Unidades As String
-        Public Amin As Double
-        Public Amax As Double
-        Public Function IntensityLevel(ByVal i As Integer) As Double
-            Throw New NotImplementedException()
-        End Function
-        Public Function ToLine(ByVal sep As String) As String
-            Throw New NotImplementedException()
-        End Function
-    End Class
 End Namespace

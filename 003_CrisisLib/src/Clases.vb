@@ -91,7 +91,7 @@ Namespace Crisis.GeneralClasses.Clases
         Public Value As Double
         Public Weight As Double
     End Class
-    Public Class RegionSismo
+    Partial Public Class RegionSismo
         Public Shared Max_Focos As Integer
         Public Shared Max_RegEspAt As Integer
         Public Shared Max_Vertices As Integer
@@ -113,52 +113,13 @@ Namespace Crisis.GeneralClasses.Clases
         Public DatPoiss As SismicidadPoisson
         Public DatCarac As SismicidadCaracteristica
         Public EMuTrunc As Double
-        Public Area As Double
-        Public MomentRate As Double
         Public Sub New(ByVal nver As Integer, ByVal npol As Integer)
             Throw New NotImplementedException()
         End Sub
-        Public Function Triangula() As ArrayList
-            Throw New NotImplementedException()
-        End Function
-        Public Function TriKN(ByVal i As Integer) As Triangulo
-            Throw New NotImplementedException()
-        End Function
-        Public Function GetPreferredModel(ByVal site As PointType) As Integer
-            Throw New NotImplementedException()
-        End Function
-        Public Function SacaPosDistFocalMinima(ByVal site As PointType) As ParamJB
-            Throw New NotImplementedException()
-        End Function
         Public Sub RedimVertices(ByVal n As Integer)
             Throw New NotImplementedException()
         End Sub
         Public Sub RedimPoligonos(ByVal n As Integer)
-            Throw New NotImplementedException()
-        End Sub
-    End Class
-    Public Class ParamJB
-        Public Centro As PointType
-        Public Peso As Double
-        Public Magnitud As Double
-        Public DistDesagrega As Double
-        Public Sub New(ByVal T As Triangulo, ByVal centro As PointType, ByVal a As Double, ByVal b As Double, ByVal c As Double, ByVal peso As Double)
-            Throw New NotImplementedException()
-        End Sub
-        Public Function SacaProf(ByVal site As PointType) As Double
-            Throw New NotImplementedException()
-        End Function
-        Public Function SacaRDCalaca(ByVal tipoFuente As TipoSource, ByVal K1 As Double, ByVal K2 As Double, ByVal tipoDis As TipoDistancia, ByVal site As PointType, ByVal magnitud As Double, ByVal distDes As TipoDistancia, ByVal flag As Boolean) As Double
-            Throw New NotImplementedException()
-        End Function
-    End Class
-    Public Class SubRecursiva
-        Public NumFocos As Integer
-        Public Focos() As ParamJB
-        Public Sub New()
-            Throw New NotImplementedException()
-        End Sub
-        Public Sub ObtieneFocos(ByVal R As RegionSismo, ByVal site As PointType, ByVal rmax As Double, ByVal factMin As Double, ByVal distMin As Double)
             Throw New NotImplementedException()
         End Sub
     End Class

@@ -77,9 +77,6 @@ Namespace Crisis.GeneralClasses
         Public Function LeeDatos() As String()
             Throw New NotImplementedException()
         End Function
-        Public Function CalculaMallaDesagregacion() As MallaCalculo
-            Throw New NotImplementedException()
-        End Function
         Public Sub AddRegion(ByVal R As RegionSismo)
             Throw New NotImplementedException()
         End Sub
@@ -95,6 +92,11 @@ Namespace Crisis.GeneralClasses
         Public Sub DeleteAttMod(ByVal i As Integer)
             Throw New NotImplementedException()
         End Sub
+
+        Public Function CalculaMallaDesagregacion() As MallaCalculo
+            Throw New NotImplementedException()
+        End Function
+
         Public Function ExportToShape(ByVal archivo As String) As String
             Throw New NotImplementedException()
         End Function
