@@ -59,11 +59,12 @@ Partial Friend Class frmBas
 
         Dim path As String = ""
         ' Command-line arguments are joined with a space after each one, so a path split at its
-        ' spaces is put back together. With no arguments the path stays empty and the welcome
-        ' screen is shown.
+        ' spaces is put back together; the space after the last one is dropped. With no arguments
+        ' the path stays empty and the welcome screen is shown.
         For Each str As String In My.Application.CommandLineArgs
             path = path & str & " "
         Next
+        path = RTrim(path)
         If path = "" Then
             frmWelcome.ShowDialog()
             Me.Text = NOMBRE_VER & "- (Untitled)"
@@ -79,8 +80,8 @@ Partial Friend Class frmBas
         End If
 
         HM.SetDataFile(path)
-        ' Passes Nothing as sender, so mnuOpen_Click skips its own open dialog and only asks about
-        ' saving.
+        ' Passes Nothing as sender, so mnuOpen_Click skips the save question and its open dialog
+        ' and reads this file.
         mnuOpen_Click(Nothing, New System.EventArgs())
 
     End Sub
@@ -219,10 +220,11 @@ Partial Friend Class frmBas
     End Sub
 
     Private Sub mnuOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOpen.Click, mnuOpen.Click
-        Dim fila As String
         Dim Resp As MsgBoxResult
-        fila = ""
 
+        ' The save question and the open dialog run only for a non-Nothing sender. A call with
+        ' Nothing (a start with a data file) reads the file already set in HM.
+        If Not sender Is Nothing Then
         Resp = MsgBox("Save this data file?", _
                       MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, _
                       "Important")
@@ -232,9 +234,6 @@ Partial Friend Class frmBas
         If Resp = MsgBoxResult.Cancel Then Exit Sub
 
 
-        ' The open dialog and the read run only for a non-Nothing sender. A call with Nothing
-        ' stops after the save question.
-        If Not sender Is Nothing Then
             '-Lee datos del archivo *.DAT
             Dim resultado As System.Windows.Forms.DialogResult
             CMDialog1Open.Filter = "*.DAT|*.DAT|All files(*.*)|*.*"
@@ -248,17 +247,18 @@ Partial Friend Class frmBas
             ' loaded data.
             HM = New Crisis.GeneralClasses.HazardModel
             HM.SetDataFile(CMDialog1Open.FileName)
+        End If
             ' An upper bound of 0 from LeeDatos is taken as a clean read. Any other bound shows
-            ' the error box and returns to the untitled button state.
-            If UBound(HM.LeeDatos(), 1) = 0 Then
+            ' the errors it lists and returns to the untitled button state.
+            Dim errores() As String = HM.LeeDatos()
+            If UBound(errores, 1) = 0 Then
                 InicializaBotones("Open")
                 Me.Text = NOMBRE_VER & " - " & HM.NomSinPathNiExt
             Else
-                MsgBox("Errors reading data file: " & fila, MsgBoxStyle.Critical, "Data file")
+                MsgBox("Errors reading data file: " & Join(errores, vbCrLf), MsgBoxStyle.Critical, "Data file")
                 InicializaBotones("Nuevo")
                 Me.Text = NOMBRE_VER
             End If
-        End If
     End Sub
 
     Private Sub mnuOutputFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOutputFiles.Click
