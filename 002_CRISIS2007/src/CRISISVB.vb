@@ -1089,12 +1089,26 @@ Partial Module CRISISVB
 
 
 
+    ''' <summary>
+    ''' Percentiles (probabilities) of the .eps and .smx outputs in slots 1..5: Phi(eps) for eps = 0,
+    ''' 0.5, 1, 1.5 and 2, the epsilon levels of the old .smx code (0.5, 0.691, 0.841, 0.933, 0.977).
+    ''' Slot 0 stands for the untruncated case (probability 1).
+    ''' </summary>
     Function PercentilesDeCalculo() As Double()
-        Throw New NotImplementedException()
+        Dim Pct(5) As Double
+        Pct(0) = 1
+        For i As Integer = 1 To 5
+            Pct(i) = VariableAleatoria.FNorAc((i - 1) * 0.5)
+        Next
+        Return Pct
     End Function
 
+    ''' <summary>
+    ''' From the exceedance probability P of a lognormal intensity, the probability that the
+    ''' intensity is exceeded with epsilon at most Phi^-1(percentil): max(0, P - (1 - percentil)).
+    ''' </summary>
     Function ProbConPercentil(ByVal P As Double, ByVal percentil As Double) As Double
-        Throw New NotImplementedException()
+        Return System.Math.Max(0, P - (1 - percentil))
     End Function
 
 End Module
