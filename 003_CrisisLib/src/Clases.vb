@@ -11,55 +11,27 @@ Imports ERN.MetadatosCAPRA
 Imports ERN.HazardGrid
 Namespace Crisis.GeneralClasses.Clases
     ''' <summary>
-    ''' The computation sites: a regular grid (Loi, Lai, Dlo, Dla, Nlo, Nla) or a list of sites
-    ''' (Site_List; then Nlo = number of sites and Nla = 1), with the grid polygons (PolGrid) that
-    ''' limit where hazard is computed.
+    ''' The computation sites: a regular grid (Loi, Lai, Dlo, Dla, Nlo, Nla; Lof, Laf its last
+    ''' longitude and latitude) or a list of sites (Site_List; then Nlo = number of sites and
+    ''' Nla = 1), with the grid polygons (PolGrid) that limit where hazard is computed.
     ''' </summary>
     Public Class MallaCalculo
         Public TipoSites As TipoSitios
+        Public Nlo As Integer
+        Public Nla As Integer
         Public Loi As Double
         Public Lai As Double
+        Public Lof As Double
+        Public Laf As Double
         Public Dlo As Double
         Public Dla As Double
         Public NPolGrid As Integer
         Public PolGrid() As Poligono
         Public Site_List As Lista
-        Private mNlo As Integer
-        Private mNla As Integer
         Public Sub New()
             Site_List = New Lista
             ReDim PolGrid(0)
         End Sub
-        Public Property Nlo() As Integer
-            Get
-                If TipoSites = TipoSitios.Jerarquizado Then Return Site_List.NumerodeSitios
-                Return mNlo
-            End Get
-            Set(ByVal value As Integer)
-                mNlo = value
-            End Set
-        End Property
-        Public Property Nla() As Integer
-            Get
-                If TipoSites = TipoSitios.Jerarquizado Then Return 1
-                Return mNla
-            End Get
-            Set(ByVal value As Integer)
-                mNla = value
-            End Set
-        End Property
-        ''' <summary>Last longitude of the grid.</summary>
-        Public ReadOnly Property Lof() As Double
-            Get
-                Return Loi + (Nlo - 1) * Dlo
-            End Get
-        End Property
-        ''' <summary>Last latitude of the grid.</summary>
-        Public ReadOnly Property Laf() As Double
-            Get
-                Return Lai + (Nla - 1) * Dla
-            End Get
-        End Property
         Public Function Longitud(ByVal i As Integer) As Double
             Return Loi + (i - 1) * Dlo
         End Function
@@ -210,8 +182,8 @@ Namespace Crisis.GeneralClasses.Clases
         End Function
     End Class
     ''' <summary>
-    ''' The background map: polylines Linea(1..NumLineas) of geographic points (x = lon, y = lat;
-    ''' each polyline is a 0-based PointF array) read from the file Archivo.
+    ''' The background map file Archivo ("" = no map) and the polylines read from it,
+    ''' Linea(1..NumLineas), each a 0-based PointF array of geographic points (x = lon, y = lat).
     ''' </summary>
     Public Class Mapita
         Public Archivo As String
@@ -222,7 +194,7 @@ Namespace Crisis.GeneralClasses.Clases
             ReDim Linea(0)
         End Sub
         Public Function IsEmpty() As Boolean
-            Return NumLineas = 0
+            Return Archivo = ""
         End Function
         ''' <summary>
         ''' Reads the map file. Layout: for each polyline, a line with its number of points n,
@@ -233,7 +205,7 @@ Namespace Crisis.GeneralClasses.Clases
         ''' False when the file is missing or does not follow the layout; the map is then empty.
         ''' </summary>
         Public Function LeeMapa(ByVal archivo As String) As Boolean
-            Me.Archivo = archivo
+            Me.Archivo = ""
             NumLineas = 0
             ReDim Linea(0)
             If Not System.IO.File.Exists(archivo) Then Return False
@@ -259,6 +231,7 @@ Namespace Crisis.GeneralClasses.Clases
             End While
             Linea = leidas.ToArray()
             NumLineas = leidas.Count - 1
+            Me.Archivo = archivo
             Return True
         End Function
     End Class
