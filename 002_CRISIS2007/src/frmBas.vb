@@ -66,6 +66,8 @@ Partial Friend Class frmBas
         Next
         If path = "" Then
             frmWelcome.ShowDialog()
+            ' Under Mono a dialog shown from Load leaves this form disabled when it closes.
+            Me.Enabled = True
             Me.Text = NOMBRE_VER & "- (Untitled)"
             InicializaBotones("Nuevo")
             Exit Sub
