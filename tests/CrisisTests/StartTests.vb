@@ -1,6 +1,9 @@
 Imports System.Collections.ObjectModel
 Imports System.Reflection
 
+' The program keeps its model in globals (HM) and forms in default instances: tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The program's start: the main form loads as My.Application loads it, with the welcome dialog.
 ''' </summary>
