@@ -17,21 +17,47 @@ Namespace Crisis.GeneralClasses.Clases
     ''' </summary>
     Public Class MallaCalculo
         Public TipoSites As TipoSitios
-        Public Nlo As Integer
-        Public Nla As Integer
         Public Loi As Double
         Public Lai As Double
-        Public Lof As Double
-        Public Laf As Double
         Public Dlo As Double
         Public Dla As Double
         Public NPolGrid As Integer
         Public PolGrid() As Poligono
         Public Site_List As Lista
+        Private mNlo As Integer
+        Private mNla As Integer
         Public Sub New()
             Site_List = New Lista
             ReDim PolGrid(0)
         End Sub
+        Public Property Nlo() As Integer
+            Get
+                If TipoSites = TipoSitios.Jerarquizado Then Return Site_List.NumerodeSitios
+                Return mNlo
+            End Get
+            Set(ByVal value As Integer)
+                mNlo = value
+            End Set
+        End Property
+        Public Property Nla() As Integer
+            Get
+                If TipoSites = TipoSitios.Jerarquizado Then Return 1
+                Return mNla
+            End Get
+            Set(ByVal value As Integer)
+                mNla = value
+            End Set
+        End Property
+        Public ReadOnly Property Lof() As Double
+            Get
+                Return Longitud(Nlo)
+            End Get
+        End Property
+        Public ReadOnly Property Laf() As Double
+            Get
+                Return Latitud(Nla)
+            End Get
+        End Property
         Public Function Longitud(ByVal i As Integer) As Double
             Return Loi + (i - 1) * Dlo
         End Function

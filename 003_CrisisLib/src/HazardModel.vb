@@ -358,11 +358,9 @@ Namespace Crisis.GeneralClasses
                     f = L.Campos("grid", 6, 6)
                     MALLA.Loi = L.Num(f(0), "Loi") : MALLA.Lai = L.Num(f(1), "Lai") : MALLA.Dlo = L.Num(f(2), "Dlo") : MALLA.Dla = L.Num(f(3), "Dla")
                     MALLA.Nlo = L.Ent(f(4), "Nlo") : MALLA.Nla = L.Ent(f(5), "Nla")
-                    MALLA.Lof = MALLA.Longitud(MALLA.Nlo) : MALLA.Laf = MALLA.Latitud(MALLA.Nla)
                 Else
                     Dim archLista As String = L.Sig("the site list file")
                     If Not MALLA.Site_List.LeeArchSitios(archLista) Then L.Falla("cannot read the site list file " & archLista)
-                    MALLA.Nlo = MALLA.Site_List.NumerodeSitios : MALLA.Nla = 1
                 End If
                 n = L.Cuenta("number of grid polygons")
                 ReDim MALLA.PolGrid(n)

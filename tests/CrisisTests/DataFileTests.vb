@@ -26,9 +26,10 @@ Public Class DataFileTests
         ' The program writes next to its own (possibly shadow-copied) exe, where the map and
         ' cities files that the example names must also be.
         Dim destino As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(frmWelcome).Assembly.Location), "Example")
+        Dim origen As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Example")
         IO.Directory.CreateDirectory(destino)
-        For Each asc As String In IO.Directory.GetFiles(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Example"), "*.asc")
-            IO.File.Copy(asc, IO.Path.Combine(destino, IO.Path.GetFileName(asc)), True)
+        For Each asc As String In IO.Directory.GetFiles(origen, "*.asc")
+            If IO.Path.GetFullPath(destino) <> IO.Path.GetFullPath(origen) Then IO.File.Copy(asc, IO.Path.Combine(destino, IO.Path.GetFileName(asc)), True)
         Next
         Using f As New frmWelcome
             GetType(frmWelcome).GetMethod("Cmdinitial_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
@@ -199,7 +200,6 @@ Public Class DataFileTests
     Public Sub GridSitesIndicesWeightsAndPolygons()
         Dim M As New MallaCalculo
         M.Loi = -101 : M.Lai = 15 : M.Dlo = 0.5 : M.Dla = 0.5 : M.Nlo = 6 : M.Nla = 8
-        M.Lof = M.Longitud(M.Nlo) : M.Laf = M.Latitud(M.Nla)
         Dim linea As String = M.SitioToString(2, 3)
         Assert.Equal(-100.5, CDbl(Mid(linea, 1, 10))) : Assert.Equal(16.0, CDbl(Mid(linea, 14, 10)))
         Dim p As New PointType(-100.6, 15.9, 0)
