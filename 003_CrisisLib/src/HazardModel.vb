@@ -306,7 +306,7 @@ Namespace Crisis.GeneralClasses
                 If Not Integer.TryParse(Sig(que), v) OrElse v < 0 Then Throw New ErrorFormato(donde(k) & ": " & que & ": '" & lineas(k).Trim() & "' is not a count")
                 Return v
             End Function
-            Public Function Poligono(ByVal que As String, ByVal conZ As Boolean) As Poligono
+            Public Function LeePoligono(ByVal que As String, ByVal conZ As Boolean) As Poligono
                 Dim n As Integer = Cuenta("number of vertices of " & que)
                 Dim P As New Poligono(n)
                 For j As Integer = 1 To n
@@ -365,7 +365,7 @@ Namespace Crisis.GeneralClasses
                 n = L.Cuenta("number of grid polygons")
                 ReDim MALLA.PolGrid(n)
                 For i = 1 To n
-                    MALLA.PolGrid(i) = L.Poligono("grid polygon " & i, False)
+                    MALLA.PolGrid(i) = L.LeePoligono("grid polygon " & i, False)
                     MALLA.NPolGrid = i
                 Next
                 ReDim AttMod(0)
@@ -410,7 +410,7 @@ Namespace Crisis.GeneralClasses
                     If R.Imo(0) < 0 Or R.Imo(0) > numMod Then L.Falla("attenuation model " & R.Imo(0) & " does not exist")
                     If Not Boolean.TryParse(f(3).Trim(), R.Activa) Then L.Falla("active: '" & f(3).Trim() & "' is neither True nor False")
                     R.Rrup_K1 = L.Num(f(4), "K1") : R.Rrup_K2 = L.Num(f(5), "K2")
-                    R.Vertices = L.Poligono(que, True)
+                    R.Vertices = L.LeePoligono(que, True)
                     If R.Model = TipoProceso.Poisson Then
                         f = L.Campos("seismicity of " & que, 7, 8)
                         With R.DatPoiss
@@ -429,7 +429,7 @@ Namespace Crisis.GeneralClasses
                     For k As Integer = 1 To n
                         Dim nombrePol As String = L.Sig("special polygon " & k & " of " & que)
                         R.RedimPoligonos(k)
-                        R.PolAte(k) = L.Poligono("special polygon " & k & " of " & que, False)
+                        R.PolAte(k) = L.LeePoligono("special polygon " & k & " of " & que, False)
                         R.PolAte(k).NombrePol = nombrePol
                         R.Imo(k) = L.Ent(L.Sig("the model of special polygon " & k & " of " & que), "attenuation model")
                         If R.Imo(k) < 0 Or R.Imo(k) > numMod Then L.Falla("attenuation model " & R.Imo(k) & " does not exist")
