@@ -141,12 +141,108 @@ Private Sub cmdSave_Click(ByVal sender As System.Object, _
     frmBas.Text = NOMBRE_VER & " - " & HM.NomSinPathNiExt
 
     Me.cmdSave.Enabled = False
+    ' Saving gives an untitled model its name, so validate again.
+    Me.CmdRun.Enabled = (ValidaModelo() = 0)
 
 End Sub
 
 
+    ''' <summary>
+    ''' Shows the validation group with the problems of the model, and enables Run only when
+    ''' there are none. Exit and Save are enabled again, since a previous run leaves the form as
+    ''' it ended.
+    ''' </summary>
     Private Sub Validate_Load(ByVal sender As Object, ByVal e As EventArgs)
-        Throw New NotImplementedException()
+        Me.Text = "Validate - " & NOMBRE_VER
+        hlp.HelpNamespace = HELPNAMESPACE
+        hlp.SetHelpKeyword(Me, CByte(IDH_validate_data_save_and_start_execution).ToString())
+        hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
+        hlp.SetShowHelp(Me, True)
+
+        GroupRun.Visible = False
+        GroupSuccess.Visible = False
+        GroupErrores.Visible = True
+        GroupErrores.BringToFront()
+        Me.cmdExit.Enabled = True
+        Me.cmdSave.Enabled = True
+        Me.cmdCancel.Enabled = False
+        Me.CmdRun.Enabled = (ValidaModelo() = 0)
     End Sub
+
+    ''' <summary>
+    ''' Lists in List1 every problem that would stop or spoil a run, and returns how many there
+    ''' are. The model must have a file name, since the run writes its results next to it.
+    ''' </summary>
+    Friend Function ValidaModelo() As Integer
+        Dim errores As New List(Of String)
+        Dim i, k, nmin As Integer
+        Dim nom As String
+
+        ' General data and limits
+        If HM.SFILE = "" Then errores.Add("The data file has no name yet: save it first")
+        If HM.Nreg < 1 Then errores.Add("There are no sources")
+        If HM.Nreg > HazardModel.NREGMAX Then errores.Add("Number of sources exceeds " & HazardModel.NREGMAX)
+        If HM.Nmod < 1 Then errores.Add("There are no attenuation models")
+        If HM.Nmod > HazardModel.MODMAX Then errores.Add("Number of attenuation models exceeds " & HazardModel.MODMAX)
+        If HM.NT < 1 Then errores.Add("There are no spectral ordinates")
+        If HM.NT > HazardModel.NTMAX Then errores.Add("Number of spectral ordinates exceeds " & HazardModel.NTMAX)
+        If Crisis.Attenuation.Attenuation.Ordenadas.NA < 1 Or Crisis.Attenuation.Attenuation.Ordenadas.NA > Crisis.Attenuation.Attenuation.Ordenadas.NCMAX Then errores.Add("Number of intensity levels must be between 1 and " & Crisis.Attenuation.Attenuation.Ordenadas.NCMAX)
+        For i = 1 To System.Math.Min(HM.NT, HazardModel.NTMAX)
+            If HM.Ospec(i).Amin <= 0 Or HM.Ospec(i).Amax <= HM.Ospec(i).Amin Then errores.Add("Spectral ordinate " & i & ": limits must satisfy 0 < lower < upper")
+        Next
+        If HM.RMAX <= 0 Or HM.FACT_MIN <= 0 Or HM.DIST_MIN <= 0 Then errores.Add("Global parameters: distances and ratio must be greater than zero")
+        For i = 1 To 5
+            If HM.TR(i) <= 0 Then errores.Add("Global parameters: return period " & i & " must be greater than zero")
+        Next
+
+        ' Computation sites
+        If HM.MALLA.TipoSites = TipoSitios.UNAPORCELULA Then
+            If HM.MALLA.Site_List.NumerodeSitios < 1 Then errores.Add("The list of sites is empty")
+        Else
+            If HM.MALLA.Nlo < 1 Or HM.MALLA.Nla < 1 Or HM.MALLA.Dlo <= 0 Or HM.MALLA.Dla <= 0 Then errores.Add("Grid of sites: increments and numbers of lines must be greater than zero")
+        End If
+        For k = 1 To HM.MALLA.NPolGrid
+            If HM.MALLA.PolGrid(k).Nver < 3 Then errores.Add("Grid polygon " & k & " has fewer than 3 vertices")
+        Next
+
+        ' Attenuation tables
+        For i = 1 To HM.Nmod
+            If HM.AttMod(i).TipoBuiltIn = 0 AndAlso Not System.IO.File.Exists(HM.AttMod(i).NombreModelo) Then errores.Add("Attenuation model " & i & ": file not found " & HM.AttMod(i).NombreModelo)
+        Next
+
+        ' Sources: geometry, seismicity, attenuation models and special regions
+        For i = 1 To HM.Nreg
+            With HM.Reg(i)
+                nom = "Source " & i & " (" & .NombreReg & "): "
+                Select Case .TipoFuente
+                    Case TipoSource.Area : nmin = 3
+                    Case TipoSource.Line : nmin = 2
+                    Case Else : nmin = 1
+                End Select
+                If .Vertices.Nver < nmin Then errores.Add(nom & "needs at least " & nmin & " vertices")
+                If .Vertices.Nver > Clases.RegionSismo.Max_Vertices Then errores.Add(nom & "number of vertices exceeds " & Clases.RegionSismo.Max_Vertices)
+                If .Model = TipoProceso.Poisson Then
+                    If .DatPoiss.Lambda0 < 0 Or .DatPoiss.EBeta <= 0 Then errores.Add(nom & "Lambda0 cannot be negative and Beta must be greater than zero")
+                    If .DatPoiss.M0 >= .DatPoiss.Emu Then errores.Add(nom & "M0 must be smaller than the expected maximum magnitude")
+                Else
+                    If .DatCarac.EMt <= 0 Then errores.Add(nom & "the expected time between events must be greater than zero")
+                    If .DatCarac.M0 >= .DatCarac.Mu Then errores.Add(nom & "M0 must be smaller than Mu")
+                End If
+                If .Imo(0) < 1 Or .Imo(0) > HM.Nmod Then errores.Add(nom & "has no attenuation model")
+                For k = 1 To .Npolate
+                    If .PolAte(k).Nver < 3 Then errores.Add(nom & "special region " & k & " has fewer than 3 vertices")
+                    If .Imo(k) < 1 Or .Imo(k) > HM.Nmod Then errores.Add(nom & "special region " & k & " has no attenuation model")
+                Next
+            End With
+        Next
+
+        List1.Items.Clear()
+        If errores.Count = 0 Then
+            List1.Items.Add("No errors found. Press Run to start the computation.")
+        Else
+            List1.Items.AddRange(errores.ToArray())
+        End If
+        Return errores.Count
+    End Function
 
 End Class
