@@ -1,0 +1,211 @@
+Imports CRISIS2007
+Imports Crisis.GeneralClasses
+Imports Crisis.GeneralClasses.Clases
+Imports Crisis.GeneralFunctions.Enumerations
+Imports Crisis.Attenuation.Attenuation
+
+''' <summary>
+''' The input screens of issue 5, driven through their own handlers on a fresh HM.
+''' </summary>
+<Collection("HM")>
+Public Class InputScreenTests
+
+    Private Shared ReadOnly Ejemplo As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Example")
+
+    Private Shared Function Muestra(Of T As Form)(ByVal f As T) As T
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Private Shared Function Fuente(ByVal nombre As String) As RegionSismo
+        Dim R As New RegionSismo(0, 0)
+        R.NombreReg = nombre
+        Return R
+    End Function
+
+    <Fact>
+    Public Sub MapScreenReadsAndClearsTheCitiesAndMapFiles()
+        Declaraciones.HM = New HazardModel
+        Using f = Muestra(New frmDatosMapa)
+            Assert.Equal("Empty", f.txtCiudades.Text)
+            Assert.False(f.LeeCiudades(IO.Path.Combine(Ejemplo, "NoSuchFile.asc")))
+            Assert.True(Declaraciones.HM.COORDCIUD.IsEmpty)
+            Assert.True(f.LeeCiudades(IO.Path.Combine(Ejemplo, "Ciudades.asc")))
+            Assert.True(f.LeeMapa(IO.Path.Combine(Ejemplo, "Mapamex.asc")))
+            Assert.Equal("Mexico City", Declaraciones.HM.COORDCIUD.Sitio(1).Ciudad)
+            Assert.False(Declaraciones.HM.MAPA.IsEmpty)
+            Assert.EndsWith("Ciudades.asc", f.txtCiudades.Text)
+            f.cmdBorraCiudades.PerformClick()
+            Assert.True(Declaraciones.HM.COORDCIUD.IsEmpty)
+            Assert.Equal("Empty", f.txtCiudades.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SitesScreenWritesTheGridAndItsPolygons()
+        Declaraciones.HM = New HazardModel
+        Using f = Muestra(New points)
+            f.optMalla.Checked = True
+            f.txtLoi.Text = "-101" : f.txtLai.Text = "15" : f.txtDlo.Text = "0.5" : f.txtDla.Text = "0.25"
+            f.txtNlo.Text = "6" : f.txtNla.Text = "8"
+            f.cmdAddPol.PerformClick()
+            f.GridPol.Rows.Add(-102, 14)
+            f.GridPol.Rows.Add(-97, 14)
+            Assert.Equal("Polygon 1 has fewer than 3 vertices", f.PantallaAarreglo())
+            Assert.Equal(0, Declaraciones.HM.MALLA.NPolGrid)
+            f.GridPol.Rows.Add(-99, 20)
+            f.cmdOK.PerformClick()
+        End Using
+        With Declaraciones.HM.MALLA
+            Assert.Equal(TipoSitios.Malla, .TipoSites)
+            Assert.Equal(6, .Nlo)
+            Assert.Equal(16.75, .Laf, 9)
+            Assert.Equal(1, .NPolGrid)
+            Assert.Equal(3, .PolGrid(1).Nver)
+            Assert.Equal(-99.0, .PolGrid(1).Vertice(3).x)
+        End With
+        Using f = Muestra(New points)
+            Assert.Equal("0.25", f.txtDla.Text)
+            Assert.Equal(1, f.comboPol.Items.Count)
+            Assert.Equal(3, f.GridPol.Rows.Count - 1)
+            f.txtDla.Text = "0"
+            Assert.Equal("The increments must be greater than zero", f.PantallaAarreglo())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SitesScreenTakesAListOfSites()
+        Declaraciones.HM = New HazardModel
+        Using f = Muestra(New points)
+            f.optLista.Checked = True
+            f.txtArchivo.Text = IO.Path.Combine(Ejemplo, "NoSuchFile.asc")
+            Assert.StartsWith("Cannot read the file of sites", f.PantallaAarreglo())
+            f.txtArchivo.Text = IO.Path.Combine(Ejemplo, "Ciudades.asc")
+            Assert.Equal("", f.PantallaAarreglo())
+        End Using
+        With Declaraciones.HM.MALLA
+            Assert.Equal(TipoSitios.UNAPORCELULA, .TipoSites)
+            Assert.True(.Site_List.NumerodeSitios > 1)
+            Assert.Equal(.Site_List.NumerodeSitios, .Nlo)
+            Assert.Equal(1, .Nla)
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub GlobalParametersScreenShowsAndWritesTheModelValues()
+        Declaraciones.HM = New HazardModel
+        Declaraciones.HM.RMAX = 500
+        Declaraciones.HM.TR(5) = 5000
+        Using f = Muestra(New frmParGlob)
+            Assert.Equal("500", f.txtRMAX.Text)
+            Assert.Equal("5000", f.txtTR(5).Text)
+            f.txtTitulo.Text = "Guerrero"
+            f.txtFactMin.Text = "3" : f.txtDistMin.Text = "11"
+            f.txtTR(1).Text = "100" : f.txtTR(2).Text = "200" : f.txtTR(3).Text = "x" : f.txtTR(4).Text = "1000"
+            f.comboDistDes.SelectedIndex = TipoDistancia.JOYNER_BOORE
+            Assert.Equal("Not a number: x", f.PantallaAarreglo())
+            Assert.Equal("", Declaraciones.HM.TitGen)
+            f.txtTR(3).Text = "-1"
+            Assert.Equal("Must be greater than zero: -1", f.PantallaAarreglo())
+            f.txtTR(3).Text = "500"
+            f.cmdOK.PerformClick()
+        End Using
+        Assert.Equal("Guerrero", Declaraciones.HM.TitGen)
+        Assert.Equal(11.0, Declaraciones.HM.DIST_MIN)
+        Assert.Equal(500.0, Declaraciones.HM.TR(3))
+        Assert.Equal(TipoDistancia.JOYNER_BOORE, Declaraciones.HM.DIST_DES)
+    End Sub
+
+    <Fact>
+    Public Sub OrdinatesScreenResizesTheTableAndWritesOspec()
+        Declaraciones.HM = New HazardModel
+        Using f = Muestra(New Frminte)
+            Assert.Equal(1, f.Grid.Rows.Count)
+            f.numNT.Value = 2
+            f.txtNA.Text = "15"
+            f.Grid.Rows(0).SetValues("0.005", "1", "1500", "gal")
+            f.Grid.Rows(1).SetValues("0.3", "1500", "1", "gal")
+            Assert.Equal("Ordinate 2: the limits must satisfy 0 < lower < upper", f.PantallaAarreglo())
+            f.Grid.Rows(1).SetValues("0.3", "1", "1500", "g,al")
+            Assert.Equal("Ordinate 2: the units cannot contain a comma", f.PantallaAarreglo())
+            Assert.Equal(0, Declaraciones.HM.NT)
+            f.Grid.Rows(1).SetValues("0.3", "2", "1500", "gal")
+            f.cmdOK.PerformClick()
+        End Using
+        Assert.Equal(2, Declaraciones.HM.NT)
+        Assert.Equal(15, Ordenadas.NA)
+        Assert.Equal(0.3, Declaraciones.HM.Ospec(2).T)
+        Assert.Equal(2.0, Declaraciones.HM.Ospec(2).Amin)
+        Using f = Muestra(New Frminte)
+            Assert.Equal(2, f.Grid.Rows.Count)
+            f.numNT.Value = 1
+            f.cmdOK.PerformClick()
+        End Using
+        Assert.Equal(1, Declaraciones.HM.NT)
+        Assert.Equal("gal", Declaraciones.HM.Ospec(1).Unidades)
+    End Sub
+
+    <Fact>
+    Public Sub SummaryScreenListsEachSourceWithItsModels()
+        Declaraciones.HM = New HazardModel
+        Declaraciones.HM.AddRegion(Fuente("North"))
+        Declaraciones.HM.AddRegion(Fuente("South"))
+        Declaraciones.HM.Reg(2).Model = TipoProceso.Caracteristico
+        Declaraciones.HM.Reg(2).TipoFuente = TipoSource.Line
+        Using f = Muestra(New frmresume)
+            Assert.Equal(2, f.Grid.Rows.Count)
+            Assert.Equal("South", f.Grid.Rows(1).Cells(1).Value)
+            Assert.Equal("Line", f.Grid.Rows(1).Cells(2).Value)
+            Assert.Equal("Characteristic", f.Grid.Rows(1).Cells(4).Value)
+            Assert.Equal("None", f.Grid.Rows(1).Cells(6).Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SelectionScreenSetsTheSelectedFlags()
+        Declaraciones.HM = New HazardModel
+        Declaraciones.HM.AddRegion(Fuente("North"))
+        Declaraciones.HM.AddRegion(Fuente("South"))
+        Declaraciones.HM.Reg(1).Seleccionada = True
+        Using f = Muestra(New frmselfuentes)
+            Assert.True(f.ListFuentes.GetItemChecked(0))
+            f.ListFuentes.SetItemChecked(0, False)
+            f.ListFuentes.SetItemChecked(1, True)
+            f.cmdOK.PerformClick()
+        End Using
+        Assert.False(Declaraciones.HM.Reg(1).Seleccionada)
+        Assert.True(Declaraciones.HM.Reg(2).Seleccionada)
+    End Sub
+
+    <Fact>
+    Public Sub RuptureAreaScreenReturnsTheChoiceInTag()
+        Using f = Muestra(New frmRuptureArea)
+            f.optWC_N.Checked = True
+            f.Button1.PerformClick()
+            Assert.Equal(5, CInt(f.Tag))
+        End Using
+        Using f = Muestra(New frmRuptureArea)
+            f.optWC_N.Checked = True
+            f.cmdCancel.PerformClick()
+            Assert.Equal(0, CInt(f.Tag))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OutputFilesScreenReadsAndWritesTheFlags()
+        Declaraciones.HM = New HazardModel
+        Declaraciones.HM.FILEGRA = 1
+        Using f = Muestra(New frmoutput)
+            Assert.True(f.Checkfilegra.Checked)
+            Assert.True(f.Optinput.Checked)
+            f.Checkfilegra.Checked = False
+            f.chkFileEps.Checked = True
+            f.Optcomplete.Checked = True
+            f.Cmdexit.PerformClick()
+        End Using
+        Assert.Equal(0, Declaraciones.HM.FILEGRA)
+        Assert.Equal(1, Declaraciones.HM.FILEEPS)
+        Assert.Equal(1, Declaraciones.HM.FILERES)
+    End Sub
+End Class
