@@ -23,10 +23,6 @@ Friend Class Frminte
         lbl1.AutoSize = True
         lbl1.Location = New System.Drawing.Point(12, 15)
         lbl1.Text = "Number of spectral ordinates"
-        numNT.Location = New System.Drawing.Point(230, 12)
-        numNT.Width = 60
-        numNT.Minimum = 1
-        numNT.Maximum = HazardModel.NTMAX
         lbl2.AutoSize = True
         lbl2.Location = New System.Drawing.Point(12, 43)
         lbl2.Text = "Number of intensity levels"
@@ -37,10 +33,16 @@ Friend Class Frminte
         Grid.AllowUserToAddRows = False
         Grid.AllowUserToDeleteRows = False
         Grid.RowHeadersWidth = 50
+        Grid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         Grid.Columns.Add("T", "Period T (s)")
         Grid.Columns.Add("Amin", "Lower limit")
         Grid.Columns.Add("Amax", "Upper limit")
         Grid.Columns.Add("Unidades", "Units")
+        ' Set after the columns exist: raising Minimum fires ValueChanged, which adds a row.
+        numNT.Location = New System.Drawing.Point(230, 12)
+        numNT.Width = 60
+        numNT.Minimum = 1
+        numNT.Maximum = HazardModel.NTMAX
         cmdOK.Text = "OK"
         cmdOK.Location = New System.Drawing.Point(140, 335)
         cmdCancel.Text = "Cancel"

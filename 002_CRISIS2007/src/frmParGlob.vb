@@ -42,7 +42,7 @@ Friend Class frmParGlob
         cmdCancel.Text = "Cancel"
         cmdCancel.Location = New System.Drawing.Point(240, y)
         Me.Controls.AddRange(New Control() {cmdOK, cmdCancel})
-        Me.ClientSize = New System.Drawing.Size(530, y + 40)
+        Me.ClientSize = New System.Drawing.Size(555, y + 40)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -56,7 +56,7 @@ Friend Class frmParGlob
         lbl.AutoSize = True
         lbl.Location = New System.Drawing.Point(12, y + 3)
         lbl.Text = texto
-        c.Location = New System.Drawing.Point(215, y)
+        c.Location = New System.Drawing.Point(240, y)
         c.Width = ancho
         Me.Controls.Add(lbl)
         Me.Controls.Add(c)

@@ -72,6 +72,7 @@ Friend Class points
         cmdDelPol.Width = 55
         GridPol.Location = New System.Drawing.Point(340, 66)
         GridPol.Size = New System.Drawing.Size(225, 200)
+        GridPol.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         GridPol.Columns.Add("Long", "Longitude")
         GridPol.Columns.Add("Lat", "Latitude")
         Me.Controls.AddRange(New Control() {lbl, comboPol, cmdAddPol, cmdDelPol, GridPol})
