@@ -70,8 +70,7 @@ Friend Class frmDatosMapa
     ''' </summary>
     Friend Function LeeMapa(ByVal archivo As String) As Boolean
         Dim M As New Mapita
-        If Not System.IO.File.Exists(archivo) Then Return False
-        M.Archivo = archivo
+        If Not M.LeeMapa(archivo) Then Return False
         HM.MAPA = M
         Muestra()
         Return True

@@ -236,15 +236,9 @@ Friend Class points
                 .Dla = CDbl(txtDla.Text)
                 .Nlo = CInt(txtNlo.Text)
                 .Nla = CInt(txtNla.Text)
-                .Lof = .Loi + (.Nlo - 1) * .Dlo
-                .Laf = .Lai + (.Nla - 1) * .Dla
             Else
-                ' A list walks its sites as Nlo points of a single line.
                 .TipoSites = TipoSitios.UNAPORCELULA
-                L.Archivo = txtArchivo.Text
                 .Site_List = L
-                .Nlo = L.NumerodeSitios
-                .Nla = 1
             End If
             .NPolGrid = Pols.Count
             ReDim .PolGrid(Pols.Count)
