@@ -171,6 +171,7 @@ Module FuncionesDibujo
             End If
 
         End If
+        Escala = 1
 
     End Function
 End Module

@@ -268,8 +268,33 @@ Friend Partial Class frmDS
         EscribeMomRate()
     End Sub
 
+    ''' <summary>
+    ''' Plan view in PicPois of the active source (Active) or of all sources with the active one
+    ''' in red (All), over the map when Map is ticked.
+    ''' </summary>
     Private Sub Dibuja(ByVal sender As Object, ByVal e As EventArgs)
-        Throw New NotImplementedException()
+        Dim xmin, xmax, ymin, ymax As Double
+        Dim nri, nrf As Short
+        If G_PicPois Is Nothing Then G_PicPois = New GRAPH_MOS(PicPois)
+        G_PicPois.Limpia()
+        If HM.Nreg > 0 Then
+            ' Load marks every source selected, so Escala takes the whole range nri..nrf.
+            If Optall.Checked Then nri = 1 : nrf = HM.Nreg Else nri = regActiva : nrf = regActiva
+            If Escala(PicPois, nri, nrf, 0, 0, xmin, xmax, ymin, ymax, 1, 0) <> 0 Then
+                G_PicPois.Ventana(xmin, xmax, ymin, ymax)
+                If Checkmap.Checked And Checkmap.Enabled Then G_PicPois.DibujaMapa(HM.MAPA, Color.DarkGray)
+                For i As Integer = nri To nrf
+                    If i <> regActiva Then G_PicPois.DibujaFuente(HM.Reg(i), Color.Blue, 1)
+                Next i
+                G_PicPois.DibujaFuente(HM.Reg(regActiva), Color.Red, 2)
+            End If
+        End If
+        G_PicPois.Marco(Color.Black)
+        G_PicPois.Muestra(PicPois)
+        lblxm.Visible = True
+        lblym.Visible = True
+        lbllong.Visible = True
+        lbllat.Visible = True
     End Sub
 
 End Class

@@ -622,23 +622,171 @@ Partial Friend Class frmGeom
 
 
     Private Sub frmGeom_Load(ByVal sender As Object, ByVal e As EventArgs)
-        Throw New NotImplementedException()
+        hlp.HelpNamespace = HELPNAMESPACE
+        hlp.SetHelpKeyword(Me, "5")
+        hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
+        hlp.SetShowHelp(Me, True)
+        Me.Text = "GEOMETRY OF THE SEISMIC SOURCES - " & NOMBRE_VER
+
+        ' The Paint and MouseMove handlers use these objects, so they exist before the first paint.
+        G_PicFuente = New Crisis.Graph.Graficas.GRAPH_MOS(PicFuente)
+        G_PicActual = New Crisis.Graph.Graficas.GRAPH_MOS(Picactual)
+        G_PicGlobal = New Crisis.Graph.Graficas.GRAPH_MOS(Picglobal)
+        G_PicHx = New Crisis.Graph.Graficas.GRAPH_MOS(Pichx)
+        G_PicHy = New Crisis.Graph.Graficas.GRAPH_MOS(Pichy)
+
+        ' The handlers that redraw do nothing while cargaforma is 0.
+        cargaforma = 0
+        If HM.Nreg > 0 Then regActiva = 1 Else regActiva = 0
+        Checkmap.Enabled = Not HM.MAPA.IsEmpty
+        Checkmap.Checked = Checkmap.Enabled
+        Checkcity.Enabled = Not HM.COORDCIUD.IsEmpty
+        Optregactiva.Checked = True
+        TxtNRI.Enabled = False
+        TxtNRF.Enabled = False
+        TxtNRI.Text = "1"
+        TxtNRF.Text = CStr(HM.Nreg)
+        lblciudad.Text = ""
+
+        ArregloApantalla()
+        Newdraw_Click(Newdraw, e)
     End Sub
 
+    ''' <summary>
+    ''' Done: the active source's edits go to HM, then the screen closes.
+    ''' </summary>
     Private Sub cmdExit_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Throw New NotImplementedException()
+        PantallaAarreglo()
+        Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Draws the sources chosen under "Sources to draw" (Active, Range or Selection): in plan on
+    ''' the Long-Lat tab, and in the longitude-depth and latitude-depth planes; the active source
+    ''' alone and all sources in plan. Map, cities, grid and triangles are drawn as ticked.
+    ''' </summary>
     Private Sub Newdraw_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Throw New NotImplementedException()
+        Dim i, nri, nrf As Integer
+        Dim xmin, xmax, ymin, ymax As Double
+
+        If G_PicFuente Is Nothing Then Exit Sub
+        If HM.Nreg <= 0 Or regActiva <= 0 Then
+            For Each g As Crisis.Graph.Graficas.GRAPH_MOS In New Crisis.Graph.Graficas.GRAPH_MOS() {G_PicFuente, G_PicActual, G_PicGlobal, G_PicHx, G_PicHy}
+                g.Limpia()
+            Next
+            PicFuente.Invalidate() : Picactual.Invalidate() : Picglobal.Invalidate() : Pichx.Invalidate() : Pichy.Invalidate()
+            Exit Sub
+        End If
+
+        ' The type and the vertices typed in the grid are drawn at once: the rows that hold
+        ' numbers are copied into the active source. Done (PantallaAarreglo) reports the others.
+        If Option1.Checked Then HM.Reg(regActiva).TipoFuente = TipoSource.Area
+        If Option2.Checked Then HM.Reg(regActiva).TipoFuente = TipoSource.Line
+        If Option3.Checked Then HM.Reg(regActiva).TipoFuente = TipoSource.Point
+        If Grid.RowCount <> HM.Reg(regActiva).Vertices.Nver Then HM.Reg(regActiva).RedimVertices(Grid.RowCount)
+        For i = 1 To Grid.RowCount
+            If IsNumeric(Grid.Item("Longitude", i - 1).Value) And IsNumeric(Grid.Item("Latitude", i - 1).Value) And IsNumeric(Grid.Item("Depth", i - 1).Value) Then
+                HM.Reg(regActiva).Vertices.AddVertice(i, New PointType(CDbl(Grid.Item("Longitude", i - 1).Value), CDbl(Grid.Item("Latitude", i - 1).Value), CDbl(Grid.Item("Depth", i - 1).Value)))
+            End If
+        Next i
+
+        ' Escala and the drawing take the sources from the Seleccionada flags. Active and Range
+        ' set them; Selection keeps those frmselfuentes set.
+        If Optrange.Checked Then
+            nri = System.Math.Max(1, System.Math.Min(HM.Nreg, CInt(Val(TxtNRI.Text))))
+            nrf = System.Math.Max(nri, System.Math.Min(HM.Nreg, CInt(Val(TxtNRF.Text))))
+            For i = 1 To HM.Nreg
+                HM.Reg(i).Seleccionada = (i >= nri And i <= nrf)
+            Next i
+        ElseIf Not Optselection.Checked Then
+            For i = 1 To HM.Nreg
+                HM.Reg(i).Seleccionada = (i = regActiva)
+            Next i
+        End If
+
+        Dim indgrid As Short = IIf(Checkgrid.Checked, 1, 0)
+        Dim indciud As Short = IIf(Checkcity.Checked And Checkcity.Enabled, 1, 0)
+        Dim hay As Boolean = Escala(PicFuente, 1, HM.Nreg, indgrid, indciud, xmin, xmax, ymin, ymax, 1, 0) <> 0
+        DibujaPlano(G_PicFuente, PicFuente, hay, xmin, xmax, ymin, ymax, 1)
+        Txtxi.Text = Format(xmin, "0.000")
+        Txtxs.Text = Format(xmax, "0.000")
+        txtyi.Text = Format(ymin, "0.000")
+        txtys.Text = Format(ymax, "0.000")
+        hay = Escala(Pichx, 1, HM.Nreg, 0, 0, xmin, xmax, ymin, ymax, 2, 0) <> 0
+        DibujaPlano(G_PicHx, Pichx, hay, xmin, xmax, ymin, ymax, 2)
+        hay = Escala(Pichy, 1, HM.Nreg, 0, 0, xmin, xmax, ymin, ymax, 3, 0) <> 0
+        DibujaPlano(G_PicHy, Pichy, hay, xmin, xmax, ymin, ymax, 3)
+
+        ' The active source alone and all the sources; the flags are put back afterwards.
+        Dim sel(HM.Nreg) As Boolean
+        For i = 1 To HM.Nreg
+            sel(i) = HM.Reg(i).Seleccionada
+            HM.Reg(i).Seleccionada = (i = regActiva)
+        Next i
+        hay = Escala(Picactual, 1, HM.Nreg, 0, 0, xmin, xmax, ymin, ymax, 1, 0) <> 0
+        DibujaPlano(G_PicActual, Picactual, hay, xmin, xmax, ymin, ymax, 1)
+        For i = 1 To HM.Nreg
+            HM.Reg(i).Seleccionada = True
+        Next i
+        hay = Escala(Picglobal, 1, HM.Nreg, 0, 0, xmin, xmax, ymin, ymax, 1, 0) <> 0
+        DibujaPlano(G_PicGlobal, Picglobal, hay, xmin, xmax, ymin, ymax, 1)
+        For i = 1 To HM.Nreg
+            HM.Reg(i).Seleccionada = sel(i)
+        Next i
+    End Sub
+
+    ''' <summary>
+    ''' One view of the selected sources in the window (xmin..xmax, ymin..ymax); plano 1 = plan,
+    ''' 2 = longitude-depth, 3 = latitude-depth. The active source is red with its first vertex
+    ''' circled red and its second blue; sources that are not alive are grey.
+    ''' </summary>
+    Private Sub DibujaPlano(ByVal g As Crisis.Graph.Graficas.GRAPH_MOS, ByVal pic As PictureBox, ByVal hay As Boolean, ByVal xmin As Double, ByVal xmax As Double, ByVal ymin As Double, ByVal ymax As Double, ByVal plano As Short)
+        g.Limpia()
+        If hay Then
+            g.Ventana(xmin, xmax, ymin, ymax)
+            If plano = 1 Then
+                If Checkmap.Checked And Checkmap.Enabled Then g.DibujaMapa(HM.MAPA, Color.DarkGray)
+                If Checkgrid.Checked Then g.DibujaMalla(HM.MALLA, Color.SeaGreen)
+                If Checkcity.Checked And Checkcity.Enabled Then g.DibujaCiudades(HM.COORDCIUD, Color.Purple, True)
+            End If
+            For i As Integer = 1 To HM.Nreg
+                If HM.Reg(i).Seleccionada And i <> regActiva Then g.DibujaFuente(HM.Reg(i), IIf(HM.Reg(i).Activa, Color.Blue, Color.Gray), 1, plano)
+            Next i
+            If HM.Reg(regActiva).Seleccionada Then
+                g.DibujaFuente(HM.Reg(regActiva), Color.Red, 2, plano)
+                If plano = 1 And HM.Reg(regActiva).Vertices.Nver >= 2 Then
+                    g.Circulo(HM.Reg(regActiva).Vertices.Vertice(1).x, HM.Reg(regActiva).Vertices.Vertice(1).y, 5, Color.Red)
+                    g.Circulo(HM.Reg(regActiva).Vertices.Vertice(2).x, HM.Reg(regActiva).Vertices.Vertice(2).y, 5, Color.Blue)
+                End If
+            End If
+        End If
+        g.Marco(Color.Black)
+        g.Muestra(pic)
     End Sub
 
     Private Sub Picfuente_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
-        Throw New NotImplementedException()
+        Dim x, y As Double
+        x = System.Math.Round(G_PicFuente.PixToLogX(e.X), 5)
+        y = System.Math.Round(G_PicFuente.PixToLogY(e.Y), 5)
+        ToolTip1.SetToolTip(PicFuente, "X= " & x & ", Y= " & y)
+        ' The city drawn within 5 pixels of the pointer, if cities are shown.
+        lblciudad.Text = ""
+        If Checkcity.Checked And Checkcity.Enabled Then
+            For i As Integer = 1 To HM.COORDCIUD.NumerodeSitios
+                Dim p As Point = G_PicFuente.LogToPix(HM.COORDCIUD.Sitio(i).Posicion.x, HM.COORDCIUD.Sitio(i).Posicion.y)
+                If System.Math.Abs(p.X - e.X) <= 5 And System.Math.Abs(p.Y - e.Y) <= 5 Then
+                    lblciudad.Text = HM.COORDCIUD.Sitio(i).Ciudad & ", " & HM.COORDCIUD.Sitio(i).Estado
+                    Exit For
+                End If
+            Next i
+        End If
     End Sub
 
     Private Sub Picactual_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
-        Throw New NotImplementedException()
+        Dim x, y As Double
+        x = System.Math.Round(G_PicActual.PixToLogX(e.X), 5)
+        y = System.Math.Round(G_PicActual.PixToLogY(e.Y), 5)
+        ToolTip1.SetToolTip(Picactual, "X= " & x & ", Y= " & y)
     End Sub
 
 End Class

@@ -136,8 +136,34 @@ Partial Friend Class frmModelosOcurrencia
     End Sub
 
 
+    ''' <summary>
+    ''' Plan views of the Poisson sources (picpoisson) and of the characteristic sources
+    ''' (piccaracter), both in the window of all sources, over the map when Map is ticked. The
+    ''' source chosen with the scroll bar is drawn in red.
+    ''' </summary>
     Private Sub Dibuja()
-        Throw New NotImplementedException()
+        If G_PicPoisson Is Nothing Then G_PicPoisson = New GRAPH_MOS(picpoisson)
+        If G_PicCaracter Is Nothing Then G_PicCaracter = New GRAPH_MOS(piccaracter)
+        DibujaModelo(G_PicPoisson, picpoisson, Crisis.GeneralFunctions.Enumerations.TipoProceso.Poisson)
+        DibujaModelo(G_PicCaracter, piccaracter, Crisis.GeneralFunctions.Enumerations.TipoProceso.Caracteristico)
+    End Sub
+
+    Private Sub DibujaModelo(ByVal g As GRAPH_MOS, ByVal pic As PictureBox, ByVal modelo As Crisis.GeneralFunctions.Enumerations.TipoProceso)
+        Dim xmin, xmax, ymin, ymax As Double
+        g.Limpia()
+        ' Load marks every source selected, so Escala takes the window of all of them.
+        If HM.Nreg > 0 AndAlso Escala(pic, 1, HM.Nreg, 0, 0, xmin, xmax, ymin, ymax, 1, 0) <> 0 Then
+            g.Ventana(xmin, xmax, ymin, ymax)
+            If Checkmap.Checked And Checkmap.Enabled Then g.DibujaMapa(HM.MAPA, Color.DarkGray)
+            For i As Integer = 1 To HM.Nreg
+                If HM.Reg(i).Model = modelo And i <> vsCROLL1.Value Then g.DibujaFuente(HM.Reg(i), Color.Blue, 1)
+            Next i
+            If vsCROLL1.Value >= 1 And vsCROLL1.Value <= HM.Nreg Then
+                If HM.Reg(vsCROLL1.Value).Model = modelo Then g.DibujaFuente(HM.Reg(vsCROLL1.Value), Color.Red, 2)
+            End If
+        End If
+        g.Marco(Color.Black)
+        g.Muestra(pic)
     End Sub
 
 End Class

@@ -934,11 +934,57 @@ CuelgaDibuja:
 
 
     Private Sub Picfuente_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
-        Throw New NotImplementedException()
+        If G_PicFuente Is Nothing Then Exit Sub
+        Dim x As Double = System.Math.Round(G_PicFuente.PixToLogX(e.X), 5)
+        Dim y As Double = System.Math.Round(G_PicFuente.PixToLogY(e.Y), 5)
+        ToolTip1.SetToolTip(PicFuente, "X= " & x & ", Y= " & y)
+        ' The city drawn within 5 pixels of the pointer, if cities are shown.
+        lblciudad.Text = ""
+        If Checkcity.Checked And Checkcity.Enabled Then
+            For i As Integer = 1 To HM.COORDCIUD.NumerodeSitios
+                Dim p As Point = G_PicFuente.LogToPix(HM.COORDCIUD.Sitio(i).Posicion.x, HM.COORDCIUD.Sitio(i).Posicion.y)
+                If System.Math.Abs(p.X - e.X) <= 5 And System.Math.Abs(p.Y - e.Y) <= 5 Then
+                    lblciudad.Text = HM.COORDCIUD.Sitio(i).Ciudad & ", " & HM.COORDCIUD.Sitio(i).Estado
+                    Exit For
+                End If
+            Next i
+        End If
     End Sub
 
+    ''' <summary>
+    ''' Plan view in PicFuente of the active source (Active) or of all sources (All), each with its
+    ''' special attenuation regions (the active region thicker), over the map, cities and grid as
+    ''' ticked. Load calls it before a source is active (RegActiva = 0): it then only clears.
+    ''' </summary>
     Private Sub DibujarMapa(ByVal sender As Object, ByVal e As EventArgs)
-        Throw New NotImplementedException()
+        Dim xmin, xmax, ymin, ymax As Double
+        Dim nri, nrf As Short
+        If G_PicFuente Is Nothing Then G_PicFuente = New Crisis.Graph.Graficas.GRAPH_MOS(PicFuente)
+        G_PicFuente.Limpia()
+        If RegActiva >= 1 And RegActiva <= HM.Nreg Then
+            ' Load marks every source selected, so Escala takes the whole range nri..nrf.
+            If optAll.Checked Then nri = 1 : nrf = HM.Nreg Else nri = RegActiva : nrf = RegActiva
+            Dim indgrid As Short = IIf(Checkgrid.Checked, 1, 0)
+            Dim indciud As Short = IIf(Checkcity.Checked And Checkcity.Enabled, 1, 0)
+            If Escala(PicFuente, nri, nrf, indgrid, indciud, xmin, xmax, ymin, ymax, 1, 1) <> 0 Then
+                G_PicFuente.Ventana(xmin, xmax, ymin, ymax)
+                If Checkmap.Checked And Checkmap.Enabled Then G_PicFuente.DibujaMapa(HM.MAPA, Color.DarkGray)
+                If Checkgrid.Checked Then G_PicFuente.DibujaMalla(HM.MALLA, Color.SeaGreen)
+                If indciud = 1 Then G_PicFuente.DibujaCiudades(HM.COORDCIUD, Color.Purple, True)
+                For i As Integer = nri To nrf
+                    G_PicFuente.DibujaFuente(HM.Reg(i), IIf(i = RegActiva, Color.Red, Color.Blue), IIf(i = RegActiva, 2, 1))
+                    For k As Integer = 1 To HM.Reg(i).Npolate
+                        If i = RegActiva And k = PolActivo Then
+                            G_PicFuente.DibujaPoligono(HM.Reg(i).PolAte(k), Color.DarkOrange, 3, True)
+                        Else
+                            G_PicFuente.DibujaPoligono(HM.Reg(i).PolAte(k), Color.Green, 1, True)
+                        End If
+                    Next k
+                Next i
+            End If
+        End If
+        G_PicFuente.Marco(Color.Black)
+        G_PicFuente.Muestra(PicFuente)
     End Sub
 
 End Class
