@@ -748,6 +748,21 @@ Partial Friend Class frmGeom
                 If Checkmap.Checked And Checkmap.Enabled Then g.DibujaMapa(HM.MAPA, Color.DarkGray)
                 If Checkgrid.Checked Then g.DibujaMalla(HM.MALLA, Color.SeaGreen)
                 If Checkcity.Checked And Checkcity.Enabled Then g.DibujaCiudades(HM.COORDCIUD, Color.Purple, True)
+                ' Triangles of the area sources, from km about their first vertex back to degrees.
+                If checkTrian.Checked Then
+                    For i As Integer = 1 To HM.Nreg
+                        If HM.Reg(i).Seleccionada And HM.Reg(i).TipoFuente = TipoSource.Area And HM.Reg(i).Vertices.Nver >= 3 Then
+                            If HM.Reg(i).Triangula().Count = 0 Then
+                                Dim o As PointType = HM.Reg(i).Vertices.Vertice(1)
+                                For u As Integer = 1 To HM.Reg(i).Vertices.Nver - 2
+                                    Dim t As Triangulo = HM.Reg(i).TriKN(u)
+                                    Dim a As PointType = t.V1.DesKiloNormaliza(o), b As PointType = t.V2.DesKiloNormaliza(o), c As PointType = t.V3.DesKiloNormaliza(o)
+                                    g.Contorno(New Double() {0, a.x, b.x, c.x}, New Double() {0, a.y, b.y, c.y}, 3, Color.LightSteelBlue)
+                                Next u
+                            End If
+                        End If
+                    Next i
+                End If
             End If
             For i As Integer = 1 To HM.Nreg
                 If HM.Reg(i).Seleccionada And i <> regActiva Then g.DibujaFuente(HM.Reg(i), IIf(HM.Reg(i).Activa, Color.Blue, Color.Gray), 1, plano)
