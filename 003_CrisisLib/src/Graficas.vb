@@ -256,28 +256,18 @@ Namespace Crisis.Graph.Graficas
             End If
         End Sub
 
-        ''' <summary>
-        ''' The map's polylines, read from the map file (Mapita.Archivo): each polyline is a line
-        ''' holding its number of points n, then n lines "longitude,latitude".
-        ''' </summary>
+        ''' <summary>The map's polylines, Linea(1..NumLineas), each of longitude/latitude points.</summary>
         Public Sub DibujaMapa(ByVal mapa As Mapita, ByVal c As Color)
             If mapa Is Nothing OrElse mapa.IsEmpty Then Exit Sub
-            If Not System.IO.File.Exists(mapa.Archivo) Then Exit Sub
-            Dim lineas() As String = System.IO.File.ReadAllLines(mapa.Archivo)
-            Dim k As Integer = 0, n As Integer
-            Do While k < lineas.Length
-                If Not Integer.TryParse(Trim(lineas(k)), n) Then k += 1 : Continue Do
-                Dim x(n) As Double, y(n) As Double, m As Integer = 0
+            For k As Integer = 1 To mapa.NumLineas
+                Dim n As Integer = mapa.Linea(k).Length
+                Dim x(n) As Double, y(n) As Double
                 For i As Integer = 1 To n
-                    If k + i >= lineas.Length Then Exit For
-                    Dim f() As String = Split(lineas(k + i), ",")
-                    If f.Length < 2 Then Exit For
-                    m += 1
-                    x(m) = Val(f(0)) : y(m) = Val(f(1))
+                    x(i) = mapa.Linea(k)(i - 1).X
+                    y(i) = mapa.Linea(k)(i - 1).Y
                 Next
-                Polilinea(x, y, m, c, 1)
-                k += n + 1
-            Loop
+                Polilinea(x, y, n, c, 1)
+            Next
         End Sub
 
         ''' <summary>Each site of the list as a small square, with its name when conNombre.</summary>
