@@ -18,11 +18,133 @@ Public Class InputScreenTests
         Return f
     End Function
 
+    Shared Sub New()
+        For I As Integer = 1 To ModeloAtenuacion.NUM_MODBI
+            ModeloAtenuacion.MODBI(I).Initialize(I)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The model of EXAMPLE1.DAT as Initial Tips writes it next to the program, with the files it
+    ''' names copied there.
+    ''' </summary>
+    Private Shared Function LeeEjemplo() As HazardModel
+        Dim destino As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(frmWelcome).Assembly.Location), "Example")
+        IO.Directory.CreateDirectory(destino)
+        For Each archivo As String In IO.Directory.GetFiles(Ejemplo)
+            If Not archivo.EndsWith(".DAT") Then IO.File.Copy(archivo, IO.Path.Combine(destino, IO.Path.GetFileName(archivo)), True)
+        Next
+        Using f As New frmWelcome
+            GetType(frmWelcome).GetMethod("Cmdinitial_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
+        End Using
+        Return Lee(IO.Path.Combine(destino, "EXAMPLE1.DAT"))
+    End Function
+
+    Private Shared Function Lee(ByVal archivo As String) As HazardModel
+        Dim H As New HazardModel
+        H.SetDataFile(archivo)
+        Dim errores() As String = H.LeeDatos()
+        Assert.True(UBound(errores) = 0, Join(errores, vbCrLf))
+        Return H
+    End Function
+
+    Private Shared Function Lineas(ByVal lista As ListBox) As List(Of String)
+        Dim r As New List(Of String)
+        For Each o As Object In lista.Items
+            r.Add(CStr(o))
+        Next
+        Return r
+    End Function
+
     Private Shared Function Fuente(ByVal nombre As String) As RegionSismo
         Dim R As New RegionSismo(0, 0)
         R.NombreReg = nombre
         Return R
     End Function
+
+    <Fact>
+    Public Sub ScreenEditsSurviveSaveAsAndOpen()
+        Declaraciones.HM = LeeEjemplo()
+        Using f = Muestra(New Frminte)
+            Assert.Equal(3, f.Grid.Rows.Count)
+            f.Grid.Rows(1).Cells(0).Value = "0.2"
+            f.txtNA.Text = "20"
+            f.cmdOK.PerformClick()
+        End Using
+        Using f = Muestra(New frmParGlob)
+            Assert.Equal("Guerrero", f.txtTitulo.Text)
+            f.txtTitulo.Text = "Guerrero 2"
+            f.cmdOK.PerformClick()
+        End Using
+        Using f = Muestra(New points)
+            f.cmdAddPol.PerformClick()
+            f.GridPol.Rows.Add(-102, 14) : f.GridPol.Rows.Add(-97, 14) : f.GridPol.Rows.Add(-99, 20)
+            f.cmdOK.PerformClick()
+        End Using
+        Using f = Muestra(New frmDatosMapa)
+            f.cmdBorraCiudades.PerformClick()
+        End Using
+        Dim archivo As String = IO.Path.Combine(IO.Path.GetTempPath(), "crisis_issue5.DAT")
+        Declaraciones.HM.SetDataFile(archivo)
+        CRISISVB.SalvarArchivoDatos(Declaraciones.HM)
+
+        Declaraciones.HM = Lee(archivo)
+        Using f = Muestra(New Frminte)
+            Assert.Equal("0.2", CStr(f.Grid.Rows(1).Cells(0).Value))
+            Assert.Equal("20", f.txtNA.Text)
+        End Using
+        Using f = Muestra(New frmParGlob)
+            Assert.Equal("Guerrero 2", f.txtTitulo.Text)
+        End Using
+        Using f = Muestra(New points)
+            Assert.Equal(2, f.comboPol.Items.Count)
+        End Using
+        Using f = Muestra(New frmDatosMapa)
+            Assert.Equal("Empty", f.txtCiudades.Text)
+            Assert.EndsWith("Mapamex.asc", f.txtMapa.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ValidateEnablesRunForTheExampleAndResetsAPreviousRun()
+        Declaraciones.HM = LeeEjemplo()
+        Using f = Muestra(New Validar)
+            Assert.True(f.CmdRun.Enabled, Join(Lineas(f.List1).ToArray(), vbCrLf))
+            Assert.Equal(1, f.List1.Items.Count)
+            ' As CmdRun_Click leaves the form after a run, then opened again.
+            f.CmdRun.Enabled = False : f.cmdExit.Enabled = False : f.cmdSave.Enabled = False
+            f.GroupErrores.Visible = False : f.GroupSuccess.Visible = True
+            GetType(Validar).GetMethod("Validate_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f, EventArgs.Empty})
+            Assert.True(f.CmdRun.Enabled And f.cmdExit.Enabled And f.cmdSave.Enabled)
+            Assert.True(f.GroupErrores.Visible)
+            Assert.False(f.GroupSuccess.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ValidateListsTheFaultsOfAModelAndDisablesRun()
+        Declaraciones.HM = LeeEjemplo()
+        With Declaraciones.HM
+            .Reg(2).Imo(0) = 0
+            .Reg(3).TipoFuente = TipoSource.Area
+            .Reg(3).RedimVertices(2)
+            .Ospec(1).Amax = .Ospec(1).Amin
+            .MALLA.Dlo = 0
+            .AttMod(1).NombreModelo = IO.Path.Combine(Ejemplo, "NoSuch.atn")
+            .SFILE = ""
+        End With
+        Using f = Muestra(New Validar)
+            Dim l As List(Of String) = Lineas(f.List1)
+            Assert.False(f.CmdRun.Enabled)
+            Assert.Contains("The data file has no name yet: save it first", l)
+            Assert.Contains("Source 2 (" & Declaraciones.HM.Reg(2).NombreReg & "): has no attenuation model", l)
+            Assert.Contains("Source 3 (" & Declaraciones.HM.Reg(3).NombreReg & "): needs at least 3 vertices", l)
+            Assert.Contains("Spectral ordinate 1: limits must satisfy 0 < lower < upper", l)
+            Assert.Contains("Grid of sites: increments and numbers of lines must be greater than zero", l)
+            Assert.Contains("Attenuation model 1: file not found " & IO.Path.Combine(Ejemplo, "NoSuch.atn"), l)
+            Assert.Equal(6, l.Count)
+        End Using
+    End Sub
 
     <Fact>
     Public Sub MapScreenReadsAndClearsTheCitiesAndMapFiles()
