@@ -40,7 +40,7 @@ Friend Class frmRuptureArea
         cmdCancel.Text = "Cancel"
         cmdCancel.Location = New System.Drawing.Point(170, 235)
         Me.Controls.AddRange(New Control() {Label1, Label2, optSKS, optBrune, optWC_SS, optWC_R, optWC_N, optWC_G, Button1, cmdCancel})
-        Me.ClientSize = New System.Drawing.Size(300, 275)
+        Me.ClientSize = New System.Drawing.Size(330, 275)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False

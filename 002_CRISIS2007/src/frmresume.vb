@@ -15,6 +15,8 @@ Friend Class frmresume
 
     Public Sub New()
         MyBase.New()
+        ' Sized before the anchored controls are added, so the anchors keep these margins.
+        Me.ClientSize = New System.Drawing.Size(884, 455)
         lblTotales.AutoSize = True
         lblTotales.Location = New System.Drawing.Point(12, 10)
         Grid.Location = New System.Drawing.Point(12, 32)
@@ -37,7 +39,6 @@ Friend Class frmresume
         cmdExit.Anchor = AnchorStyles.Bottom
         cmdExit.Location = New System.Drawing.Point(405, 420)
         Me.Controls.AddRange(New Control() {lblTotales, Grid, cmdExit})
-        Me.ClientSize = New System.Drawing.Size(884, 455)
         Me.StartPosition = FormStartPosition.CenterParent
         Me.CancelButton = cmdExit
     End Sub
