@@ -67,6 +67,8 @@ Partial Friend Class frmBas
         path = RTrim(path)
         If path = "" Then
             frmWelcome.ShowDialog()
+            ' Under Mono a dialog shown from Load leaves this form disabled when it closes.
+            Me.Enabled = True
             Me.Text = NOMBRE_VER & "- (Untitled)"
             InicializaBotones("Nuevo")
             Exit Sub
