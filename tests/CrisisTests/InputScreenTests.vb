@@ -25,15 +25,10 @@ Public Class InputScreenTests
     End Sub
 
     ''' <summary>
-    ''' The model of EXAMPLE1.DAT as Initial Tips writes it next to the program, with the files it
-    ''' names copied there.
+    ''' The model of EXAMPLE1.DAT as Initial Tips writes it next to the program.
     ''' </summary>
     Private Shared Function LeeEjemplo() As HazardModel
-        Dim destino As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(frmWelcome).Assembly.Location), "Example")
-        IO.Directory.CreateDirectory(destino)
-        For Each archivo As String In IO.Directory.GetFiles(Ejemplo)
-            If Not archivo.EndsWith(".DAT") Then IO.File.Copy(archivo, IO.Path.Combine(destino, IO.Path.GetFileName(archivo)), True)
-        Next
+        Dim destino As String = Ejemplo
         Using f As New frmWelcome
             GetType(frmWelcome).GetMethod("Cmdinitial_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
         End Using
