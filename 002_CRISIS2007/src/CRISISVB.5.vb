@@ -171,7 +171,15 @@ Partial Module CRISISVB
 	End Sub
 
 	Public Sub PrintSismicidadCaracteristicaToFile(ByVal ifile As Integer, ByVal SC As SismicidadCaracteristica)
-		Throw New NotImplementedException()
+		' Same layout as the Poisson row: each field takes 8 characters plus two spaces, in the
+		' order of the header EMT, T0, D, F, SMT, MMIN, MU.
+		Print(ifile, NumberRightJustified(SC.EMt, "#0.000", 8) & "  ")
+		Print(ifile, NumberRightJustified(SC.T0, "#0.000", 8) & "  ")
+		Print(ifile, NumberRightJustified(SC.D, "#0.000", 8) & "  ")
+		Print(ifile, NumberRightJustified(SC.F, "#0.000", 8) & "  ")
+		Print(ifile, NumberRightJustified(SC.sMt, "#0.000", 8) & "  ")
+		Print(ifile, NumberRightJustified(SC.M0, "#0.000", 8) & "  ")
+		Print(ifile, NumberRightJustified(SC.Mu, "#0.000", 8) & "  ")
 	End Sub
 #End Region
 

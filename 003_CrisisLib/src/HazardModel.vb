@@ -93,8 +93,39 @@ Namespace Crisis.GeneralClasses
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The disaggregation grid of the run. The longitude axis holds NrDes distance bins of width
+        ''' RMAX / NrDes from 0 km; the latitude axis holds NmDes magnitude edges, evenly spaced from
+        ''' the lowest threshold magnitude of the sources up to the highest maximum magnitude, so its
+        ''' NmDes - 1 bins cover every magnitude the run integrates.
+        ''' </summary>
         Public Function CalculaMallaDesagregacion() As MallaCalculo
-            Throw New NotImplementedException()
+            Dim Malla As New MallaCalculo
+            Dim Mmin As Double = Double.MaxValue
+            Dim Mmax As Double = Double.MinValue
+            Dim i, k As Integer
+            For i = 1 To Nreg
+                If Reg(i).Model = TipoProceso.Poisson Then
+                    Mmin = System.Math.Min(Mmin, Reg(i).DatPoiss.M0)
+                    Mmax = System.Math.Max(Mmax, Reg(i).DatPoiss.M2)
+                    For k = 1 To Reg(i).NumMu
+                        Mmax = System.Math.Max(Mmax, Reg(i).Mu(k).Value)
+                    Next
+                Else
+                    Mmin = System.Math.Min(Mmin, Reg(i).DatCarac.M0)
+                    Mmax = System.Math.Max(Mmax, Reg(i).DatCarac.Mu)
+                End If
+            Next
+            If Mmax <= Mmin Then Mmax = Mmin + 1
+            Malla.Nlo = NrDes
+            Malla.Nla = NmDes
+            Malla.Loi = 0
+            Malla.Dlo = RMAX / NrDes
+            Malla.Lof = Malla.Loi + (NrDes - 1) * Malla.Dlo
+            Malla.Lai = Mmin
+            Malla.Dla = (Mmax - Mmin) / (NmDes - 1)
+            Malla.Laf = Mmax
+            Return Malla
         End Function
 
         Public Function ExportToShape(ByVal archivo As String) As String
