@@ -95,6 +95,10 @@ Namespace Crisis.GeneralClasses.Clases
                         Problemas.Add("Source " & NombreReg & ": an area source needs at least 3 vertices")
                         Return Problemas
                     End If
+                    If LadosSeCruzan() Then
+                        Problemas.Add("Source " & NombreReg & ": the sides of its polygon cross")
+                        Return Problemas
+                    End If
                     If Not CortaOrejas() Then
                         Problemas.Add("Source " & NombreReg & ": its polygon cannot be triangulated (its sides cross)")
                         NTri = 0
@@ -144,7 +148,7 @@ Namespace Crisis.GeneralClasses.Clases
                     Dim libre As Boolean = True
                     For Each q As Integer In idx
                         If q <> a And q <> b And q <> c Then
-                            If DentroEstricto(VerKm(q), VerKm(a), VerKm(b), VerKm(c), sentido) Then libre = False : Exit For
+                            If Bloquea(VerKm(q), VerKm(a), VerKm(b), VerKm(c), sentido) Then libre = False : Exit For
                         End If
                     Next
                     If libre Then
@@ -162,8 +166,28 @@ Namespace Crisis.GeneralClasses.Clases
             Return True
         End Function
 
-        Private Shared Function DentroEstricto(ByVal p As PointType, ByVal a As PointType, ByVal b As PointType, ByVal c As PointType, ByVal sentido As Double) As Boolean
-            Return sentido * Vec.Cruz2D(a, b, p) > 0 And sentido * Vec.Cruz2D(b, c, p) > 0 And sentido * Vec.Cruz2D(c, a, p) > 0
+        ' True when two sides of the polygon that do not share a vertex cross each other in plan.
+        Private Function LadosSeCruzan() As Boolean
+            Dim n As Integer = Vertices.Nver
+            Dim i, j As Integer
+            For i = 1 To n
+                For j = i + 2 To n
+                    If i = 1 And j = n Then Continue For
+                    Dim a As PointType = VerKm(i), b As PointType = VerKm(i Mod n + 1)
+                    Dim c As PointType = VerKm(j), d As PointType = VerKm(j Mod n + 1)
+                    If Vec.Cruz2D(a, b, c) * Vec.Cruz2D(a, b, d) < 0 And Vec.Cruz2D(c, d, a) * Vec.Cruz2D(c, d, b) < 0 Then Return True
+                Next
+            Next
+            Return False
+        End Function
+
+        ' True when p lies in the triangle or on its sides without being one of its corners: such a
+        ' vertex keeps the triangle from being an ear.
+        Private Shared Function Bloquea(ByVal p As PointType, ByVal a As PointType, ByVal b As PointType, ByVal c As PointType, ByVal sentido As Double) As Boolean
+            For Each q As PointType In {a, b, c}
+                If p.x = q.x And p.y = q.y Then Return False
+            Next
+            Return sentido * Vec.Cruz2D(a, b, p) >= 0 And sentido * Vec.Cruz2D(b, c, p) >= 0 And sentido * Vec.Cruz2D(c, a, p) >= 0
         End Function
 
         Friend Shared Function AreaTri(ByVal a As PointType, ByVal b As PointType, ByVal c As PointType) As Double
@@ -172,7 +196,7 @@ Namespace Crisis.GeneralClasses.Clases
 
         ''' <summary>The u-th triangle (1..Nver - 2) of an area source, in km about Vertice(1).</summary>
         Public Function TriKN(ByVal i As Integer) As Triangulo
-            Throw New NotImplementedException()
+            Return New Triangulo(VerKm(TriV(i, 1)), VerKm(TriV(i, 2)), VerKm(TriV(i, 3)))
         End Function
 
         ''' <summary>
@@ -240,8 +264,16 @@ Namespace Crisis.GeneralClasses.Clases
         Private U1 As PointType
         Private U2 As PointType
 
+        ''' <summary>
+        ''' A focus at centro (km) of weight peso. T holds the unit vectors of the source plane as
+        ''' Triangulo.SacaVectoresUnitarios returns them (V1 along strike, V2 down dip); a blank
+        ''' Triangulo gives a point focus. a, b and c are not used.
+        ''' </summary>
         Public Sub New(ByVal T As Triangulo, ByVal centro As PointType, ByVal a As Double, ByVal b As Double, ByVal c As Double, ByVal peso As Double)
-            Throw New NotImplementedException()
+            Me.Centro = New PointType(centro)
+            Me.Peso = peso
+            If Vec.Norma(T.V1) > 0 Then U1 = New PointType(T.V1)
+            If Vec.Norma(T.V2) > 0 Then U2 = New PointType(T.V2)
         End Sub
 
         Friend Sub New(ByVal centro As PointType, ByVal u1 As PointType, ByVal u2 As PointType, ByVal peso As Double)
@@ -251,18 +283,9 @@ Namespace Crisis.GeneralClasses.Clases
             Me.Peso = peso
         End Sub
 
-        ' A focus at c in the plane of triangle (a, b, d): U1 horizontal along strike, U2 down dip;
-        ' a horizontal plane takes east and north.
+        ' A focus at c in the plane of triangle (a, b, d).
         Friend Shared Function EnTriangulo(ByVal a As PointType, ByVal b As PointType, ByVal d As PointType, ByVal c As PointType, ByVal peso As Double) As ParamJB
-            Dim nrm As PointType = Vec.Cruz(Vec.Resta(b, a), Vec.Resta(d, a))
-            Dim s As PointType = Vec.Cruz(New PointType(0, 0, 1), nrm)
-            If Vec.Norma(s) < 0.000000001 * System.Math.Max(Vec.Norma(nrm), 1.0E-300) Then
-                Return New ParamJB(c, New PointType(1, 0, 0), New PointType(0, 1, 0), peso)
-            End If
-            s = Vec.Unitario(s)
-            Dim dd As PointType = Vec.Unitario(Vec.Cruz(nrm, s))
-            If dd.z < 0 Then dd = Vec.Escala(dd, -1)
-            Return New ParamJB(c, s, dd, peso)
+            Return New ParamJB(New Triangulo(a, b, d).SacaVectoresUnitarios(), c, 0, 0, 0, peso)
         End Function
 
         ' A focus at c with this focus's directions and weight peso.
