@@ -235,8 +235,6 @@ Friend Class points
                 .Dla = CDbl(txtDla.Text)
                 .Nlo = CInt(txtNlo.Text)
                 .Nla = CInt(txtNla.Text)
-                .Lof = .Loi + (.Nlo - 1) * .Dlo
-                .Laf = .Lai + (.Nla - 1) * .Dla
             Else
                 ' A list walks its sites as Nlo points of a single line.
                 .TipoSites = TipoSitios.UNAPORCELULA

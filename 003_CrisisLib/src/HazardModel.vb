@@ -521,10 +521,8 @@ Namespace Crisis.GeneralClasses
             Malla.Nla = NmDes
             Malla.Loi = 0
             Malla.Dlo = RMAX / NrDes
-            Malla.Lof = Malla.Loi + (NrDes - 1) * Malla.Dlo
             Malla.Lai = Mmin
             Malla.Dla = (Mmax - Mmin) / (NmDes - 1)
-            Malla.Laf = Mmax
             Return Malla
         End Function
 
