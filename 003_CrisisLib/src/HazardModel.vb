@@ -97,8 +97,56 @@ Namespace Crisis.GeneralClasses
             Throw New NotImplementedException()
         End Function
 
+        ''' <summary>
+        ''' Writes the sources as a shapefile archivo.shp/.shx/.dbf (archivo has no extension), one record
+        ''' per source with its name in field NOMBRE: area sources as polygons, line sources as polylines,
+        ''' point sources as multipoints, x and y only. A shapefile holds one shape type, so a model that
+        ''' mixes types gets one file per type, archivo_area, archivo_line and archivo_point. Polygon rings
+        ''' are closed and in reverse order, so a counter-clockwise source becomes the clockwise ring that
+        ''' shapefiles expect (Import SHP reverses them back). Returns "" on success, else the reason.
+        ''' </summary>
         Public Function ExportToShape(ByVal archivo As String) As String
-            Throw New NotImplementedException()
+            Dim tipos() As TipoSource = {TipoSource.Area, TipoSource.Line, TipoSource.Point}
+            Dim codigos() As Integer = {5, 3, 8}
+            Dim sufijos() As String = {"_area", "_line", "_point"}
+            Dim cuantos(2) As Integer, numTipos As Integer = 0
+            For i As Integer = 1 To Nreg
+                cuantos(Array.IndexOf(tipos, Reg(i).TipoFuente)) += 1
+            Next i
+            For k As Integer = 0 To 2
+                If cuantos(k) > 0 Then numTipos += 1
+            Next k
+            Dim campos(1) As DBFFieldDescriptor
+            campos(1) = New DBFFieldDescriptor("NOMBRE", "C"c, CByte(100), CByte(0))
+            Try
+                For k As Integer = 0 To 2
+                    If cuantos(k) = 0 Then Continue For
+                    Dim shp As New Shape
+                    shp.OpenCreate(archivo & If(numTipos > 1, sufijos(k), ""), codigos(k), campos)
+                    For i As Integer = 1 To Nreg
+                        If Reg(i).TipoFuente <> tipos(k) Then Continue For
+                        Dim rec As New ShapeRecord(codigos(k))
+                        Dim nv As Integer = Reg(i).Vertices.Nver
+                        If tipos(k) = TipoSource.Area Then
+                            For j As Integer = nv To 1 Step -1
+                                rec.AddPoint(Reg(i).Vertices.Vertice(j), 1)
+                            Next j
+                            If nv > 0 Then rec.AddPoint(Reg(i).Vertices.Vertice(nv), 1)
+                        Else
+                            For j As Integer = 1 To nv
+                                rec.AddPoint(Reg(i).Vertices.Vertice(j), If(tipos(k) = TipoSource.Line, 1, 0))
+                            Next j
+                        End If
+                        Dim fila As New DBFRecord(True, 1)
+                        fila.Valor(1) = Reg(i).NombreReg
+                        shp.AddRecord(fila, rec)
+                    Next i
+                    shp.Close()
+                Next k
+            Catch ex As Exception
+                Return ex.Message
+            End Try
+            Return ""
         End Function
     End Class
 End Namespace
