@@ -110,15 +110,15 @@ Namespace Crisis.GeneralClasses
             Dim codigos() As Integer = {5, 3, 8}
             Dim sufijos() As String = {"_area", "_line", "_point"}
             Dim cuantos(2) As Integer, numTipos As Integer = 0
-            For i As Integer = 1 To Nreg
-                cuantos(Array.IndexOf(tipos, Reg(i).TipoFuente)) += 1
-            Next i
-            For k As Integer = 0 To 2
-                If cuantos(k) > 0 Then numTipos += 1
-            Next k
             Dim campos(1) As DBFFieldDescriptor
             campos(1) = New DBFFieldDescriptor("NOMBRE", "C"c, CByte(100), CByte(0))
             Try
+                For i As Integer = 1 To Nreg
+                    cuantos(Array.IndexOf(tipos, Reg(i).TipoFuente)) += 1
+                Next i
+                For k As Integer = 0 To 2
+                    If cuantos(k) > 0 Then numTipos += 1
+                Next k
                 For k As Integer = 0 To 2
                     If cuantos(k) = 0 Then Continue For
                     Dim shp As New Shape
