@@ -157,3 +157,98 @@ Public Class FileTypesTests
         Assert.False(s.OpenRead(nombre & "_text"))
     End Sub
 End Class
+
+''' <summary>Export SHP and Import SHP on the example model (they share the global HM).</summary>
+<Collection("HM")>
+Public Class ShapeImportExportTests
+    Shared Sub New()
+        For I As Integer = 1 To Crisis.Attenuation.Attenuation.ModeloAtenuacion.NUM_MODBI
+            Crisis.Attenuation.Attenuation.ModeloAtenuacion.MODBI(I).Initialize(I)
+        Next
+    End Sub
+
+    Private Shared Function Ejemplo() As Crisis.GeneralClasses.HazardModel
+        Dim destino As String = Path.Combine(Path.GetDirectoryName(GetType(CRISIS2007.frmWelcome).Assembly.Location), "Example")
+        Directory.CreateDirectory(destino)
+        For Each asc As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Example"), "*.asc")
+            File.Copy(asc, Path.Combine(destino, Path.GetFileName(asc)), True)
+        Next
+        Using f As New CRISIS2007.frmWelcome
+            GetType(CRISIS2007.frmWelcome).GetMethod("Cmdinitial_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
+        End Using
+        Dim H As New Crisis.GeneralClasses.HazardModel
+        H.SetDataFile(Path.Combine(destino, "EXAMPLE1.DAT"))
+        Dim errores() As String = H.LeeDatos()
+        Assert.True(UBound(errores) = 0, Join(errores, vbCrLf))
+        Return H
+    End Function
+
+    ' importShape after its file box has listed nombre.shp: each record's first part selected, with
+    ' the given Reverse Order; then the Import button.
+    Private Shared Sub Importa(ByVal nombre As String, ByVal clave As String, ByVal regActiva As Integer, ByVal invierte As String)
+        Using f As New CRISIS2007.importShape
+            Dim t As Type = GetType(CRISIS2007.importShape)
+            Dim obj As Shape = t.GetField("Obj", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+            Assert.True(obj.OpenRead(nombre))
+            t.GetField("Clave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, clave)
+            t.GetField("RegActiva", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, regActiva)
+            f.Grid.RowCount = obj.NumRecords
+            For a As Integer = 1 To obj.NumRecords
+                f.Grid.Item("Objeto", a - 1).Value = a
+                f.Grid.Item("SubObjeto", a - 1).Value = 1
+                f.Grid.Item("Selected", a - 1).Value = "YES"
+                f.Grid.Item("ReverseOrder", a - 1).Value = invierte
+            Next
+            t.GetMethod("cmdImport_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExampleSourcesExportedAndImportedBackAsNewSourcesAndSpecialRegions()
+        Dim H As Crisis.GeneralClasses.HazardModel = Ejemplo()
+        CRISIS2007.Declaraciones.HM = H
+        Dim n As Integer = H.Nreg
+        Dim nombre As String = Path.Combine(Path.GetTempPath(), "crisis_ft_" & Guid.NewGuid().ToString("N"))
+        Assert.Equal("", H.ExportToShape(nombre))
+        Importa(nombre, "Fuentes", 1, "YES")
+        Assert.Equal(2 * n, H.Nreg)
+        For i As Integer = 1 To n
+            With H.Reg(n + i)
+                Assert.Equal("Polygon " & i & "-1", .NombreReg)
+                Assert.Equal(Crisis.GeneralFunctions.Enumerations.TipoSource.Area, .TipoFuente)
+                Assert.Equal(H.Reg(i).Vertices.Nver, .Vertices.Nver)
+                For j As Integer = 1 To .Vertices.Nver
+                    Assert.Equal(H.Reg(i).Vertices.Vertice(j).x, .Vertices.Vertice(j).x)
+                    Assert.Equal(H.Reg(i).Vertices.Vertice(j).y, .Vertices.Vertice(j).y)
+                    Assert.Equal(0.0, .Vertices.Vertice(j).z)
+                Next
+            End With
+        Next
+        ' As special attenuation regions the file's order is kept: the source's points reversed.
+        Dim npol As Integer = H.Reg(2).Npolate
+        Importa(nombre, "PolAte", 2, "YES")
+        Assert.Equal(npol + n, H.Reg(2).Npolate)
+        With H.Reg(2).PolAte(npol + 1)
+            Assert.Equal(H.Reg(1).Vertices.Nver, .Nver)
+            Assert.Equal(H.Reg(1).Vertices.Vertice(.Nver).x, .Vertice(1).x)
+        End With
+
+        ' A model of several source types writes one file per type; lines keep their order.
+        H.Nreg = 3
+        H.Reg(2).TipoFuente = Crisis.GeneralFunctions.Enumerations.TipoSource.Line
+        H.Reg(3).TipoFuente = Crisis.GeneralFunctions.Enumerations.TipoSource.Point
+        Assert.Equal("", H.ExportToShape(nombre))
+        Dim s As New Shape
+        Assert.True(s.OpenRead(nombre & "_line"))
+        Assert.Equal(3, s.ShapeType)
+        s.LeeRecordSHP(1)
+        Assert.Equal(H.Reg(2).Vertices.Nver, s.RecordSHP.NumPointsOfPart(1))
+        Assert.Equal(H.Reg(2).Vertices.Vertice(1).x, s.RecordSHP.GetPoint(1, 1).x)
+        Assert.True(s.OpenRead(nombre & "_point"))
+        Assert.Equal(8, s.ShapeType)
+        Assert.True(s.OpenRead(nombre & "_area"))
+        Assert.Equal(1, s.NumRecords)
+        ' A folder that does not exist: the reason comes back instead of "".
+        Assert.NotEqual("", H.ExportToShape(Path.Combine(nombre, "missing", "x")))
+    End Sub
+End Class
