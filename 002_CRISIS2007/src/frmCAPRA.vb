@@ -81,7 +81,7 @@ Public Class frmCAPRA
             RegionOrigen = Esce(i).RegionOrigen
             PT0 = New PointType
             PT0.IgualaCon(HM.Reg(RegionOrigen).Vertices.Vertice(1))
-            PK = New PointType(Esce(i).Foco.Centro.x, Esce(i).Foco.Centro.y, 0)
+            PK = New PointType(Esce(i).Foco.Centro.x, Esce(i).Foco.Centro.y, Esce(i).Foco.Centro.z)
             PT1 = New PointType
             PT1.IgualaCon(PK.DesKiloNormaliza(PT0))
             ' Scenarios pass only with PT1.z below 60 and magnitude above 6. All others are marked
@@ -818,17 +818,17 @@ Public Class frmCAPRA
 
             If TypeOf Entrada.Value Is TextBox Then
                 valor = CType(Entrada.Value, TextBox)
-                WriteLine(1, valor.Name, valor.Text)
+                WriteLine(NumArch, valor.Name, valor.Text)
             End If
 
             If TypeOf Entrada.Value Is RadioButton Then
                 valor2 = CType(Entrada.Value, RadioButton)
-                WriteLine(1, valor2.Name, valor2.Checked)
+                WriteLine(NumArch, valor2.Name, valor2.Checked)
             End If
 
             If TypeOf Entrada.Value Is CheckBox Then
                 valor3 = CType(Entrada.Value, CheckBox)
-                WriteLine(1, valor3.Name, valor3.Checked)
+                WriteLine(NumArch, valor3.Name, valor3.Checked)
             End If
         End While
 
@@ -898,16 +898,228 @@ Public Class frmCAPRA
 #End Region
 
 
+    ''' <summary>
+    ''' Sets the help topic, draws the map and the active sources on picMapa for the choice of the
+    ''' single scenario's site, and lists in CC the boxes that the CAPRA data file keeps.
+    ''' </summary>
     Private Sub CargarForma(ByVal sender As Object, ByVal e As EventArgs)
-        Throw New NotImplementedException()
+        Dim pmax As New PointType(-1.0E+20, -1.0E+20, 0)
+        Dim pmin As New PointType(1.0E+20, 1.0E+20, 0)
+        Dim xmin, xmax, ymin, ymax, ancho, alto, razon As Double
+        Dim i As Integer
+
+        hlp.HelpNamespace = HELPNAMESPACE
+        hlp.SetHelpKeyword(Me, CStr(IDH_capra_ame_generation))
+        hlp.SetHelpNavigator(Me, Windows.Forms.HelpNavigator.TopicId)
+        hlp.SetShowHelp(Me, True)
+
+        List1.Items.Clear()
+
+        G_PicMapa = New Crisis.Graph.Graficas.GRAPH_MOS(picMapa)
+        G_PicMapa.Limpia()
+        For i = 1 To HM.Nreg
+            If HM.Reg(i).Activa Then HM.Reg(i).Vertices.GetBounds(pmax, pmin, False)
+        Next
+        If pmax.x >= pmin.x Then
+            ' The box of the active sources plus 5 %, with its short side widened to the
+            ' picture's shape so that the map is not distorted.
+            ancho = 1.05 * System.Math.Max(pmax.x - pmin.x, 0.1)
+            alto = 1.05 * System.Math.Max(pmax.y - pmin.y, 0.1)
+            razon = picMapa.ClientSize.Width / picMapa.ClientSize.Height
+            If ancho / alto < razon Then ancho = alto * razon Else alto = ancho / razon
+            xmin = (pmax.x + pmin.x - ancho) / 2
+            xmax = xmin + ancho
+            ymin = (pmax.y + pmin.y - alto) / 2
+            ymax = ymin + alto
+            G_PicMapa.Ventana(xmin, xmax, ymin, ymax)
+            G_PicMapa.DibujaMapa(HM.MAPA, Color.DarkGray)
+            For i = 1 To HM.Nreg
+                If HM.Reg(i).Activa Then G_PicMapa.DibujaFuente(HM.Reg(i), Color.Blue, 1)
+            Next
+        End If
+        G_PicMapa.Marco(Color.Black)
+        G_PicMapa.Muestra(picMapa)
+
+        CC.Clear()
+        For Each c As Control In New Control() {txtMmin, txtNM, txtTamMin, txtDX, txtDy, txtAME, _
+                                                optSismoNormal, optSismoParametrico, optTsunami, _
+                                                txtTsunamiList, txtTopography, txtBatimetry, chkHypocenters, txtNPPS, _
+                                                txtLong, txtLat, txtMag}
+            CC.Add(c.Name, c)
+        Next
     End Sub
 
+    ''' <summary>
+    ''' Compute (multiple scenarios of the option chosen) and Generate AME (the single scenario):
+    ''' reads the boxes, writes the AME named in txtAME and shows any problem that comes back.
+    ''' </summary>
     Private Sub Calcular(ByVal sender As Object, ByVal e As EventArgs)
-        Throw New NotImplementedException()
+        Dim Mmin, TamMin, DX, DY As Double
+        Dim NM As Integer
+        Dim md As MetaDatosCAPRA
+        Dim Esce() As EscenarioSismico
+        Dim boton As String
+        Dim Mensaje As String
+
+        boton = CType(sender, Button).Name
+        Try
+            Mmin = CDbl(txtMmin.Text)
+            NM = CInt(txtNM.Text)
+            TamMin = CDbl(txtTamMin.Text)
+            DX = CDbl(txtDX.Text)
+            DY = CDbl(txtDy.Text)
+
+            System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
+            List1.Items.Clear()
+            md = CreaMetadatos(boton, "")
+
+            If boton = cmdGenerate.Name Then
+                Esce = GeneraEscenarioSimple()
+                ' A scenario that could not be placed has already been reported, and no AME is
+                ' written for it.
+                If UBound(Esce) >= 1 Then GeneraAMESismo(Esce, DX, DY, True, txtAME.Text, md)
+            Else
+                Select Case OpcionSeleccionada()
+                    Case optSismoNormal.Name
+                        GeneraAMESismo(GeneraEscenariosMultiples(Mmin, NM, TamMin), DX, DY, False, txtAME.Text, md)
+                    Case optSismoParametrico.Name
+                        GeneraAMESismo(GeneraEscenariosMultiples(Mmin, NM, TamMin), DX, DY, True, txtAME.Text, md)
+                    Case optTsunami.Name
+                        Mensaje = IniciaTsunami(Mmin, NM, TamMin, DX, DY, chkHypocenters.Checked, _
+                                                txtTsunamiList.Text, txtTopography.Text, txtBatimetry.Text, _
+                                                txtAME.Text, md, CInt(txtNPPS.Text))
+                        If Mensaje <> "" Then MsgBox(Mensaje, MsgBoxStyle.Critical, "Tsunami scenarios")
+                End Select
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Computation of seismic scenarios")
+        End Try
+        System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
+    ''' <summary>
+    ''' Scenarios of every active source (1-based). Each source is cut into sub-sources of about
+    ''' TamMin km (SubRecursiva with the size limit only), and each sub-source gets NmagCal
+    ''' magnitudes evenly spaced from Mmin (or the source's lowest magnitude, when higher) to the
+    ''' source's maximum. A magnitude stands for the magnitudes within half a step of it (the ends
+    ''' cut at the range), and its annual frequency is the sub-source's weight times the source's
+    ''' rate of events in that range, so the frequencies of a source add up to its rate of events
+    ''' above Mmin. The log lists each source's share.
+    ''' </summary>
     Private Function GeneraEscenariosMultiples(ByVal Mmin As Double, ByVal NmagCal As Integer, ByVal TamMin As Double) As ERN.HazardGrid.EscenarioSismico()
-        Throw New NotImplementedException()
+        Dim Lista As New List(Of EscenarioSismico)
+        Dim Nuevo As EscenarioSismico
+        Dim Partes As SubRecursiva
+        Dim Problemas As ArrayList
+        Dim r, f, k As Integer
+        Dim Ma, Mb, dM, M, Tasa As Double
+        Dim Tasas(), Mags() As Double
+
+        For r = 1 To HM.Nreg
+            If Not HM.Reg(r).Activa Then Continue For
+            Problemas = HM.Reg(r).Triangula()
+            If Problemas.Count > 0 Then
+                List1.Items.AddRange(Problemas.ToArray())
+                Continue For
+            End If
+            RangoMagnitudes(HM.Reg(r), Ma, Mb)
+            Ma = System.Math.Max(Ma, Mmin)
+            If Mb <= Ma Or NmagCal < 1 Then
+                List1.Items.Add(HM.Reg(r).NombreReg & ": no magnitudes above " & CStr(Mmin))
+                Continue For
+            End If
+
+            ' With no distance limits (a site at the first vertex, infinite RMAX and ratio) only the
+            ' size TamMin stops the split.
+            Partes = New SubRecursiva
+            Partes.ObtieneFocos(HM.Reg(r), New PointType(0, 0, 0), 1.0E+30, 1.0E+30, TamMin)
+
+            ReDim Mags(NmagCal), Tasas(NmagCal)
+            If NmagCal > 1 Then dM = (Mb - Ma) / (NmagCal - 1) Else dM = 0
+            For k = 1 To NmagCal
+                M = Ma + (k - 1) * dM
+                Mags(k) = M
+                Tasas(k) = TasaExcedencia(HM.Reg(r), IIf(k = 1, Ma, M - dM / 2)) - TasaExcedencia(HM.Reg(r), IIf(k = NmagCal, Mb, M + dM / 2))
+            Next
+
+            Tasa = 0
+            For f = 1 To Partes.NumFocos
+                For k = 1 To NmagCal
+                    Nuevo = New EscenarioSismico
+                    Nuevo.Foco = Partes.Focos(f)
+                    Nuevo.Magnitud = Mags(k)
+                    Nuevo.FrecuenciaAnual = Tasas(k) * Partes.Focos(f).Peso
+                    Nuevo.Nombre = HM.Reg(r).NombreReg & " " & CStr(f) & ", M=" & Format(Mags(k), "0.00")
+                    Nuevo.RegionOrigen = r
+                    Nuevo.Active = True
+                    Lista.Add(Nuevo)
+                    Tasa += Nuevo.FrecuenciaAnual
+                Next
+            Next
+            List1.Items.Add(HM.Reg(r).NombreReg & ": " & CStr(Partes.NumFocos) & " sub-sources x " & CStr(NmagCal) & _
+                            " magnitudes (" & Format(Ma, "0.00") & " to " & Format(Mb, "0.00") & "), rate " & Format(Tasa, "0.000E+00") & "/year")
+            My.Application.DoEvents()
+        Next
+
+        Dim Esce(Lista.Count) As EscenarioSismico
+        Lista.CopyTo(Esce, 1)
+        List1.Items.Add(CStr(Lista.Count) & " scenarios")
+        Return Esce
+    End Function
+
+    ''' <summary>
+    ''' Lowest and highest magnitude of a source: M0 and the largest maximum magnitude of its Mu set
+    ''' (Poisson), or M0 and Mu (characteristic).
+    ''' </summary>
+    Private Sub RangoMagnitudes(ByVal R As RegionSismo, ByRef Ma As Double, ByRef Mb As Double)
+        Dim j As Integer
+        If R.Model = TipoProceso.Caracteristico Then
+            Ma = R.DatCarac.M0
+            Mb = R.DatCarac.Mu
+        Else
+            Ma = R.DatPoiss.M0
+            Mb = Ma
+            For j = 1 To R.NumMu
+                Mb = System.Math.Max(Mb, R.Mu(j).Value)
+            Next
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Annual rate of the source's events of magnitude above M, as the hazard run integrates it:
+    ''' Poisson, Lambda0 times the truncated exponential of each Beta up to each maximum Mu, weighted
+    ''' over both sets; characteristic, 1/EMt times the normal of EMag and sMt cut to [M0, Mu].
+    ''' </summary>
+    Private Function TasaExcedencia(ByVal R As RegionSismo, ByVal M As Double) As Double
+        Dim i, j As Integer
+        Dim b, Mu, M0, suma, Fu, F0 As Double
+
+        If R.Model = TipoProceso.Caracteristico Then
+            With R.DatCarac
+                M = System.Math.Min(System.Math.Max(M, .M0), .Mu)
+                Fu = VariableAleatoria.FNorAc((.Mu - .EMag) / .sMt)
+                F0 = VariableAleatoria.FNorAc((.M0 - .EMag) / .sMt)
+                Return (Fu - VariableAleatoria.FNorAc((M - .EMag) / .sMt)) / (Fu - F0) / .EMt
+            End With
+        End If
+
+        M0 = R.DatPoiss.M0
+        M = System.Math.Max(M, M0)
+        suma = 0
+        For i = 1 To R.Nbeta
+            b = R.Beta(i).Value
+            For j = 1 To R.NumMu
+                Mu = R.Mu(j).Value
+                If M < Mu Then
+                    If b = 0 Then
+                        suma += R.Beta(i).Weight * R.Mu(j).Weight * (Mu - M) / (Mu - M0)
+                    Else
+                        suma += R.Beta(i).Weight * R.Mu(j).Weight * (System.Math.Exp(-b * (M - M0)) - System.Math.Exp(-b * (Mu - M0))) / (1 - System.Math.Exp(-b * (Mu - M0)))
+                    End If
+                End If
+            Next
+        Next
+        Return R.DatPoiss.Lambda0 * suma
     End Function
 
 End Class

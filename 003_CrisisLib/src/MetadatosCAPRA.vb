@@ -10,10 +10,13 @@ Imports ERN.RandomFunctions
 Imports ERN.MetadatosCAPRA
 Imports ERN.HazardGrid
 Namespace ERN.MetadatosCAPRA
+    ''' <summary>
+    ''' Descriptive data of an .AME file (title, abstract, contact, use, geographic box) and the
+    ''' description and units of each of its intensities, Intensidades(1..NumInt).
+    ''' </summary>
     Public Class MetaDatosCAPRA
         Public Title As String
         Public Abstract As String
-        Public NumInt As Integer
         Public Intensidades() As MDIntensidades
         Public IndividualName As String
         Public Organization As String
@@ -36,9 +39,20 @@ Namespace ERN.MetadatosCAPRA
         Public EastBound As Double
         Public NorthBound As Double
         Public SouthBound As Double
+        Private mNumInt As Integer
         Public Sub New()
-            Throw New NotImplementedException()
+            ReDim Intensidades(0)
         End Sub
+        ''' <summary>Number of intensities; setting it sizes Intensidades(1..NumInt), keeping those set.</summary>
+        Public Property NumInt() As Integer
+            Get
+                Return mNumInt
+            End Get
+            Set(ByVal value As Integer)
+                mNumInt = value
+                ReDim Preserve Intensidades(value)
+            End Set
+        End Property
     End Class
     Public Structure MDIntensidades
         Public Descripcion As String
