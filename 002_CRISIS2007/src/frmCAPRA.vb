@@ -914,6 +914,8 @@ Public Class frmCAPRA
         hlp.SetShowHelp(Me, True)
 
         List1.Items.Clear()
+        ' The default AME name for the tab and option shown.
+        TabControl1_SelectedIndexChanged(TabControl1, EventArgs.Empty)
 
         G_PicMapa = New Crisis.Graph.Graficas.GRAPH_MOS(picMapa)
         G_PicMapa.Limpia()
@@ -939,6 +941,11 @@ Public Class frmCAPRA
         End If
         G_PicMapa.Marco(Color.Black)
         G_PicMapa.Muestra(picMapa)
+
+        ' The source list is one row high. Under Mono its font can be taller than the designer's
+        ' ItemHeight, which leaves it no whole row, and selecting a found source then fails.
+        listSources.IntegralHeight = False
+        listSources.ClientSize = New Size(listSources.ClientSize.Width, System.Math.Max(listSources.ClientSize.Height, listSources.ItemHeight))
 
         CC.Clear()
         For Each c As Control In New Control() {txtMmin, txtNM, txtTamMin, txtDX, txtDy, txtAME, _

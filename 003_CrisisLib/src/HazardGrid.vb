@@ -164,14 +164,14 @@ Namespace ERN.HazardGrid
         Public Sub OpenWrite(ByVal archivo As String)
             Me.Archivo = archivo
             NumEscenarios = 0
-            Trabajo = New StreamWriter(archivo & ".tmp", False, System.Text.Encoding.UTF8)
+            Trabajo = New StreamWriter(archivo & ".tmp", False, New System.Text.UTF8Encoding(False))
         End Sub
 
         Public Sub Close()
             If Trabajo Is Nothing Then Exit Sub
             Trabajo.Close()
             Trabajo = Nothing
-            Using w As New StreamWriter(Archivo, False, System.Text.Encoding.UTF8)
+            Using w As New StreamWriter(Archivo, False, New System.Text.UTF8Encoding(False))
                 w.WriteLine("AME")
                 w.WriteLine("FORMAT=" & Formato)
                 EscribeMetadatos(w)
