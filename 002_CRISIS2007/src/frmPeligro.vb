@@ -572,7 +572,7 @@ Private Sub GuardarToolStripButton_Click(ByVal sender As System.Object, ByVal e 
     Arch = F_Salvar.txtArchivo.Text
     Select Case tipo
         Case 1
-            G_Picture1.BM.Save(Arch)
+            G_Picture1.BM.Save(Arch, Imaging.ImageFormat.Bmp)
         Case 2, 3
             DibujaMapaPeligro(Me.G_Picture1.EscLogica.Left, G_Picture1.EscLogica.Right, G_Picture1.EscLogica.Bottom, G_Picture1.EscLogica.Top, tipo, Arch)
         Case 4
@@ -591,9 +591,261 @@ Private Sub AvanceBing(ByVal msg As String, ByVal porC As Double) Handles GBing.
 
 End Sub
 
-    Private Sub DibujaMapaPeligro(ByVal x1 As Double, ByVal x2 As Double, ByVal y1 As Double, ByVal y2 As Double, ByVal tipo As Integer, ByVal Arch As String)
-        Throw New NotImplementedException()
-    End Sub
+''' <summary>
+''' Prepara la forma: lee los archivos de tasas .B1 ... .B(NT) de la corrida y dibuja el mapa de la
+''' primera ordenada. Los archivos que faltan se listan en GroupErrores y no se dibuja nada.
+''' </summary>
+Private Sub frmPeligro_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Dim K, i As Int32
+    F_Inactiva = True
+    hlp.HelpNamespace = HELPNAMESPACE
+    hlp.SetHelpKeyword(Me, CStr(CByte(21)))
+    hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
+    hlp.SetShowHelp(Me, True)
+    Me.Text = "HAZARD MAPS - " & NOMBRE_VER
+    G_Picture1 = New GRAPH_MOS(Picture1)
+    G_Picture2 = New GRAPH_MOS(Picture2)
+    G_Picture2.Fondo = Picture2.BackColor
+    ' Intensidades de cada ordenada, espaciadas en logaritmo natural como las de la corrida
+    ReDim A0(HM.NT), Au(HM.NT), Da(HM.NT), NomPer(HM.NT), ArchPer(HM.NT)
+    List1.Items.Clear()
+    For K = 1 To HM.NT
+        A0(K) = Math.Log(HM.Ospec(K).Amin)
+        Au(K) = Math.Log(HM.Ospec(K).Amax)
+        Da(K) = (Au(K) - A0(K)) / (Ordenadas.NA - 1)
+        NomPer(K) = "T=" & Format(HM.Ospec(K).T, "0.0##") & " s"
+        ArchPer(K) = HM.NomSinExt & ".B" & K
+        ' Cada archivo guarda NA tasas Single por sitio de la malla
+        If Not IO.File.Exists(ArchPer(K)) OrElse FileLen(ArchPer(K)) < 4L * Ordenadas.NA * HM.MALLA.Nlo * HM.MALLA.Nla Then
+            List1.Items.Add("Results file missing or incomplete (run the model first): " & ArchPer(K))
+        End If
+    Next K
+    GroupErrores.Visible = (List1.Items.Count > 0)
+    lblWarning.Text = ""
+    ComboPeriodos.Items.Clear()
+    For K = 1 To HM.NT
+        ComboPeriodos.Items.Add(NomPer(K))
+    Next K
+    ComboCity.Items.Clear()
+    For i = 1 To HM.COORDCIUD.NumerodeSitios
+        ComboCity.Items.Add(HM.COORDCIUD.Sitio(i).Ciudad)
+    Next i
+    txtRP.Text = CStr(HM.TR(1))
+    If HM.NT >= 1 Then txtFI.Text = Format(Math.Sqrt(HM.Ospec(1).Amin * HM.Ospec(1).Amax), "0.###")
+    txtRP.Enabled = cmdFixedReturnPeriod.Checked
+    txtFI.Enabled = cmdFixedIntensity.Checked
+    If HM.NT < 1 Or List1.Items.Count > 0 Then Exit Sub
+    ' Una fila y una columna más: InterpolaTabla y GeneraGraficas leen las esquinas i+1, J+1
+    Tabla_General = New Double(HM.MALLA.Nlo + 1, HM.MALLA.Nla + 1, Ordenadas.NA, HM.NT) {}
+    For K = 1 To HM.NT
+        LeePer(K)
+    Next K
+    ComboPeriodos.SelectedIndex = 0
+    F_Inactiva = False
+    Draw_Click(Draw, EventArgs.Empty)
+End Sub
+''' <summary>
+''' Durante el zoom en cuadrito mueve y dimensiona frmCuadrito entre el punto inicial y el
+''' cursor; si no, muestra en lblEstado las coordenadas y el valor del mapa bajo el cursor.
+''' </summary>
+Private Sub Picture1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Picture1.MouseMove
+    If F_Inactiva Then Exit Sub
+    If Me.ZoomSquare.Checked And YaEmpeceZoomCuadro Then
+        Dim p1 As Point = Picture1.PointToScreen(P_Inicial)
+        Dim p2 As Point = Picture1.PointToScreen(e.Location)
+        frmCuadrito.Location = New Point(Math.Min(p1.X, p2.X), Math.Min(p1.Y, p2.Y))
+        frmCuadrito.Size = New Size(Math.Abs(p1.X - p2.X), Math.Abs(p1.Y - p2.Y))
+        Exit Sub
+    End If
+    Dim X, Y, Z As Double
+    Dim S As String
+    X = G_Picture1.PixToLogX(e.X) : Y = G_Picture1.PixToLogY(e.Y)
+    S = "Long=" & Format(X, "0.000") & ", Lat=" & Format(Y, "0.000")
+    If HM.MALLA.PuntoFueCalculado(New PointType(X, Y, 0.0)) Then
+        Z = InterpolaTabla(X, Y)
+        If cmdFixedReturnPeriod.CheckState = Windows.Forms.CheckState.Checked Then
+            S &= ", Intensity=" & Format(Z, "0.000E+00")
+        ElseIf Z > 0 Then
+            S &= ", Return period=" & Format(1 / Z, "0.000E+00")
+        Else
+            S &= ", Return period=infinity"
+        End If
+    End If
+    lblEstado.Text = S
+End Sub
+''' <summary>
+''' Mapa de la ordenada escogida en la ventana x1..x2, y1..y2 (cada par en cualquier orden; los
+''' llamadores pasan las y en ambos órdenes). En cada nodo de la malla el valor es la intensidad
+''' para el periodo de retorno txtRP (AInterpola) o la tasa de excedencia de la intensidad txtFI
+''' (Acte), según el modo. tipo 0 lo dibuja en Picture1 con la leyenda en Picture2; tipo 2 escribe
+''' en Arch una malla Surfer DSAA y tipo 3 un archivo XYZ con los nodos de la ventana.
+''' </summary>
+Private Sub DibujaMapaPeligro(ByVal x1 As Double, ByVal x2 As Double, ByVal y1 As Double, ByVal y2 As Double, ByVal tipo As Integer, ByVal Arch As String)
+    Dim i, J, K, Nx, flag As Int32
+    Dim xmin, xmax, ymin, ymax, ancho, alto, Zmin, Zmax, objetivo As Double
+    Dim aux(Ordenadas.NA), aux2(Ordenadas.NA) As Double
+    Dim hay_extrapola As Boolean = False
+    Dim FijoTR As Boolean = (cmdFixedReturnPeriod.CheckState = Windows.Forms.CheckState.Checked)
+    K = Me.ComboPeriodos.SelectedIndex + 1
+    xmin = Math.Min(x1, x2) : xmax = Math.Max(x1, x2)
+    ymin = Math.Min(y1, y2) : ymax = Math.Max(y1, y2)
+    ' Misma escala en x y en y: se ensancha el lado corto a la proporción del picture box
+    ancho = xmax - xmin : alto = ymax - ymin
+    If ancho / alto > Picture1.ClientSize.Width / Picture1.ClientSize.Height Then
+        alto = ancho * Picture1.ClientSize.Height / Picture1.ClientSize.Width
+    Else
+        ancho = alto * Picture1.ClientSize.Width / Picture1.ClientSize.Height
+    End If
+    xmin = (x1 + x2) / 2.0 - ancho / 2.0 : xmax = xmin + ancho
+    ymin = (y1 + y2) / 2.0 - alto / 2.0 : ymax = ymin + alto
+
+    ' Valor del mapa en cada nodo calculado ---------------------------------------------
+    If FijoTR Then objetivo = 1 / CDbl(Me.txtRP.Text) Else objetivo = CDbl(Me.txtFI.Text)
+    For Nx = 1 To Ordenadas.NA
+        aux(Nx) = A0(K) + (Nx - 1) * Da(K)
+    Next Nx
+    Tabla = New Double(HM.MALLA.Nlo + 1, HM.MALLA.Nla + 1) {}
+    Zmin = 10 ^ 20 : Zmax = -(10 ^ 20)
+    For J = 1 To HM.MALLA.Nla
+        For i = 1 To HM.MALLA.Nlo
+            If HM.MALLA.DentroPoligonosReductores(HM.MALLA.LongLat(i, J)) = 0 Then Continue For
+            For Nx = 1 To Ordenadas.NA
+                aux2(Nx) = Tabla_General(i, J, Nx, K)
+            Next Nx
+            If FijoTR Then
+                Tabla(i, J) = AInterpola(aux, aux2, Ordenadas.NA, objetivo, flag)
+            Else
+                Tabla(i, J) = Acte(aux, aux2, Ordenadas.NA, objetivo, flag)
+            End If
+            If flag > 0 Then hay_extrapola = True
+            If Tabla(i, J) < Zmin Then Zmin = Tabla(i, J)
+            If Tabla(i, J) > Zmax Then Zmax = Tabla(i, J)
+        Next i
+    Next J
+
+    If tipo = 2 Or tipo = 3 Then
+        EscribeMapa(xmin, xmax, ymin, ymax, tipo, Arch)
+        Exit Sub
+    End If
+
+    ' Escala de colores -----------------------------------------------------------------
+    If chkAutoScale.Checked Then
+        If Zmax < Zmin Then Zmin = 0.0 : Zmax = 0.0
+        txtZmin.Text = Format(Zmin, "0.000E+00")
+        txtZmax.Text = Format(Zmax, "0.000E+00")
+    Else
+        Zmin = CDbl(txtZmin.Text) : Zmax = CDbl(txtZmax.Text)
+    End If
+    ' Un intervalo vacío haría NaN en SacaColor y no acabaría EscVer
+    If Zmax <= Zmin Then Zmax = Zmin + IIf(Zmin <> 0, Math.Abs(Zmin), 1.0)
+
+    ' Mapa: bloques de Npix pixeles coloreados con el valor interpolado en su centro -----
+    Dim Npix As Int32 = 2
+    Dim px, py As Int32
+    Dim xc, yc As Double
+    G_Picture1.Ventana(xmin, xmax, ymin, ymax)
+    G_Picture1.Limpia()
+    For py = 0 To Picture1.ClientSize.Height - 1 Step Npix
+        yc = G_Picture1.PixToLogY(py + Npix / 2.0)
+        For px = 0 To Picture1.ClientSize.Width - 1 Step Npix
+            xc = G_Picture1.PixToLogX(px + Npix / 2.0)
+            If HM.MALLA.PuntoFueCalculado(New PointType(xc, yc, 0.0)) Then
+                G_Picture1.Celda(G_Picture1.PixToLogX(px), G_Picture1.PixToLogY(py), G_Picture1.PixToLogX(px + Npix), G_Picture1.PixToLogY(py + Npix), SacaColor(InterpolaTabla(xc, yc), Zmax, Zmin))
+            End If
+        Next px
+    Next py
+    If chkGrid.Checked Then G_Picture1.DibujaMalla(HM.MALLA, Color.Gray)
+    If chkMap.Checked Then G_Picture1.DibujaMapa(HM.MAPA, Color.DimGray)
+    If chkSources.Checked Then
+        For i = 1 To HM.Nreg
+            G_Picture1.DibujaFuente(HM.Reg(i), Color.Blue, 1)
+        Next i
+    End If
+    If chkCities.Checked Then G_Picture1.DibujaCiudades(HM.COORDCIUD, Color.Purple, True)
+    G_Picture1.Marco(Color.Black)
+    G_Picture1.Muestra(Picture1)
+
+    ' Leyenda: barra de colores de Zmin a Zmax con su escala -------------------------------
+    Dim Yi, Yf As Double
+    Dim N As Int32
+    G_Picture2.Ventana(0.0, 1.0, Zmin, Zmax)
+    G_Picture2.Limpia()
+    For py = 0 To Picture2.ClientSize.Height - 1
+        G_Picture2.Celda(0.6, G_Picture2.PixToLogY(py), 0.95, G_Picture2.PixToLogY(py + 1), SacaColor(G_Picture2.PixToLogY(py + 0.5), Zmax, Zmin))
+    Next py
+    EscVer(Zmin, Zmax, Picture2, G_Picture2, Yi, Yf, N)
+
+    If hay_extrapola Then
+        lblWarning.Text = "Some map values were extrapolated or could not be computed"
+    Else
+        lblWarning.Text = ""
+    End If
+End Sub
+''' <summary>
+''' Escribe los nodos de la malla dentro de la ventana con su valor en Tabla. tipo 2: malla Surfer
+''' DSAA de texto (DSAA / nx ny / xlo xhi / ylo yhi / zlo zhi / ny renglones de nx valores, el del
+''' sur primero; los nodos fuera de los polígonos reductores llevan el blanco de Surfer
+''' 1.70141E+38). tipo 3: un renglón "x y z" por nodo calculado.
+''' </summary>
+Private Sub EscribeMapa(ByVal xmin As Double, ByVal xmax As Double, ByVal ymin As Double, ByVal ymax As Double, ByVal tipo As Integer, ByVal Arch As String)
+    Dim i, J, i1, i2, J1, J2, NumArch As Int32
+    Dim P As PointType
+    Dim Zmin, Zmax As Double
+    Dim Renglon As String
+    i1 = 0 : i2 = -1 : J1 = 0 : J2 = -1
+    For i = 1 To HM.MALLA.Nlo
+        P = HM.MALLA.LongLat(i, 1)
+        If P.x >= xmin And P.x <= xmax Then
+            If i1 = 0 Then i1 = i
+            i2 = i
+        End If
+    Next i
+    For J = 1 To HM.MALLA.Nla
+        P = HM.MALLA.LongLat(1, J)
+        If P.y >= ymin And P.y <= ymax Then
+            If J1 = 0 Then J1 = J
+            J2 = J
+        End If
+    Next J
+    If i2 < i1 Or J2 < J1 Then MsgBox("There are no grid points in the window", MsgBoxStyle.Exclamation, "Saving map file") : Exit Sub
+    Zmin = 10 ^ 20 : Zmax = -(10 ^ 20)
+    For J = J1 To J2
+        For i = i1 To i2
+            If HM.MALLA.DentroPoligonosReductores(HM.MALLA.LongLat(i, J)) = 0 Then Continue For
+            If Tabla(i, J) < Zmin Then Zmin = Tabla(i, J)
+            If Tabla(i, J) > Zmax Then Zmax = Tabla(i, J)
+        Next i
+    Next J
+    NumArch = FreeFile()
+    FileOpen(NumArch, Arch, OpenMode.Output)
+    If tipo = 2 Then
+        PrintLine(NumArch, "DSAA")
+        PrintLine(NumArch, (i2 - i1 + 1) & " " & (J2 - J1 + 1))
+        PrintLine(NumArch, Format(HM.MALLA.LongLat(i1, J1).x, "0.00000") & " " & Format(HM.MALLA.LongLat(i2, J1).x, "0.00000"))
+        PrintLine(NumArch, Format(HM.MALLA.LongLat(i1, J1).y, "0.00000") & " " & Format(HM.MALLA.LongLat(i1, J2).y, "0.00000"))
+        PrintLine(NumArch, Format(Zmin, "0.000000E+00") & " " & Format(Zmax, "0.000000E+00"))
+        For J = J1 To J2
+            Renglon = ""
+            For i = i1 To i2
+                If HM.MALLA.DentroPoligonosReductores(HM.MALLA.LongLat(i, J)) = 0 Then
+                    Renglon &= " 1.70141E+38"
+                Else
+                    Renglon &= " " & Format(Tabla(i, J), "0.000000E+00")
+                End If
+            Next i
+            PrintLine(NumArch, Renglon)
+        Next J
+    Else
+        For J = J1 To J2
+            For i = i1 To i2
+                P = HM.MALLA.LongLat(i, J)
+                If HM.MALLA.DentroPoligonosReductores(P) = 0 Then Continue For
+                PrintLine(NumArch, Format(P.x, "0.00000") & " " & Format(P.y, "0.00000") & " " & Format(Tabla(i, J), "0.000000E+00"))
+            Next i
+        Next J
+    End If
+    FileClose(NumArch)
+End Sub
 
     Private Sub GeneraMapasBingV3()
         Throw New NotImplementedException()

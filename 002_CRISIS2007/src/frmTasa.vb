@@ -164,8 +164,128 @@ Public Class frmTasa
     End Sub
 
 
+    ''' <summary>
+    ''' Takes one site's curves (points 1..Num1 and 1..Num2) and draws them. Left: the hazard curve
+    ''' of ordinate Tdeseado, intensity a11 against exceedance rate a12, both on log10 axes. Right:
+    ''' the spectrum against the period a21 (linear axis); a22 holds intensities for the return
+    ''' period Valor when EscogeTR (linear axis), else return periods for the intensity Valor (log10
+    ''' axis).
+    ''' </summary>
     Public Sub Inicializa(ByVal X As Double, ByVal Y As Double, ByVal EscogeTR As Boolean, ByVal a11() As Double, ByVal a12() As Double, ByVal Num1 As Integer, ByVal a21() As Double, ByVal a22() As Double, ByVal Num2 As Integer, ByVal Tdeseado As Integer, ByVal Valor As Double)
-        Throw New NotImplementedException()
+        F_X1 = a11 : F_Y1 = a12 : F_n1 = Num1
+        F_X2 = a21 : F_Y2 = a22 : F_n2 = Num2
+        RetPer = EscogeTR
+
+        lblSite.Text = "Site: Longitude=" + Format(X, "0.0000") + ", Latitude=" + Format(Y, "0.0000")
+        lblGra1.Text = "Exceedance rate (1/year) for intensity at T=" & HM.Ospec(Tdeseado).T & " sec"
+        lblIntensity.Text = "Intensity (" + HM.Ospec(Tdeseado).Unidades + ")"
+        lblXgra2.Text = "Period (sec)"
+        If EscogeTR Then
+            lblGra2.Text = "UHS for Tr=" & Valor & " years"
+        Else
+            lblGra2.Text = "Return period (years) for intensity=" & Valor
+        End If
+
+        G_picTasa = New GRAPH_MOS(picTasa)
+        G_picVerTasa = New GRAPH_MOS(picVerTasa)
+        G_picHorTasa = New GRAPH_MOS(picHorTasa)
+        G_picUHS = New GRAPH_MOS(picUHS)
+        G_picVerUHS = New GRAPH_MOS(picVerUHS)
+        G_picHorUHS = New GRAPH_MOS(picHorUHS)
+        DibujaCurva(picTasa, G_picTasa, picVerTasa, G_picVerTasa, picHorTasa, G_picHorTasa, a11, a12, Num1, True, True)
+        DibujaCurva(picUHS, G_picUHS, picVerUHS, G_picVerUHS, picHorUHS, G_picHorUHS, a21, a22, Num2, False, Not EscogeTR)
     End Sub
+
+    ''' <summary>
+    ''' Draws the curve x(1..n), y(1..n) in pic (its logical x and y are log10 of the values where
+    ''' logX / logY), with grid lines, and the tick labels in the strips picVer (left) and picHor
+    ''' (below), whose pixel areas are aligned with the client area of pic.
+    ''' </summary>
+    Private Sub DibujaCurva(ByVal pic As PictureBox, ByVal G As GRAPH_MOS, ByVal picVer As PictureBox, ByVal GV As GRAPH_MOS, ByVal picHor As PictureBox, ByVal GH As GRAPH_MOS, ByVal x() As Double, ByVal y() As Double, ByVal n As Integer, ByVal logX As Boolean, ByVal logY As Boolean)
+        Dim i As Integer
+        Dim lx(n), ly(n) As Double
+        Dim xmin, xmax, ymin, ymax, v, dx, dy As Double
+        Dim S As String
+        Dim borde As Integer = (pic.Width - pic.ClientSize.Width) \ 2
+
+        For i = 1 To n
+            lx(i) = IIf(logX, Math.Log10(x(i)), x(i))
+            ly(i) = IIf(logY, Math.Log10(y(i)), y(i))
+        Next i
+        Rango(lx, n, logX, xmin, xmax, dx)
+        Rango(ly, n, logY, ymin, ymax, dy)
+
+        G.Fondo = pic.BackColor
+        G.Ventana(xmin - 0.03 * (xmax - xmin), xmax + 0.03 * (xmax - xmin), ymin - 0.03 * (ymax - ymin), ymax + 0.03 * (ymax - ymin))
+        G.Limpia()
+        GV.Fondo = picVer.BackColor
+        GV.EscPixels = New Rectangle(0, borde, picVer.ClientSize.Width, pic.ClientSize.Height)
+        GV.Ventana(0.0, 1.0, G.EscLogica.Bottom, G.EscLogica.Top)
+        GV.Limpia()
+        GH.Fondo = picHor.BackColor
+        GH.EscPixels = New Rectangle(borde, 0, pic.ClientSize.Width, picHor.ClientSize.Height)
+        GH.Ventana(G.EscLogica.Left, G.EscLogica.Right, 0.0, 1.0)
+        GH.Limpia()
+
+        ' Grid lines and labels at every tick
+        v = xmin
+        Do While v <= xmax + dx / 1000.0
+            G.Linea(v, G.EscLogica.Bottom, v, G.EscLogica.Top, Color.LightGray)
+            S = Etiqueta(v, logX)
+            GH.Print(S, GH.LogToPixX(v) - GH.TextWidth(S) / 2.0, 2.0)
+            v += dx
+        Loop
+        v = ymin
+        Do While v <= ymax + dy / 1000.0
+            G.Linea(G.EscLogica.Left, v, G.EscLogica.Right, v, Color.LightGray)
+            S = Etiqueta(v, logY)
+            GV.Print(S, GV.EscPixels.Width - GV.TextWidth(S) - 2.0, GV.LogToPixY(v) - GV.TextHeight(S) / 2.0)
+            v += dy
+        Loop
+
+        G.Polilinea(lx, ly, n, Color.Blue, 2)
+        For i = 1 To n
+            G.Circulo(lx(i), ly(i), 2.5F, Color.DarkBlue, True)
+        Next i
+        G.Marco(Color.Black)
+        G.Muestra(pic)
+        GV.Muestra(picVer)
+        GH.Muestra(picHor)
+    End Sub
+
+    ''' <summary>
+    ''' Axis range of v(1..n) from tick to tick, and the tick step d: whole decades on a log10
+    ''' axis, otherwise 1, 2 or 5 times a power of ten giving about 5 steps, with 0 included.
+    ''' </summary>
+    Private Sub Rango(ByVal v() As Double, ByVal n As Integer, ByVal esLog As Boolean, ByRef vmin As Double, ByRef vmax As Double, ByRef d As Double)
+        Dim i As Integer
+        Dim p As Double
+        vmin = 10 ^ 20 : vmax = -(10 ^ 20)
+        For i = 1 To n
+            vmin = Math.Min(vmin, v(i)) : vmax = Math.Max(vmax, v(i))
+        Next i
+        If n < 1 Then vmin = 0.0 : vmax = 1.0
+        If Not esLog Then
+            vmin = Math.Min(vmin, 0.0) : vmax = Math.Max(vmax, 0.0)
+        End If
+        If vmax <= vmin Then vmax = vmin + 1.0
+        If esLog Then
+            d = Math.Max(1.0, Math.Ceiling((Math.Ceiling(vmax) - Math.Floor(vmin)) / 8.0))
+        Else
+            p = 10 ^ Math.Floor(Math.Log10((vmax - vmin) / 5.0))
+            d = p
+            If (vmax - vmin) / d > 7 Then d = 2 * p
+            If (vmax - vmin) / d > 7 Then d = 5 * p
+            If (vmax - vmin) / d > 7 Then d = 10 * p
+        End If
+        vmin = d * Math.Floor(vmin / d)
+        vmax = d * Math.Ceiling(vmax / d)
+    End Sub
+
+    ''' <summary>Tick label: 10^v on a log10 axis, v itself otherwise.</summary>
+    Private Function Etiqueta(ByVal v As Double, ByVal esLog As Boolean) As String
+        If esLog Then Return Format(10 ^ Math.Round(v), "0E+00")
+        Return Format(Math.Round(v, 10), "0.####")
+    End Function
 
 End Class
