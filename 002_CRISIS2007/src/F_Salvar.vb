@@ -55,7 +55,7 @@ Friend Class F_Salvar
 	Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
 
         Me.Tag = "0"
-        Me.Hide()
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 
     End Sub
 
@@ -90,9 +90,9 @@ Friend Class F_Salvar
         ' maps; Cancel stores 0.
         Me.Tag = CStr(i)
 
-        ' Hiding rather than closing ends the modal ShowDialog while the form and its Tag stay
-        ' readable.
-        Me.Hide()
+        ' Setting DialogResult ends the modal ShowDialog and hides the form, whose Tag stays
+        ' readable; under Mono a form hidden with Hide() does not show again as a dialog.
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
     End Sub
 

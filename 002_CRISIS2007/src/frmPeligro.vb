@@ -660,15 +660,15 @@ Private Sub Picture1_MouseMove(ByVal sender As Object, ByVal e As System.Windows
     Dim X, Y, Z As Double
     Dim S As String
     X = G_Picture1.PixToLogX(e.X) : Y = G_Picture1.PixToLogY(e.Y)
-    S = "Long=" & Format(X, "0.000") & ", Lat=" & Format(Y, "0.000")
+    S = Format(X, "0.000") & ", " & Format(Y, "0.000")
     If HM.MALLA.PuntoFueCalculado(New PointType(X, Y, 0.0)) Then
         Z = InterpolaTabla(X, Y)
         If cmdFixedReturnPeriod.CheckState = Windows.Forms.CheckState.Checked Then
-            S &= ", Intensity=" & Format(Z, "0.000E+00")
+            S &= ": Intensity=" & Format(Z, "0.000E+00")
         ElseIf Z > 0 Then
-            S &= ", Return period=" & Format(1 / Z, "0.000E+00")
+            S &= ": RP=" & Format(1 / Z, "0.000E+00") & " yr"
         Else
-            S &= ", Return period=infinity"
+            S &= ": RP=infinity"
         End If
     End If
     lblEstado.Text = S

@@ -232,7 +232,8 @@ Public Class frmTasa
         Do While v <= xmax + dx / 1000.0
             G.Linea(v, G.EscLogica.Bottom, v, G.EscLogica.Top, Color.LightGray)
             S = Etiqueta(v, logX)
-            GH.Print(S, GH.LogToPixX(v) - GH.TextWidth(S) / 2.0, 2.0)
+            ' Edge labels are moved inside the strip rather than cut
+            GH.Print(S, Math.Max(0.0, Math.Min(picHor.ClientSize.Width - GH.TextWidth(S), GH.LogToPixX(v) - GH.TextWidth(S) / 2.0)), 2.0)
             v += dx
         Loop
         v = ymin

@@ -168,7 +168,7 @@ Public Class HazardMapTests
             Dim fi As Double = CDbl(f.txtFI.Text)
             Llama(f, "Picture1_MouseMove", f.Picture1, New MouseEventArgs(MouseButtons.None, 0, P.X, P.Y, 0))
             Dim partes() As String = f.lblEstado.Text.Split("="c)
-            Assert.InRange(CDbl(partes(partes.Length - 1)) * L(i, J, 1) / fi ^ 2, 0.999, 1.001)
+            Assert.InRange(CDbl(partes(partes.Length - 1).Replace(" yr", "")) * L(i, J, 1) / fi ^ 2, 0.999, 1.001)
 
             Dim titulo As String = "", tip As String = "", ejes As Boolean = False
             ConModal(Of CRISIS2007.frmTasa)(
