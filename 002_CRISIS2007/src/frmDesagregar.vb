@@ -57,7 +57,7 @@ Friend Class frmDesagregar
 
         Nc = Len(HM.SFILE)
         ' Drops the last four characters of SFILE, which assumes a four-character extension, to
-        ' build the .des and .b<n> names.
+        ' build the .des and .B<n> names.
         F_ArchBase = Mid(HM.SFILE, 1, Nc - 4)
         F_ArchDes = F_ArchBase & ".des"
         If Not My.Computer.FileSystem.FileExists(F_ArchDes) Then
@@ -73,10 +73,10 @@ Friend Class frmDesagregar
             Exit Sub
         End If
 
-        ' There is one exceedance-rate file per intensity measure, .b1 to .bNT. Every missing file
-        ' is listed before the form closes.
+        ' There is one exceedance-rate file per intensity measure, .B1 to .BNT, named in upper case
+        ' as the run writes them. Every missing file is listed before the form closes.
         For F_It = 1 To HM.NT
-            F_Archivo = F_ArchBase & ".b" & Trim(Str(F_It))
+            F_Archivo = F_ArchBase & ".B" & Trim(Str(F_It))
             If Not My.Computer.FileSystem.FileExists(F_Archivo) Then
                 NumLeidos = NumLeidos & "File " & F_Archivo & " does not exist"
             End If
@@ -332,7 +332,7 @@ Friend Class frmDesagregar
 		' X inner), each with NA four-byte Singles. For example, Nlo=10, NA=5, X=3, Y=2 gives
 		' ((2-1)*10+3-1)*5*4+1 = 241.
 		Nc = ((Ptaux.Y - 1) * HM.MALLA.Nlo + Ptaux.X - 1) * Ordenadas.NA * 4 + 1
-		F_Archivo = F_ArchBase & ".b" & Trim(Str(It))
+		F_Archivo = F_ArchBase & ".B" & Trim(Str(It))
 		Iarch = FreeFile()
         FileOpen(Iarch, F_Archivo, OpenMode.Binary)
 		' Only the first read seeks to Nc. The later reads continue from where the last one
@@ -451,8 +451,198 @@ Friend Class frmDesagregar
     End Sub
 
 
-    Private Sub cmdDraw_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Throw New NotImplementedException()
+    ''' <summary>
+    ''' Draws the magnitude-distance disaggregation of the site in txtX, txtY for intensity measure
+    ''' numIt, at the intensity in txtInt or, with optRP, at the intensity whose exceedance rate is
+    ''' 1/txtRP: one cell per bin, coloured by its rate relative to the largest bin and labelled
+    ''' with its share of the total, with the bin edges in picEscX and picEscY. Then draws the map
+    ''' of computation sites with the chosen site and the ticked overlays. With F_Salvar = 1 the
+    ''' chart is saved under a name asked through DialSave; with F_Salvar = 2 the chart of every
+    ''' intensity measure is drawn and saved, as name_1.ext, name_2.ext, ...
+    ''' </summary>
+    Private Sub cmdDraw_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdDraw.Click
+        Dim X As Double
+        Dim Y As Double
+        Dim It As Integer
+        Dim ItIni As Integer
+        Dim ItFin As Integer
+        Dim Res As ResMatrizDes
+        Dim Acel(Ordenadas.NA) As Double
+        Dim LogAcel(Ordenadas.NA) As Double
+        Dim Nu(Ordenadas.NA) As Double
+        Dim DesInt(,) As Double
+        Dim TasaTotal As Double
+        Dim TasaMax As Double
+        Dim TasaMin As Double
+        Dim Intensidad As Double
+        Dim Kont As Integer
+        Dim dM As Double
+        Dim dR As Double
+        Dim I As Integer
+        Dim J As Integer
+        Dim N As Integer
+        Dim s As Double
+        Dim Texto As String
+        Dim Archivo As String = ""
+        Dim Ext As String = ""
+        Dim Punto As Crisis.Geometry.PointType
+        Dim xmin As Double = 1.0E+20
+        Dim xmax As Double = -1.0E+20
+        Dim ymin As Double = 1.0E+20
+        Dim ymax As Double = -1.0E+20
+
+        If G_PicGra Is Nothing Then
+            G_PicGra = New Crisis.Graph.Graficas.GRAPH_MOS(picGra)
+            G_PicEscX = New Crisis.Graph.Graficas.GRAPH_MOS(picEscX)
+            G_PicEscY = New Crisis.Graph.Graficas.GRAPH_MOS(picEscY)
+            G_PicMap = New Crisis.Graph.Graficas.GRAPH_MOS(picMap)
+        End If
+        X = CDbl(txtX.Text)
+        Y = CDbl(txtY.Text)
+
+        If F_Salvar <> 0 Then
+            DialSave.Filter = "Bitmap (*.bmp)|*.bmp|PNG (*.png)|*.png"
+            DialSave.DefaultExt = "bmp"
+            If DialSave.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+            Archivo = DialSave.FileName
+            Ext = IO.Path.GetExtension(Archivo)
+        End If
+        ItIni = Convert.ToInt32(numIt.Value)
+        ItFin = ItIni
+        If F_Salvar = 2 Then
+            ItIni = 1
+            ItFin = HM.NT
+        End If
+
+        For It = ItIni To ItFin
+            G_PicGra.Limpia()
+            G_PicEscX.Limpia()
+            G_PicEscY.Limpia()
+            F_Grafica = False
+            Res = LeeMatrizDes(It, X, Y)
+            If Res.Nm = 0 Then
+                lblMensaje.Text = Res.Letrero
+                Exit For
+            End If
+            For N = 1 To Ordenadas.NA
+                Acel(N) = HM.Ospec(It).IntensityLevel(N)
+                LogAcel(N) = Math.Log(Acel(N))
+            Next
+            If optIntensity.Checked Then
+                Intensidad = CDbl(txtInt.Text)
+            Else
+                ' The intensity whose exceedance rate at this site is 1/RP, from the .b<It> curve.
+                LeeTasa(It, X, Y, Nu)
+                Intensidad = Crisis.GeneralFunctions.Interpolation.AInterpola(LogAcel, Nu, Ordenadas.NA, 1 / CDbl(txtRP.Text), Kont)
+                If Kont = 2 Then
+                    lblMensaje.Text = "The hazard curve of this site does not reach the return period " & txtRP.Text & " years"
+                    Exit For
+                End If
+            End If
+            ReDim DesInt(Res.Nm, Res.Nr)
+            InterpolaDes(Intensidad, Acel, Nu, Res.Nm, Res.Nr, DesInt, TasaTotal, TasaMax, TasaMin)
+            Texto = "Intensity " & Format(Intensidad, "0.000E+00") & " " & HM.Ospec(It).Unidades & " (T=" & Format(HM.Ospec(It).T, "0.000") & " s): exceedance rate " & Format(TasaTotal, "0.0000E+00") & " 1/year"
+            If Not (TasaTotal > 0) Then
+                lblMensaje.Text = Texto & ", nothing to disaggregate"
+                Exit For
+            End If
+
+            ' Bin (I, J) spans F_Mdes(I) to F_Mdes(I) + dM and F_Rdes(J) to F_Rdes(J) + dR.
+            dM = 1
+            dR = 1
+            If Res.Nm > 1 Then dM = F_Mdes(2) - F_Mdes(1)
+            If Res.Nr > 1 Then dR = F_Rdes(2) - F_Rdes(1)
+            G_PicGra.Ventana(F_Rdes(1), F_Rdes(Res.Nr) + dR, F_Mdes(1), F_Mdes(Res.Nm) + dM)
+            G_PicEscX.Ventana(F_Rdes(1), F_Rdes(Res.Nr) + dR, 0, 1)
+            G_PicEscY.Ventana(0, 1, F_Mdes(1), F_Mdes(Res.Nm) + dM)
+            For I = 1 To Res.Nm
+                For J = 1 To Res.Nr
+                    s = DesInt(I, J) / TasaMax
+                    G_PicGra.Celda(F_Rdes(J), F_Mdes(I), F_Rdes(J) + dR, F_Mdes(I) + dM, Color.FromArgb(255, CInt(255 * (1 - s)), CInt(255 * (1 - s))))
+                    G_PicGra.Rectangulo(F_Rdes(J), F_Mdes(I), F_Rdes(J) + dR, F_Mdes(I) + dM, Color.LightGray)
+                    If DesInt(I, J) >= 0.005 * TasaTotal Then
+                        G_PicGra.Texto(Format(100 * DesInt(I, J) / TasaTotal, "0.0") & "%", F_Rdes(J), F_Mdes(I) + dM, IIf(s > 0.6, Color.White, Color.Black), 2, 2)
+                    End If
+                Next
+            Next
+            G_PicGra.Marco(Color.Black)
+            For J = 1 To Res.Nr + 1
+                s = F_Rdes(1) + (J - 1) * dR
+                G_PicEscX.Print(Format(s, "0"), G_PicEscX.LogToPixX(s) - G_PicEscX.TextWidth(Format(s, "0")) / 2, 0)
+            Next
+            For I = 1 To Res.Nm + 1
+                s = F_Mdes(1) + (I - 1) * dM
+                G_PicEscY.Print(Format(s, "0.00"), G_PicEscY.EscPixels.Right - G_PicEscY.TextWidth(Format(s, "0.00")) - 2, G_PicEscY.LogToPixY(s) - G_PicEscY.TextHeight("0") / 2)
+            Next
+            lblMensaje.Text = Texto
+            F_Grafica = True
+
+            If F_Salvar <> 0 Then
+                If F_Salvar = 2 Then
+                    Archivo = Mid(DialSave.FileName, 1, Len(DialSave.FileName) - Len(Ext)) & "_" & It & Ext
+                End If
+                ' The image holds the chart with its scales and, above it, the site and the text of
+                ' lblMensaje.
+                Using Imagen As New Bitmap(picEscY.Width + picGra.Width, 32 + picGra.Height + picEscX.Height)
+                    Using g As Graphics = Graphics.FromImage(Imagen)
+                        g.Clear(Color.White)
+                        g.DrawString("Site " & txtX.Text & ", " & txtY.Text & "  " & txtCiudad.Text & "   Magnitude vs " & lblDist.Text, picGra.Font, Brushes.Black, 2, 1)
+                        g.DrawString(Texto, picGra.Font, Brushes.Black, 2, 17)
+                        g.DrawImage(G_PicEscY.BM, 0, 32)
+                        g.DrawImage(G_PicGra.BM, picEscY.Width, 32)
+                        g.DrawImage(G_PicEscX.BM, picEscY.Width, 32 + picGra.Height)
+                    End Using
+                    If LCase(Ext) = ".png" Then
+                        Imagen.Save(Archivo, Imaging.ImageFormat.Png)
+                    Else
+                        Imagen.Save(Archivo, Imaging.ImageFormat.Bmp)
+                    End If
+                End Using
+            End If
+        Next
+        G_PicGra.Muestra(picGra)
+        G_PicEscX.Muestra(picEscX)
+        G_PicEscY.Muestra(picEscY)
+
+        ' Map: the computed sites inside the grid-reduction polygons, with a 10 % margin.
+        If HM.MALLA.TipoSites = TipoSitios.Regular Then
+            For J = 1 To HM.MALLA.Nla
+                For I = 1 To HM.MALLA.Nlo
+                    Punto = HM.MALLA.LongLat(I, J)
+                    If HM.MALLA.DentroPoligonosReductores(Punto) Then
+                        xmin = Math.Min(xmin, Punto.x) : xmax = Math.Max(xmax, Punto.x)
+                        ymin = Math.Min(ymin, Punto.y) : ymax = Math.Max(ymax, Punto.y)
+                    End If
+                Next
+            Next
+        Else
+            For I = 1 To HM.MALLA.Site_List.NumerodeSitios
+                Punto = HM.MALLA.Site_List.Sitio(I).Posicion
+                If HM.MALLA.DentroPoligonosReductores(Punto) Then
+                    xmin = Math.Min(xmin, Punto.x) : xmax = Math.Max(xmax, Punto.x)
+                    ymin = Math.Min(ymin, Punto.y) : ymax = Math.Max(ymax, Punto.y)
+                End If
+            Next
+        End If
+        ' The same span in both directions, so the map is not stretched; at least one degree.
+        s = Math.Max(Math.Max(xmax - xmin, ymax - ymin) * 1.1, 1)
+        G_PicMap.Ventana((xmin + xmax - s) / 2, (xmin + xmax + s) / 2, (ymin + ymax - s) / 2, (ymin + ymax + s) / 2)
+        G_PicMap.Limpia()
+        If chkMap.Checked Then G_PicMap.DibujaMapa(HM.MAPA, Color.Gray)
+        If chkSources.Checked Then
+            For I = 1 To HM.Nreg
+                G_PicMap.DibujaFuente(HM.Reg(I), Color.Blue, 1)
+            Next
+        End If
+        G_PicMap.DibujaMalla(HM.MALLA, Color.DarkGray)
+        If chkCities.Checked Then G_PicMap.DibujaCiudades(HM.COORDCIUD, Color.DarkGreen, True)
+        G_PicMap.Circulo(X, Y, 4, Color.Red, True)
+        G_PicMap.Marco(Color.Black)
+        G_PicMap.Muestra(picMap)
+        lblXmin.Text = Format(G_PicMap.EscLogica.Left, "0.00")
+        lblXmax.Text = Format(G_PicMap.EscLogica.Right, "0.00")
+        lblYmin.Text = Format(G_PicMap.EscLogica.Bottom, "0.00")
+        lblYmax.Text = Format(G_PicMap.EscLogica.Top, "0.00")
     End Sub
 
 End Class
