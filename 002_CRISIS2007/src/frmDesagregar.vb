@@ -566,13 +566,14 @@ Friend Class frmDesagregar
                 Next
             Next
             G_PicGra.Marco(Color.Black)
+            ' Bin edges; the labels at both ends are kept inside their strips.
             For J = 1 To Res.Nr + 1
                 s = F_Rdes(1) + (J - 1) * dR
-                G_PicEscX.Print(Format(s, "0"), G_PicEscX.LogToPixX(s) - G_PicEscX.TextWidth(Format(s, "0")) / 2, 0)
+                G_PicEscX.Print(Format(s, "0"), Math.Max(0, Math.Min(G_PicEscX.EscPixels.Right - G_PicEscX.TextWidth(Format(s, "0")), G_PicEscX.LogToPixX(s) - G_PicEscX.TextWidth(Format(s, "0")) / 2)), 0)
             Next
             For I = 1 To Res.Nm + 1
                 s = F_Mdes(1) + (I - 1) * dM
-                G_PicEscY.Print(Format(s, "0.00"), G_PicEscY.EscPixels.Right - G_PicEscY.TextWidth(Format(s, "0.00")) - 2, G_PicEscY.LogToPixY(s) - G_PicEscY.TextHeight("0") / 2)
+                G_PicEscY.Print(Format(s, "0.00"), G_PicEscY.EscPixels.Right - G_PicEscY.TextWidth(Format(s, "0.00")) - 2, Math.Max(0, Math.Min(G_PicEscY.EscPixels.Bottom - G_PicEscY.TextHeight("0"), G_PicEscY.LogToPixY(s) - G_PicEscY.TextHeight("0") / 2)))
             Next
             lblMensaje.Text = Texto
             F_Grafica = True

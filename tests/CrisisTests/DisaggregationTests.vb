@@ -66,6 +66,47 @@ Public Class DisaggregationTests
         Return CType(GetType(frmDesagregar).GetField(campo, Privado).GetValue(f), Crisis.Graph.Graficas.GRAPH_MOS)
     End Function
 
+    ' Answers the form's save dialog with the file name nombre, through the Mono dialog's own box
+    ' and button, as a user would.
+    Private Shared Function Responde(ByVal dlg As SaveFileDialog, ByVal nombre As String) As Timer
+        Dim reloj As New Timer With {.Interval = 100}
+        AddHandler reloj.Tick, Sub()
+                                   Dim boton As Button = CType(GetType(FileDialog).GetField("openSaveButton", Privado).GetValue(dlg), Button)
+                                   If boton Is Nothing OrElse Not boton.Visible Then Exit Sub
+                                   CType(GetType(FileDialog).GetField("fileNameComboBox", Privado).GetValue(dlg), ComboBox).Text = nombre
+                                   boton.PerformClick()
+                               End Sub
+        reloj.Start()
+        Return reloj
+    End Function
+
+    <Fact>
+    Public Sub SaveWritesTheChartAndSaveAllOneChartPerMeasure()
+        Dim base As String = Corrida()
+        For Each n As String In {"_uno.png", "_todas.bmp", "_todas_1.bmp", "_todas_2.bmp"}
+            IO.File.Delete(base & n)
+        Next
+        Using f As New frmDesagregar
+            f.Show()
+            Application.DoEvents()
+            Using reloj As Timer = Responde(f.DialSave, base & "_uno.png")
+                f.cmdSave.PerformClick()
+            End Using
+            Using img As New Bitmap(base & "_uno.png")
+                Assert.Equal(f.picEscY.Width + f.picGra.Width, img.Width)
+            End Using
+            Using reloj As Timer = Responde(f.DialSave, base & "_todas.bmp")
+                f.cmdSaveAll.PerformClick()
+            End Using
+            Assert.False(IO.File.Exists(base & "_todas.bmp"))
+            For It As Integer = 1 To 2
+                Assert.Equal("BM", IO.File.ReadAllText(base & "_todas_" & It & ".bmp").Substring(0, 2))
+            Next
+            ' After Save All the chart is that of the chosen measure again.
+            Assert.Contains("(T=0.100 s)", f.lblMensaje.Text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub OpensOnTheFirstSiteAndItsBinsAddUpToTheRateOfTheDesFile()
         Dim base As String = Corrida()
@@ -85,6 +126,16 @@ Public Class DisaggregationTests
             Dim suma As Double = SumaDes(base, -99, 1, 2)
             Assert.True(suma > 0)
             Assert.Equal(1.0, TasaGrafica(f) / suma, 4)
+
+            ' An intensity typed outside the measure's range (10 to 100 gal) is brought back into it.
+            Dim valida As MethodInfo = GetType(frmDesagregar).GetMethod("txtInt_Validating", Privado)
+            f.txtInt.Text = "1000"
+            valida.Invoke(f, New Object() {f.txtInt, New ComponentModel.CancelEventArgs})
+            Assert.Equal(100.0, CDbl(f.txtInt.Text))
+            f.txtInt.Text = "1"
+            valida.Invoke(f, New Object() {f.txtInt, New ComponentModel.CancelEventArgs})
+            Assert.Equal(10.0, CDbl(f.txtInt.Text))
+            f.txtInt.Text = CStr(Declaraciones.HM.Ospec(1).IntensityLevel(2))
 
             ' A click on the other site of the map draws that site's chart.
             Dim p As Point = Dibujo(f, "G_PicMap").LogToPix(-98.5, 17.5)
