@@ -246,8 +246,121 @@ Partial Public Class frmBatch
         cmdExit.Enabled = True
     End Sub
 
+    ''' <summary>
+    ''' Runs every data file of the list whose .gra results are missing or older (CalcularGra), and
+    ''' when chkLogicTree is ticked combines the branches' .gra files.
+    ''' Batch file layout: one data file per line, its path (absolute, or relative to the batch
+    ''' file's folder) optionally followed by a comma and the branch weight, for example
+    ''' "branch1.DAT, 0.6". Blank lines are skipped. Weights are needed only for the logic-tree
+    ''' combination, which is written next to the batch file as "<batch name>_LogicTree.gra".
+    ''' </summary>
     Private Sub Ejecutar(ByVal sender As Object, ByVal e As EventArgs)
-        Throw New NotImplementedException()
+        Dim ArchivoBatch As String = HM.BatchFile
+        Dim ModeloActual As Crisis.GeneralClasses.HazardModel = HM
+        Dim Archivos() As String
+        Dim Pesos() As Double
+        Dim NumArchivos As Integer = 0
+        Dim ConPesos As Boolean = True
+        Dim Cancelado As Boolean = False
+        Dim Linea As String
+        Dim Coma As Integer
+        Dim IRET As Integer
+        Dim Errores() As String
+        Dim Resultado As String
+        Dim ArchResAgr As String = Crisis.GeneralFunctions.Text.QuitaExtension(ArchivoBatch) & "_LogicTree.gra"
+
+        ReDim Archivos(listDataFiles.Items.Count), Pesos(listDataFiles.Items.Count)
+        For Each Item As Object In listDataFiles.Items
+            Linea = Trim(CStr(Item))
+            If Linea = "" Then Continue For
+            NumArchivos = NumArchivos + 1
+            Coma = InStrRev(Linea, ",")
+            If Coma > 0 Then
+                Pesos(NumArchivos) = Val(Mid(Linea, Coma + 1))
+                Linea = Trim(Linea.Substring(0, Coma - 1))
+            Else
+                ConPesos = False
+            End If
+            Archivos(NumArchivos) = Path.Combine(Path.GetDirectoryName(ArchivoBatch), Linea)
+        Next
+        ReDim Preserve Archivos(NumArchivos), Pesos(NumArchivos)
+
+        cmdRun.Enabled = False
+        cmdExit.Enabled = False
+        cmdCancel.Enabled = True
+        ListLog.Items.Clear()
+        listErrores.Items.Clear()
+        MATAR_CRISIS = False
+
+        For I As Integer = 1 To NumArchivos
+            txtnom.Text = Archivos(I)
+            If Not File.Exists(Archivos(I)) Then
+                listErrores.Items.Add(Archivos(I) & ": file does not exist")
+                ListLog.Items.Add("Data file " & Archivos(I) & " does not exist")
+                Continue For
+            End If
+            If Not CalcularGra(Archivos(I)) Then
+                ListLog.Items.Add("Results of " & Archivos(I) & " are up to date; not computed")
+                Continue For
+            End If
+            ListLog.Items.Add("Computing " & Archivos(I) & " (started " & CStr(TimeOfDay) & ")")
+            ListLog.SelectedIndex = ListLog.Items.Count - 1
+            My.Application.DoEvents()
+            Try
+                HM = New Crisis.GeneralClasses.HazardModel
+                HM.SetDataFile(Archivos(I))
+                Errores = HM.LeeDatos()
+                If UBound(Errores, 1) <> 0 Then
+                    For Each Texto As String In Errores
+                        If Texto <> "" Then listErrores.Items.Add(Archivos(I) & ": " & Texto)
+                    Next
+                    ListLog.Items.Add("Errors reading data file " & Archivos(I) & "; not computed")
+                    Continue For
+                End If
+                ' The .gra file is always written in a batch: it tells later runs that the file is
+                ' done (CalcularGra) and it is what the logic-tree combination reads.
+                HM.FILEGRA = 1
+                IRET = CRISISVB6(pbsites, pbPeriods, lblSite, lblDistances, lblTime, lblTimeRemaining)
+            Catch ex As Exception
+                CierraArchivos(HM.NT)
+                listErrores.Items.Add(Archivos(I) & ": " & ex.Message)
+                ListLog.Items.Add("Errors computing " & Archivos(I) & ": " & ex.Message)
+                Continue For
+            End Try
+            If IRET = 9 Or MATAR_CRISIS Then
+                ListLog.Items.Add("Batch run cancelled by the user while computing " & Archivos(I))
+                Cancelado = True
+                Exit For
+            End If
+            ListLog.Items.Add("Finished " & Archivos(I) & " (" & CStr(TimeOfDay) & ")")
+        Next
+
+        If chkLogicTree.Checked And Not Cancelado Then
+            If Not ConPesos Or NumArchivos = 0 Then
+                ListLog.Items.Add("Logic-tree combination not done: every data file line needs its branch weight after a comma")
+            Else
+                ' The combination walks the grid and periods of HM, so the first branch is loaded.
+                Try
+                    HM = New Crisis.GeneralClasses.HazardModel
+                    HM.SetDataFile(Archivos(1))
+                    HM.LeeDatos()
+                    Resultado = LogicTreeCombination(ArchResAgr, Archivos, Pesos)
+                Catch ex As Exception
+                    Resultado = "Errors while computing logic-tree combination: " & ex.Message
+                End Try
+                If Resultado = "" Then
+                    ListLog.Items.Add("Logic-tree combination written to " & ArchResAgr)
+                Else
+                    listErrores.Items.Add(Resultado)
+                    ListLog.Items.Add(Resultado)
+                End If
+            End If
+        End If
+
+        ' The model that was open before the batch is given back to the main window.
+        HM = ModeloActual
+        ListLog.Items.Add("Batch run ended on " & CStr(Today) & " at " & CStr(TimeOfDay))
+        Call Terminamos()
     End Sub
 
 End Class
