@@ -66,4 +66,44 @@ Public Class BatchTests
         ' The percentiles bracket the median: 5% < 16% < 50% < 84% < 95%.
         Assert.True(c1(3) < c1(4) And c1(4) < c1(5) And c1(5) < c1(6) And c1(6) < c1(7))
     End Sub
+
+    <Fact>
+    Public Sub CatalogueRateAtOneSiteIsWeightTimesExceedanceAndBadModelIsReported()
+        Dim d As String = Carpeta("cat")
+        ' Median 100 at 10 km and 10 at 100 km for both magnitudes, so 1000/R in between;
+        ' sigma of ln 0.5; rupture distance (hypocentral for a point event).
+        File.WriteAllLines(Path.Combine(d, "t.atn"), {"test table", "2, 5, 1", "2, 2.302585093, 2.302585093", "1, 3", "0.01, 0.5, 0, 0", "100, 10", "100, 10"})
+        ' Two events over 2 years: the second names model 3, which does not exist.
+        File.WriteAllLines(Path.Combine(d, "ev.cat"), {"2, 2", "0, 0, 10, 6.0, 1", "0, 0, 20, 6.5, 3"})
+        CRISIS2007.HM = New HazardModel
+        With CRISIS2007.HM
+            .SetDataFile(Path.Combine(d, "modelo.DAT"))
+            .NT = 1
+            ReDim .Ospec(1)
+            .Ospec(1) = New Ordenadas With {.T = 0.01, .Amin = 10, .Amax = 30, .Unidades = "gal"}
+            .MALLA.Loi = 0 : .MALLA.Lai = 0.5 : .MALLA.Dlo = 0.1 : .MALLA.Dla = 0.1
+            .MALLA.Nlo = 1 : .MALLA.Nla = 1
+            .Nmod = 1
+            ReDim .AttMod(1)
+            .AttMod(1) = New ModeloAtenuacion With {.NombreModelo = Path.Combine(d, "t.atn")}
+        End With
+        Ordenadas.NA = 2
+        Dim mensajes As New List(Of String)
+        Using f As New CRISIS2007.frmCatalogo
+            f.Show()
+            f.txtCatalogo.Text = Path.Combine(d, "ev.cat")
+            f.txtPert.Text = "0"
+            f.cmdHazard.PerformClick()
+            For Each m As Object In f.ListBox1.Items
+                mensajes.Add(CStr(m))
+            Next
+        End Using
+        Assert.True(mensajes.Contains("Attenuation model for event 2 does not exist"), String.Join(" | ", mensajes))
+        ' Site 0.5 deg north of the event: 55.5975 km, depth floored to 15 km, R = 57.5854 km,
+        ' median 1000/R = 17.3655; rate = 1/2 * P(ln I > ln a) = 0.5*(1 - Phi(ln(a/17.3655)/0.5)).
+        Dim b() As Byte = File.ReadAllBytes(Path.Combine(d, "modelo.B1"))
+        Assert.True(b.Length = 8, String.Join(" | ", mensajes))
+        Assert.Equal(0.4325803, BitConverter.ToSingle(b, 0), 4)
+        Assert.Equal(0.0685521, BitConverter.ToSingle(b, 4), 4)
+    End Sub
 End Class
