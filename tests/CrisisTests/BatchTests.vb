@@ -106,4 +106,89 @@ Public Class BatchTests
         Assert.Equal(0.4325803, BitConverter.ToSingle(b, 0), 4)
         Assert.Equal(0.0685521, BitConverter.ToSingle(b, 4), 4)
     End Sub
+
+    ' Two branches of a one-source model on a 2-site grid, with a built-in attenuation model;
+    ' the second doubles the source's rate. The batch file names them relative to its folder,
+    ' with their weights.
+    Private Shared Function PreparaLote(ByVal d As String) As String
+        ' The built-in attenuation models are set up by the main window's Load.
+        For k As Integer = 1 To ModeloAtenuacion.NUM_MODBI
+            ModeloAtenuacion.MODBI(k).Initialize(k)
+        Next
+        Dim modelo As String() = {"[CRISIS2007 format. Be careful when editing this file by hand]", "1,1,0,0,0,0,0,0", "Batch test", "1,1,1,5",
+            "0.1,1,1000,gal", "200,3,11,100,200,500,1000,5000", "-100,17,0.5,0.5,2,1", "0", "BUILT-INGarcia 2005", "3,0,1",
+            "Fuente", "1,0,1,True,0.003809254,1.151293", "4", "-100.5,16.5,20", "-99.5,16.5,20", "-99.5,17.5,20", "-100.5,17.5,20",
+            "1.0,2.0,0.1,7.5,0.1,7.2,4.5", "0", "Empty", "Empty"}
+        File.WriteAllLines(Path.Combine(d, "b1.DAT"), modelo)
+        modelo(17) = "2.0,2.0,0.1,7.5,0.1,7.2,4.5"
+        File.WriteAllLines(Path.Combine(d, "b2.DAT"), modelo)
+        File.WriteAllLines(Path.Combine(d, "lote.txt"), {"b1.DAT, 0.4", "", "b2.DAT, 0.6"})
+        CRISIS2007.HM = New HazardModel
+        CRISIS2007.HM.SetBatchFile(Path.Combine(d, "lote.txt"))
+        Return Path.Combine(d, "lote.txt")
+    End Function
+
+    Private Shared Function Corre(ByVal arbol As Boolean, Optional ByVal reloj As Timer = Nothing) As List(Of String)
+        Dim log As New List(Of String)
+        Using f As New CRISIS2007.frmBatch
+            f.Show()
+            f.chkLogicTree.Checked = arbol
+            If reloj IsNot Nothing Then reloj.Start()
+            f.cmdRun.PerformClick()
+            If reloj IsNot Nothing Then reloj.Stop()
+            For Each m As Object In f.listErrores.Items
+                log.Add("E: " & CStr(m))
+            Next
+            For Each m As Object In f.ListLog.Items
+                log.Add(CStr(m))
+            Next
+            Assert.False(f.cmdRun.Enabled)
+            Assert.True(f.cmdExit.Enabled)
+        End Using
+        Return log
+    End Function
+
+    <Fact>
+    Public Sub BatchRunsBothFilesCombinesThemAndSkipsUpToDateResults()
+        Dim d As String = Carpeta("lote")
+        PreparaLote(d)
+        Dim anterior As HazardModel = CRISIS2007.HM
+        Dim log As List(Of String) = Corre(True)
+        Assert.Same(anterior, CRISIS2007.HM)
+        Assert.True(File.Exists(Path.Combine(d, "b1.gra")) And File.Exists(Path.Combine(d, "b2.gra")), String.Join(" | ", log))
+        Assert.Equal(2, log.FindAll(Function(l) l.StartsWith("Finished")).Count)
+        ' Combined file: the branch banner, then per site its line and per period a label and
+        ' NA rows of intensity, mean, variance and the five percentiles.
+        Dim comb() As String = File.ReadAllLines(Path.Combine(d, "lote_LogicTree.gra"))
+        Assert.Equal(7 + 2 * (1 + 1 + 5), comb.Length)
+        Assert.Equal("INTENSITY 1", comb(8))
+        Dim g1() As String = File.ReadAllLines(Path.Combine(d, "b1.gra"))
+        Dim g2() As String = File.ReadAllLines(Path.Combine(d, "b2.gra"))
+        Dim m1 As Double = Double.Parse(g1(9).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)(1), Globalization.CultureInfo.InvariantCulture)
+        Dim m2 As Double = Double.Parse(g2(9).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)(1), Globalization.CultureInfo.InvariantCulture)
+        Dim c() As String = comb(9).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal(8, c.Length)
+        Assert.Equal(0.4 * m1 + 0.6 * m2, Double.Parse(c(1), Globalization.CultureInfo.InvariantCulture), 4)
+        Assert.True(m2 > m1)
+
+        ' A second run finds both results newer than their data files and computes nothing.
+        Dim hora As Date = File.GetLastWriteTime(Path.Combine(d, "b1.gra"))
+        log = Corre(False)
+        Assert.Equal(2, log.FindAll(Function(l) l.Contains("up to date")).Count)
+        Assert.Equal(hora, File.GetLastWriteTime(Path.Combine(d, "b1.gra")))
+    End Sub
+
+    <Fact>
+    Public Sub BatchStopsWhenCancelRaisesTheStopFlag()
+        Dim d As String = Carpeta("alto")
+        PreparaLote(d)
+        ' Cancel's Yes sets MATAR_CRISIS; here a timer sets it while the first file runs.
+        Dim reloj As New Timer With {.Interval = 50}
+        AddHandler reloj.Tick, Sub() CRISIS2007.MATAR_CRISIS = True
+        Dim log As List(Of String) = Corre(True, reloj)
+        Assert.True(log.Exists(Function(l) l.StartsWith("Batch run cancelled")), String.Join(" | ", log))
+        Assert.False(log.Exists(Function(l) l.StartsWith("Finished")))
+        Assert.False(File.Exists(Path.Combine(d, "b2.gra")))
+        Assert.False(File.Exists(Path.Combine(d, "lote_LogicTree.gra")))
+    End Sub
 End Class
