@@ -72,6 +72,7 @@ Friend Class points
         cmdDelPol.Width = 55
         GridPol.Location = New System.Drawing.Point(340, 66)
         GridPol.Size = New System.Drawing.Size(225, 200)
+        GridPol.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         GridPol.Columns.Add("Long", "Longitude")
         GridPol.Columns.Add("Lat", "Latitude")
         Me.Controls.AddRange(New Control() {lbl, comboPol, cmdAddPol, cmdDelPol, GridPol})
@@ -236,12 +237,8 @@ Friend Class points
                 .Nlo = CInt(txtNlo.Text)
                 .Nla = CInt(txtNla.Text)
             Else
-                ' A list walks its sites as Nlo points of a single line.
                 .TipoSites = TipoSitios.UNAPORCELULA
-                L.Archivo = txtArchivo.Text
                 .Site_List = L
-                .Nlo = L.NumerodeSitios
-                .Nla = 1
             End If
             .NPolGrid = Pols.Count
             ReDim .PolGrid(Pols.Count)
