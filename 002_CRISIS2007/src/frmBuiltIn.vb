@@ -23,7 +23,7 @@ Friend Class frmBuiltIn
     Private Sub cmdCancelar_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancelar.Click
         ' A Tag of 0 means cancelled. Select leaves TipoBuiltIn (1 to 4) there instead.
         Me.Tag = 0
-        Me.Hide()
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
     End Sub
 
 
@@ -31,8 +31,9 @@ Friend Class frmBuiltIn
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
         '----------------------------------------------------------------
         PantallaaArreglo()
-        ' Hide rather than Close, so NewAtt and Tag stay readable by the caller.
-        Me.Hide()
+        ' Ends the dialog without disposing it, so NewAtt and Tag stay readable by the caller
+        ' (a plain Hide leaves the calling form disabled under Mono).
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         '-----Pasa el valor de retorno
         Me.Tag = NewAtt.TipoBuiltIn
 
@@ -106,6 +107,8 @@ Friend Class frmBuiltIn
         Dim k As Short
         ' The tab position, plus one, is the MODBI index and the TipoBuiltIn code.
         k = tabModelos.SelectedIndex + 1
+        ' A fresh model each time, so a model added before is not overwritten.
+        NewAtt = New ModeloAtenuacion
         NewAtt.Initialize(0, 0, 0)
         NewAtt.NombreModelo = txtNombre.Text
         NewAtt.TipoBuiltIn = k
