@@ -66,7 +66,7 @@ Namespace WELTEZO.MiniGraph
             Dim bmp As New Bitmap(ancho, alto)
             Using g As Graphics = Graphics.FromImage(bmp), letra As New Font(FontFamily.GenericSansSerif, 8)
                 g.Clear(Color.White)
-                Dim area As New Rectangle(60, 24, ancho - 75, alto - 64)
+                Dim area As New Rectangle(60, 24, ancho - 85, alto - 64)
                 Using fondo As New SolidBrush(ColorFondo)
                     g.FillRectangle(fondo, area)
                 End Using
