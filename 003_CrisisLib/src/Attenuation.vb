@@ -84,7 +84,7 @@ Namespace Crisis.Attenuation.Attenuation
         '                                       (Rinf and DRad are natural logs of distance)
         '   line 4          NPer, TipoDis       number of periods in the file; distance type
         '                                       (0 spherical, 1 epicentral, 2 Joyner-Boore, 3 rupture)
-        '   then, for each period, in increasing order of T:
+        '   then, for each period, in increasing order of T (the first may be 0, for PGA):
         '     T, Sigma0, CoefH, WAmax           period (s); sigma of ln intensity (negative: one
         '                                       sigma per magnitude follows); depth coefficient;
         '                                       truncation (0 none, > 0 absolute value in the
@@ -145,7 +145,7 @@ Namespace Crisis.Attenuation.Attenuation
 
         ''' <summary>
         ''' Bracketing file periods of T and the weight of the upper one, linear in ln T (clamped
-        ''' to the first and last period).
+        ''' to the first and last period; a first period may be 0, for PGA).
         ''' </summary>
         Private Sub BuscaPeriodo(ByVal T As Double, ByRef k1 As Integer, ByRef k2 As Integer, ByRef w As Double)
             k1 = 1 : k2 = 1 : w = 0
@@ -155,7 +155,12 @@ Namespace Crisis.Attenuation.Attenuation
             For k As Integer = 1 To NTab - 1
                 If T <= TabT(k + 1) Then
                     k1 = k : k2 = k + 1
-                    w = (System.Math.Log(T) - System.Math.Log(TabT(k))) / (System.Math.Log(TabT(k + 1)) - System.Math.Log(TabT(k)))
+                    If TabT(k) > 0 Then
+                        w = (System.Math.Log(T) - System.Math.Log(TabT(k))) / (System.Math.Log(TabT(k + 1)) - System.Math.Log(TabT(k)))
+                    Else
+                        ' A first period of 0 (PGA): linear in T up to the next period.
+                        w = T / TabT(k + 1)
+                    End If
                     Exit Sub
                 End If
             Next
@@ -210,7 +215,7 @@ Namespace Crisis.Attenuation.Attenuation
                 ReDim TabSig(k)(NMag)
                 TabSig(k)(0) = Num(pos + 1)
                 pos += 4
-                If TabT(k) <= 0 Or (k > 1 AndAlso TabT(k) <= TabT(k - 1)) Then Return "periods must be positive and increasing"
+                If TabT(k) < 0 Or (k > 1 AndAlso TabT(k) <= TabT(k - 1)) Then Return "periods must be increasing and not negative"
                 If TabSig(k)(0) < 0 Then
                     If pos + NMag > Num.Count Then Return Falta
                     For i As Integer = 1 To NMag

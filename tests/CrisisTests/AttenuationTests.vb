@@ -1,3 +1,5 @@
+Imports CRISIS2007.Declaraciones
+Imports System.Linq
 Imports Crisis.Attenuation.Attenuation
 Imports ERN.RandomFunctions
 Imports WELTEZO.MiniGraph
@@ -95,6 +97,13 @@ Public Class AttenuationTests
             Assert.InRange(pga, 10, 1000)
             Assert.True(A.Calaca(0.005, 7, 200, 20).Central < pga)
         Next
+        ' The coast table is the Youngs et al. (1997) interface rock form in gal.
+        Dim C As New ModeloAtenuacion
+        C.NombreModelo = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Example", "ATCOSTAmv2.atn")
+        C.LeeTablaAtenuacion(Periodos(0.3))
+        Dim Y As ModeloAtenuacion = BuiltIn(4, 0, 0)
+        Y.CoefUnidades = 1 / 981.0
+        Assert.InRange(C.Calaca(0.3, 7, System.Math.Exp(C.Rinf + 5 * C.DRad), 20).Central / Y.Calaca(0.3, 7, System.Math.Exp(C.Rinf + 5 * C.DRad), 20).Central, 0.999, 1.001)
     End Sub
 
     Private Shared Function BuiltIn(ByVal k As Integer, ParamArray p() As Double) As ModeloAtenuacion
@@ -160,6 +169,29 @@ Public Class AttenuationTests
     End Sub
 
     <Fact>
+    Public Sub BuiltInDialogGivesANewModelEachTime()
+        Using F As New CRISIS2007.frmBuiltIn
+            F.tabModelos.SelectedIndex = 3
+            F.optIntraslab.Checked = True
+            F.optSoilY.Checked = True
+            F.txtUnidades.Text = "0.00102"
+            F.txtTrunc.Text = "-3"
+            F.PantallaaArreglo()
+            Dim A As ModeloAtenuacion = F.NewAtt
+            Assert.Equal(4, A.TipoBuiltIn)
+            Assert.Equal({1.0, 1.0}, {A.Parametros(1), A.Parametros(2)})
+            Assert.Equal(0.00102, A.CoefUnidades)
+            Assert.Equal(-3.0, A.WAmaxBI)
+            ' A second model from the same dialog leaves the first one as it was.
+            F.tabModelos.SelectedIndex = 1
+            F.PantallaaArreglo()
+            Assert.NotSame(A, F.NewAtt)
+            Assert.Equal(2, F.NewAtt.TipoBuiltIn)
+            Assert.Equal(4, A.TipoBuiltIn)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MiniGraphDrawsCurvesOnLogAxes()
         Dim G As New MiniGRAPH(1, Color.LightCoral, Color.Beige, "0.0", "0", "R (Km)", "Intensity")
         Dim C As New Curva(2, Color.Blue)
@@ -181,5 +213,90 @@ Public Class AttenuationTests
             Next
             Assert.True(azules > 50)
         End Using
+    End Sub
+    ''' <summary>
+    ''' A hazard model with the three example periods and two models: the example coast table
+    ''' and the built-in Youngs model for soil, in gal.
+    ''' </summary>
+    Private Shared Sub ModeloEjemplo()
+        HM = New Crisis.GeneralClasses.HazardModel
+        HM.Ospec = Periodos(0.005, 0.15, 0.3)
+        For p As Integer = 1 To 3
+            HM.Ospec(p).Unidades = "gal"
+        Next
+        HM.NT = 3
+        Dim A As New ModeloAtenuacion
+        A.NombreModelo = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Example", "ATCOSTAmv2.atn")
+        HM.AddAttMod(A)
+        Dim B As ModeloAtenuacion = BuiltIn(4, 0, 1)
+        B.CoefUnidades = 1 / 981.0
+        HM.AddAttMod(B)
+    End Sub
+
+    <Fact>
+    Public Sub AttenuationScreenDrawsTheThreeCurves()
+        ModeloEjemplo()
+        Using F As New CRISIS2007.frmatte
+            F.numIt.Maximum = 3 : F.numIt.Value = 2
+            F.optCurve.Checked = True
+            F.numMod.Maximum = 2
+            ' Choosing a model draws its 50/16/84 % attenuation curves (the ones Copy writes).
+            F.numMod.Value = 2
+            Dim G As MiniGRAPH = CType(GetType(CRISIS2007.frmatte).GetField("G_PicAtt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F), MiniGRAPH)
+            Assert.NotNull(F.PicAtt.Image)
+            Assert.Equal(3, G.NumCurvas)
+            Dim R1 As Double = System.Math.Exp(HM.AttMod(2).Rinf)
+            Dim Y As VariableAleatoria = HM.AttMod(2).Calaca(0.15, CDbl(F.txtMag.Text), R1, CDbl(F.txtDepth.Text))
+            Assert.Equal(HM.AttMod(2).NRaD, G.Curve(1).NumPuntos)
+            Assert.Equal(R1, G.Curve(1).X(1), 9)
+            Assert.Equal(Y.Central, G.Curve(1).Y(1), 9)
+            Assert.Equal(Y.InverseCDF(0.16), G.Curve(2).Y(1), 9)
+            Assert.Equal(Y.InverseCDF(0.84), G.Curve(3).Y(1), 9)
+            ' The spectrum of the user table: one point per spectral ordinate.
+            F.optSpectrum.Checked = True
+            F.numMod.Value = 1
+            G = CType(GetType(CRISIS2007.frmatte).GetField("G_PicAtt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F), MiniGRAPH)
+            Assert.Equal(3, G.Curve(1).NumPuntos)
+            Assert.Equal(0.3, G.Curve(1).X(3))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GmpeViewerDrawsTheTickedModels()
+        ModeloEjemplo()
+        Dim F As New CRISIS2007.frmGMPE
+        Dim imagenes As New List(Of Image)
+        Dim T As New Timer With {.Interval = 300}
+        ' While the viewer is open: the spectrum drawn by Inicia, then attenuation curve and
+        ' magnitude scaling; then it closes.
+        AddHandler T.Tick, Sub()
+                               T.Stop()
+                               imagenes.Add(New Bitmap(F.picAtt.Image))
+                               F.optCurve.Checked = True
+                               F.cmdDraw.PerformClick()
+                               imagenes.Add(New Bitmap(F.picAtt.Image))
+                               F.optMag.Checked = True
+                               imagenes.Add(New Bitmap(F.picAtt.Image))
+                               F.Close()
+                           End Sub
+        T.Start()
+        F.Inicia()
+        Assert.Equal(2, F.DataGridView1.RowCount)
+        Assert.Equal(3, imagenes.Count)
+        ' The colours of both models appear in the last chart.
+        Dim B As Bitmap = CType(imagenes(2), Bitmap)
+        For Each k As Integer In {1, 2}
+            Dim c As Color = ColorModeloAtenuacion(k)
+            Dim hay As Boolean = False
+            For x As Integer = 0 To B.Width - 1
+                For y As Integer = 0 To B.Height - 1
+                    Dim q As Color = B.GetPixel(x, y)
+                    If System.Math.Abs(CInt(q.R) - c.R) + System.Math.Abs(CInt(q.G) - c.G) + System.Math.Abs(CInt(q.B) - c.B) < 40 Then hay = True : Exit For
+                Next
+                If hay Then Exit For
+            Next
+            Assert.True(hay)
+        Next
+        F.Dispose()
     End Sub
 End Class
