@@ -323,11 +323,14 @@ Partial Public Class frmBatch
                 IRET = CRISISVB6(pbsites, pbPeriods, lblSite, lblDistances, lblTime, lblTimeRemaining)
             Catch ex As Exception
                 CierraArchivos(HM.NT)
+                If File.Exists(HM.NomSinExt & ".gra") Then File.Delete(HM.NomSinExt & ".gra")
                 listErrores.Items.Add(Archivos(I) & ": " & ex.Message)
                 ListLog.Items.Add("Errors computing " & Archivos(I) & ": " & ex.Message)
                 Continue For
             End Try
             If IRET = 9 Or MATAR_CRISIS Then
+                ' The unfinished .gra is dropped, or the next run would take it as up to date.
+                If File.Exists(HM.NomSinExt & ".gra") Then File.Delete(HM.NomSinExt & ".gra")
                 ListLog.Items.Add("Batch run cancelled by the user while computing " & Archivos(I))
                 Cancelado = True
                 Exit For

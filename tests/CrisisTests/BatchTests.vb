@@ -188,7 +188,7 @@ Public Class BatchTests
         Dim log As List(Of String) = Corre(True, reloj)
         Assert.True(log.Exists(Function(l) l.StartsWith("Batch run cancelled")), String.Join(" | ", log))
         Assert.False(log.Exists(Function(l) l.StartsWith("Finished")))
-        Assert.False(File.Exists(Path.Combine(d, "b2.gra")))
+        Assert.False(File.Exists(Path.Combine(d, "b1.gra")) Or File.Exists(Path.Combine(d, "b2.gra")))
         Assert.False(File.Exists(Path.Combine(d, "lote_LogicTree.gra")))
     End Sub
 End Class
