@@ -123,6 +123,8 @@ Partial Public Class frmCatalogo
         End If
         cmdHazard.Enabled = False
         ListBox1.Items.Add("Reading catalogue " & txtCatalogo.Text)
+        ' A catalogue that cannot be opened must not leave the events of an earlier one.
+        EventSet = Nothing
         Mensajes = LeerCatalogo()
         For Each Texto As Object In Mensajes
             ListBox1.Items.Add(Texto)

@@ -191,4 +191,16 @@ Public Class BatchTests
         Assert.False(File.Exists(Path.Combine(d, "b1.gra")) Or File.Exists(Path.Combine(d, "b2.gra")))
         Assert.False(File.Exists(Path.Combine(d, "lote_LogicTree.gra")))
     End Sub
+
+    <Fact>
+    Public Sub BatchReportsMissingDataFileAndMissingBranchWeight()
+        Dim d As String = Carpeta("falta")
+        File.WriteAllLines(Path.Combine(d, "lote.txt"), {"falta.DAT"})
+        CRISIS2007.HM = New HazardModel
+        CRISIS2007.HM.SetBatchFile(Path.Combine(d, "lote.txt"))
+        Dim log As List(Of String) = Corre(True)
+        Assert.Contains("E: " & Path.Combine(d, "falta.DAT") & ": file does not exist", log)
+        Assert.True(log.Exists(Function(l) l.StartsWith("Logic-tree combination not done")), String.Join(" | ", log))
+        Assert.False(File.Exists(Path.Combine(d, "lote_LogicTree.gra")))
+    End Sub
 End Class
