@@ -118,8 +118,9 @@ Namespace Crisis.Attenuation.Attenuation
                 If Ospec(p) Is Nothing Then Continue For
                 Dim T As Double = Ospec(p).T
                 If T < TabT(1) * 0.999999 Or T > TabT(NTab) * 1.000001 Then
+                    Dim Fuera As String = "period " & T & " s is outside the periods of the table (" & TabT(1) & " to " & TabT(NTab) & " s)"
                     NTab = 0
-                    Return "period " & T & " s is outside the periods of the table (" & TabT(1) & " to " & TabT(NTab) & " s)"
+                    Return Fuera
                 End If
                 Dim k1, k2 As Integer, w As Double
                 BuscaPeriodo(T, k1, k2, w)

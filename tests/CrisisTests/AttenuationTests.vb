@@ -77,7 +77,7 @@ Public Class AttenuationTests
         A.NombreModelo = "/nonexistent/x.atn"
         Assert.Contains("does not exist", A.LeeTablaAtenuacion(Periodos(0.1)))
         ' A period the table does not cover.
-        Assert.Contains("outside", Tabla(TablaPrueba).LeeTablaAtenuacion(Periodos(0.1, 3.0)))
+        Assert.Contains("outside the periods of the table (0.1 to 1 s)", Tabla(TablaPrueba).LeeTablaAtenuacion(Periodos(0.1, 3.0)))
         ' A table cut short, and a non-positive intensity.
         Assert.Contains("ends too soon", Tabla(TablaPrueba.Substring(0, TablaPrueba.Length - 10)).LeeTablaAtenuacion(Periodos(0.1)))
         Assert.Contains("positive", Tabla(TablaPrueba.Replace("200, 100, 40", "200, 0, 40")).LeeTablaAtenuacion(Periodos(0.1)))
