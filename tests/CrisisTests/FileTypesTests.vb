@@ -169,9 +169,10 @@ Public Class ShapeImportExportTests
 
     Private Shared Function Ejemplo() As Crisis.GeneralClasses.HazardModel
         Dim destino As String = Path.Combine(Path.GetDirectoryName(GetType(CRISIS2007.frmWelcome).Assembly.Location), "Example")
+        Dim origen As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Example")
         Directory.CreateDirectory(destino)
-        For Each asc As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Example"), "*.asc")
-            File.Copy(asc, Path.Combine(destino, Path.GetFileName(asc)), True)
+        For Each asc As String In Directory.GetFiles(origen, "*.asc")
+            If Path.GetFullPath(destino) <> Path.GetFullPath(origen) Then File.Copy(asc, Path.Combine(destino, Path.GetFileName(asc)), True)
         Next
         Using f As New CRISIS2007.frmWelcome
             GetType(CRISIS2007.frmWelcome).GetMethod("Cmdinitial_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
