@@ -63,7 +63,6 @@ Namespace Crisis.GeneralClasses.Clases
                 Return DatPoiss.Lambda0 * b * System.Math.Exp(-b * (M - Ma)) / (1 - System.Math.Exp(-b * (Mb - Ma)))
             Else
                 Dim C As Double = DatCarac.EMag
-                If C <= 0 Then C = System.Math.Max(Ma, DatCarac.D + DatCarac.F * System.Math.Log(DatCarac.T0))
                 Dim s As Double = DatCarac.sMt
                 If s <= 0 Then s = 0.001
                 Dim masa As Double = VariableAleatoria.FNorAc((Mb - C) / s) - VariableAleatoria.FNorAc((Ma - C) / s)
@@ -369,7 +368,7 @@ Namespace Crisis.GeneralClasses.Clases
 
         ''' <summary>
         ''' Fills Focos(1..NumFocos) for the site (km about the source's Vertice(1)). Each triangle of
-        ''' an area source is cut into four by its mid-sides, and each segment of a line source into
+        ''' an area source is cut in two at the middle of its longest side, and each segment of a line source into
         ''' two halves, until the piece's size (longest side or length, km) is at most DIST_MIN or at
         ''' most its distance to the site divided by FACT_MIN; the piece then becomes a focus at its
         ''' centroid weighted by its share of the source's area or length. Pieces farther than RMAX
@@ -417,11 +416,17 @@ Namespace Crisis.GeneralClasses.Clases
                 End If
                 Exit Sub
             End If
-            Dim ab As PointType = Vec.Medio(a, b), bc As PointType = Vec.Medio(b, c), ca As PointType = Vec.Medio(c, a)
-            ParteTriangulo(a, ab, ca, w / 4, plano)
-            ParteTriangulo(ab, b, bc, w / 4, plano)
-            ParteTriangulo(ca, bc, c, w / 4, plano)
-            ParteTriangulo(ab, bc, ca, w / 4, plano)
+            ' The longest side is cut at its middle, which keeps thin triangles from staying thin.
+            If Vec.Dist(a, b) = tam Then
+                ParteTriangulo(a, Vec.Medio(a, b), c, w / 2, plano)
+                ParteTriangulo(Vec.Medio(a, b), b, c, w / 2, plano)
+            ElseIf Vec.Dist(b, c) = tam Then
+                ParteTriangulo(b, Vec.Medio(b, c), a, w / 2, plano)
+                ParteTriangulo(Vec.Medio(b, c), c, a, w / 2, plano)
+            Else
+                ParteTriangulo(c, Vec.Medio(c, a), b, w / 2, plano)
+                ParteTriangulo(Vec.Medio(c, a), a, b, w / 2, plano)
+            End If
         End Sub
 
         Private Sub ParteSegmento(ByVal a As PointType, ByVal b As PointType, ByVal w As Double)

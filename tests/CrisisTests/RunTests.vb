@@ -131,4 +131,75 @@ Public Class RunTests
         Assert.Equal(3, R.GetPreferredModel(New PointType(2, 2, 0)))
         Assert.Equal(1, R.GetPreferredModel(New PointType(0.5, 0.5, 0)))
     End Sub
+    ' A one-site model: one Poisson point source 10 km deep at (-99, 17), the site at (-99, 17.5),
+    ' one period, three intensity levels (10, 31.6, 100 gal), every output file on, and a table
+    ' whose median is 1000 / R gal at any magnitude with sigma 0.5 (ln units).
+    Private Shared Function Modelo(ByVal dir As String) As String
+        System.IO.Directory.CreateDirectory(dir)
+        Dim atn As String = System.IO.Path.Combine(dir, "T.atn")
+        System.IO.File.WriteAllText(atn, "test" & vbLf & "2, 4, 4" & vbLf & "2, 0, 6.907755" & vbLf & "1, 0" & vbLf &
+                                    "0.1, 0.5, 0, 0" & vbLf & "1000, 1" & vbLf & "1000, 1" & vbLf)
+        Dim dat As String = System.IO.Path.Combine(dir, "ONE.DAT")
+        System.IO.File.WriteAllText(dat, String.Join(vbLf, {"[CRISIS2007 format. Be careful when editing this file by hand]",
+            "1,1,1,1,1,0,1,1", "One source", "1,1,1,3", "0.1,10,100,gal", "500,3,11,100,200,500,1000,5000,0",
+            "-99,17.5,0.5,0.5,1,1", "0", atn, "Point", "1,2,1,True,0.003809254,1.151293", "1", "-99,17,10",
+            "2,2,0,7,0,7,4.5,7", "0", "Empty", "Empty"}) & vbLf)
+        For I As Integer = 1 To Crisis.Attenuation.Attenuation.ModeloAtenuacion.NUM_MODBI
+            Crisis.Attenuation.Attenuation.ModeloAtenuacion.MODBI(I).Initialize(I)
+        Next
+        CRISIS2007.Declaraciones.HM = New HazardModel
+        CRISIS2007.Declaraciones.HM.SetDataFile(dat)
+        Assert.Equal(0, UBound(CRISIS2007.Declaraciones.HM.LeeDatos()))
+        Return System.IO.Path.Combine(dir, "ONE")
+    End Function
+
+    Private Shared Function Corre(ByVal lbl As Label) As Integer
+        Return CRISIS2007.CRISISVB.CRISISVB6(New ProgressBar, New ProgressBar, New Label, lbl, New Label, New Label)
+    End Function
+
+    <Fact>
+    Public Sub RunGivesTheHandRateAndDisaggregationAddsUpToIt()
+        Dim b As String = Modelo(System.IO.Path.Combine(System.IO.Path.GetTempPath(), "crisis_issue7_run"))
+        Assert.Equal(1, Corre(New Label))
+        ' Hand rate: lambda0 · P(ln A > ln a) with ln A ~ N(ln(1000 / R), 0.5), since the magnitude
+        ' density integrates to 1; R is the focal distance to the single point.
+        Dim site As PointType = New PointType(-99, 17.5, 0).KiloNormaliza(New PointType(-99, 17, 10))
+        Dim R As Double = System.Math.Sqrt(site.x ^ 2 + site.y ^ 2 + 100)
+        Dim gra() As String = System.IO.File.ReadAllLines(b & ".gra")
+        Dim filas As New List(Of Double())
+        For i As Integer = 7 To gra.Length - 1
+            Dim c() As String = gra(i).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+            If c.Length = 3 AndAlso IsNumeric(c(0)) Then filas.Add({Val(c(0)), Val(c(1))})
+        Next
+        Assert.Equal(3, filas.Count)
+        For Each f As Double() In filas
+            Dim esperado As Double = 2 * (1 - ERN.RandomFunctions.VariableAleatoria.FNorAc((System.Math.Log(f(0)) - System.Math.Log(1000 / R)) / 0.5))
+            Assert.Equal(esperado, f(1), 3)
+        Next
+        ' Every .des block (one per level) adds up to the rate of its level.
+        Dim des() As String = System.IO.File.ReadAllLines(b & ".des")
+        Dim nivel As Integer = -1
+        Dim suma(3) As Double
+        For i As Integer = 0 To des.Length - 1
+            If des(i).StartsWith("INTENSITY ") Then
+                nivel = CInt(Mid(des(i), 18, 3))
+                For k As Integer = i + 2 To i + 1 + HazardModel.NmDes
+                    For j As Integer = 1 To HazardModel.NrDes
+                        suma(nivel) += Val(Mid(des(k), 12 + (j - 1) * 11, 11))
+                    Next
+                Next
+            End If
+        Next
+        For n As Integer = 1 To 3
+            Assert.Equal(filas(n - 1)(1), suma(n), 3)
+        Next
+        For Each ext As String In {".res", ".map", ".fue", ".eps", ".smx", ".B1"}
+            Assert.True(System.IO.File.Exists(b & ext), ext)
+        Next
+
+        ' A stop request during the run (the distances label changes once per source) ends it with 9.
+        Dim lbl As New Label
+        AddHandler lbl.TextChanged, Sub() CRISIS2007.Declaraciones.MATAR_CRISIS = True
+        Assert.Equal(9, Corre(lbl))
+    End Sub
 End Class
