@@ -1,4 +1,5 @@
 Imports Crisis.Graph.Graficas
+Imports Crisis.GeneralFunctions.Enumerations
 
 Public Class PlanViewTests
     <Fact>
@@ -29,5 +30,131 @@ Public Class PlanViewTests
         Assert.Equal(Color.Red.ToArgb(), g.BM.GetPixel(40, 20).ToArgb())
         Assert.Equal(Color.White.ToArgb(), g.BM.GetPixel(40, 80).ToArgb())
         Assert.Equal(Color.White.ToArgb(), g.BM.GetPixel(150, 20).ToArgb())
+    End Sub
+End Class
+
+''' <summary>
+''' The plan views of the input screens, drawn on the example model (EXAMPLE1.DAT with its map
+''' and cities).
+''' </summary>
+<Collection("HM")>
+Public Class PlanViewScreenTests
+
+    Private Shared Sub LeeEjemplo()
+        ' The built-in models as frmBas_Load sets them up; the example names one.
+        For i As Integer = 1 To Crisis.Attenuation.Attenuation.ModeloAtenuacion.NUM_MODBI
+            Crisis.Attenuation.Attenuation.ModeloAtenuacion.MODBI(i).Initialize(i)
+        Next
+        Dim destino As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(CRISIS2007.frmWelcome).Assembly.Location), "Example")
+        IO.Directory.CreateDirectory(destino)
+        For Each asc As String In IO.Directory.GetFiles(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Example"), "*.asc")
+            IO.File.Copy(asc, IO.Path.Combine(destino, IO.Path.GetFileName(asc)), True)
+        Next
+        Using f As New CRISIS2007.frmWelcome
+            GetType(CRISIS2007.frmWelcome).GetMethod("Cmdinitial_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
+        End Using
+        CRISIS2007.Declaraciones.HM = New Crisis.GeneralClasses.HazardModel
+        CRISIS2007.Declaraciones.HM.SetDataFile(IO.Path.Combine(destino, "EXAMPLE1.DAT"))
+        Dim errores() As String = CRISIS2007.Declaraciones.HM.LeeDatos()
+        Assert.True(UBound(errores) = 0, Join(errores, vbCrLf))
+        Assert.False(CRISIS2007.Declaraciones.HM.MAPA.IsEmpty)
+    End Sub
+
+    Private Shared Function Grafica(ByVal f As Form, ByVal campo As String) As GRAPH_MOS
+        Return f.GetType().GetField(campo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    End Function
+
+    ''' <summary>Number of pixels near colour c in the drawing (lines are anti-aliased).</summary>
+    Private Shared Function Pixeles(ByVal g As GRAPH_MOS, ByVal c As Color) As Integer
+        Dim n As Integer = 0
+        For x As Integer = 0 To g.BM.Width - 1
+            For y As Integer = 0 To g.BM.Height - 1
+                Dim p As Color = g.BM.GetPixel(x, y)
+                If Math.Abs(CInt(p.R) - c.R) < 90 And Math.Abs(CInt(p.G) - c.G) < 90 And Math.Abs(CInt(p.B) - c.B) < 90 Then n += 1
+            Next
+        Next
+        Return n
+    End Function
+
+    <Fact>
+    Public Sub GeometryScreenDrawsTheChosenSourcesAndDoneKeepsANewSource()
+        LeeEjemplo()
+        Dim HM = CRISIS2007.Declaraciones.HM
+        Using f As New CRISIS2007.frmGeom
+            f.Show()
+            Application.DoEvents()
+            ' Load drew the active source 1 (red) in the window of its vertices.
+            Dim g As GRAPH_MOS = Grafica(f, "G_PicFuente")
+            Assert.True(Pixeles(g, Color.Red) > 50)
+            Assert.True(CDbl(f.Txtxi.Text) < -112.5 And CDbl(f.Txtxs.Text) > -107.36)
+            ' Range 2..16 leaves source 1 out of the plan and takes the window of the others.
+            f.Optrange.Checked = True
+            f.TxtNRI.Text = "2"
+            f.Newdraw.PerformClick()
+            Assert.False(HM.Reg(1).Seleccionada)
+            Assert.True(HM.Reg(16).Seleccionada)
+            Assert.Equal(0, Pixeles(g, Color.Red))
+            Assert.True(Pixeles(g, Color.Blue) > 50)
+            Assert.True(Pixeles(Grafica(f, "G_PicGlobal"), Color.Red) > 0)
+
+            ' A new fault source with two typed vertices, kept by Done.
+            f.cmdAdd.PerformClick()
+            f.InsertRow.PerformClick()
+            f.InsertRow.PerformClick()
+            f.Grid.Item("Longitude", 0).Value = "-100" : f.Grid.Item("Latitude", 0).Value = "17" : f.Grid.Item("Depth", 0).Value = "10"
+            f.Grid.Item("Longitude", 1).Value = "-99" : f.Grid.Item("Latitude", 1).Value = "18" : f.Grid.Item("Depth", 1).Value = "20"
+            f.Option2.Checked = True
+            f.txtK3.Text = "0.0131826" : f.txtK4.Text = "1.1513"
+            ' Draw shows the typed fault at once (blue circle on its second vertex).
+            f.Newdraw.PerformClick()
+            Assert.Equal(TipoSource.Line, HM.Reg(17).TipoFuente)
+            f.cmdExit.PerformClick()
+        End Using
+        Assert.Equal(17, HM.Nreg)
+        With HM.Reg(17)
+            Assert.Equal(TipoSource.Line, .TipoFuente)
+            Assert.Equal(2, .Vertices.Nver)
+            Assert.Equal(-99.0, .Vertices.Vertice(2).x)
+            Assert.Equal(20.0, .Vertices.Vertice(2).z)
+            Assert.Equal(0.0131826, .Rrup_K1)
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub SeismicityOccurrenceAndAttenuationScreensDrawTheirPlans()
+        LeeEjemplo()
+        Dim HM = CRISIS2007.Declaraciones.HM
+        Using f As New CRISIS2007.frmDS
+            f.Show()
+            Application.DoEvents()
+            f.Optall.Checked = True
+            Dim g As GRAPH_MOS = Grafica(f, "G_PicPois")
+            Assert.True(Pixeles(g, Color.Red) > 0)
+            Assert.True(Pixeles(g, Color.Blue) > 50)
+            Assert.True(f.lblxm.Visible)
+        End Using
+        Using f As New CRISIS2007.frmModelosOcurrencia
+            f.Show()
+            Application.DoEvents()
+            ' Source 1 (Poisson) is the one scrolled to: red among the Poisson sources only.
+            Assert.True(Pixeles(Grafica(f, "G_PicPoisson"), Color.Red) > 0)
+            Assert.Equal(0, Pixeles(Grafica(f, "G_PicCaracter"), Color.Red))
+            Assert.True(Pixeles(Grafica(f, "G_PicCaracter"), Color.Blue) > 0)
+        End Using
+        Using f As New CRISIS2007.frmatte
+            ' Load calls DibujarMapa before a source is active: it only clears.
+            Dim dibuja As Reflection.MethodInfo = GetType(CRISIS2007.frmatte).GetMethod("DibujarMapa", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            dibuja.Invoke(f, New Object() {"Desde active-all", EventArgs.Empty})
+            Dim g As GRAPH_MOS = Grafica(f, "G_PicFuente")
+            Assert.Equal(0, Pixeles(g, Color.Red))
+            For i As Integer = 1 To HM.Nreg
+                HM.Reg(i).Seleccionada = True
+            Next
+            GetType(CRISIS2007.frmatte).GetField("RegActiva", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, CShort(1))
+            f.optAll.Checked = True
+            dibuja.Invoke(f, New Object() {f.Draw, EventArgs.Empty})
+            Assert.True(Pixeles(g, Color.Red) > 0)
+            Assert.True(Pixeles(g, Color.Blue) > 50)
+        End Using
     End Sub
 End Class
