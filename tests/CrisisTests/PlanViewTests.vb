@@ -45,10 +45,13 @@ Public Class PlanViewScreenTests
         For i As Integer = 1 To Crisis.Attenuation.Attenuation.ModeloAtenuacion.NUM_MODBI
             Crisis.Attenuation.Attenuation.ModeloAtenuacion.MODBI(i).Initialize(i)
         Next
+        ' Initial Tips writes next to the (possibly shadow-copied) exe, where the map and cities
+        ' files that the example names must also be.
         Dim destino As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(CRISIS2007.frmWelcome).Assembly.Location), "Example")
+        Dim origen As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Example")
         IO.Directory.CreateDirectory(destino)
-        For Each asc As String In IO.Directory.GetFiles(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Example"), "*.asc")
-            IO.File.Copy(asc, IO.Path.Combine(destino, IO.Path.GetFileName(asc)), True)
+        For Each asc As String In IO.Directory.GetFiles(origen, "*.asc")
+            If IO.Path.GetFullPath(destino) <> IO.Path.GetFullPath(origen) Then IO.File.Copy(asc, IO.Path.Combine(destino, IO.Path.GetFileName(asc)), True)
         Next
         Using f As New CRISIS2007.frmWelcome
             GetType(CRISIS2007.frmWelcome).GetMethod("Cmdinitial_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
