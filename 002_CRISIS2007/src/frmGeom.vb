@@ -647,6 +647,12 @@ Partial Friend Class frmGeom
         TxtNRI.Text = "1"
         TxtNRF.Text = CStr(HM.Nreg)
         lblciudad.Text = ""
+        ' Under Mono the auto-sized bounds labels, with their 3D border, clip their own text; the
+        ' designer's size holds the numbers.
+        For Each l As Label In New Label() {Txtxs, Txtxi, txtys, txtyi}
+            l.AutoSize = False
+            l.Size = New Size(67, 19)
+        Next
 
         ArregloApantalla()
         Newdraw_Click(Newdraw, e)
