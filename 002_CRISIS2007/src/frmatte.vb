@@ -962,6 +962,8 @@ CuelgaDibuja:
         If G_PicFuente Is Nothing Then G_PicFuente = New Crisis.Graph.Graficas.GRAPH_MOS(PicFuente)
         G_PicFuente.Limpia()
         If RegActiva >= 1 And RegActiva <= HM.Nreg Then
+            ' The region being typed in the grid is drawn as it stands.
+            If cargaforma = 1 Then PantallaAarreglo()
             ' Load marks every source selected, so Escala takes the whole range nri..nrf.
             If optAll.Checked Then nri = 1 : nrf = HM.Nreg Else nri = RegActiva : nrf = RegActiva
             Dim indgrid As Short = IIf(Checkgrid.Checked, 1, 0)
