@@ -124,6 +124,29 @@ Public Class PlanViewScreenTests
     End Sub
 
     <Fact>
+    Public Sub GeometryScreenOnANewModelDrawsNothingUntilASourceIsTyped()
+        CRISIS2007.Declaraciones.HM = New Crisis.GeneralClasses.HazardModel
+        Dim HM = CRISIS2007.Declaraciones.HM
+        Using f As New CRISIS2007.frmGeom
+            f.Show()
+            Application.DoEvents()
+            Dim g As GRAPH_MOS = Grafica(f, "G_PicFuente")
+            Assert.Equal(0, Pixeles(g, Color.Red))
+            f.cmdAdd.PerformClick()
+            f.InsertRow.PerformClick()
+            f.Grid.Item("Longitude", 0).Value = "-100" : f.Grid.Item("Latitude", 0).Value = "17" : f.Grid.Item("Depth", 0).Value = "10"
+            f.Option3.Checked = True
+            f.Newdraw.PerformClick()
+            ' A point source alone: its window is widened around the point, drawn as a red dot.
+            Assert.True(Pixeles(g, Color.Red) > 0)
+            Assert.True(CDbl(f.Txtxi.Text) < -100 And CDbl(f.Txtxs.Text) > -100)
+            f.cmdExit.PerformClick()
+        End Using
+        Assert.Equal(TipoSource.Point, HM.Reg(1).TipoFuente)
+        Assert.Equal(17.0, HM.Reg(1).Vertices.Vertice(1).y)
+    End Sub
+
+    <Fact>
     Public Sub SeismicityOccurrenceAndAttenuationScreensDrawTheirPlans()
         LeeEjemplo()
         Dim HM = CRISIS2007.Declaraciones.HM
