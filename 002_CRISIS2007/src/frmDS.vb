@@ -233,6 +233,8 @@ Friend Partial Class frmDS
         ' The summary dialog reads the stored parameters, so the current edits are saved first.
         Pantalla_a_Arreglo()
         frmModelosOcurrencia.ShowDialog()
+        ' Under Mono a dialog that closes by Hide leaves this form disabled.
+        Me.Enabled = True
     End Sub
 
     Private Sub EscribeMomRate()
