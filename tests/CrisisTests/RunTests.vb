@@ -4,8 +4,6 @@ Imports Crisis.GeneralClasses.Clases
 Imports Crisis.GeneralFunctions.Enumerations
 
 ' The program keeps its model in the global HM, which the run and the screen tests replace:
-' test classes must not run side by side.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' Issue 7: the source geometry the hazard run integrates over, and the run itself.
