@@ -3,8 +3,6 @@ Imports Crisis.GeneralClasses
 Imports Crisis.GeneralClasses.Clases
 Imports Crisis.GeneralFunctions.Enumerations
 
-' The program keeps its model in the global HM, which the run and the screen tests replace:
-
 ''' <summary>
 ''' Issue 7: the source geometry the hazard run integrates over, and the run itself.
 ''' </summary>
