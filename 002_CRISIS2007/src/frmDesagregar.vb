@@ -455,10 +455,11 @@ Friend Class frmDesagregar
     ''' Draws the magnitude-distance disaggregation of the site in txtX, txtY for intensity measure
     ''' numIt, at the intensity in txtInt or, with optRP, at the intensity whose exceedance rate is
     ''' 1/txtRP: one cell per bin, coloured by its rate relative to the largest bin and labelled
-    ''' with its share of the total, with the bin edges in picEscX and picEscY. Then draws the map
-    ''' of computation sites with the chosen site and the ticked overlays. With F_Salvar = 1 the
-    ''' chart is saved under a name asked through DialSave; with F_Salvar = 2 the chart of every
-    ''' intensity measure is drawn and saved, as name_1.ext, name_2.ext, ...
+    ''' with its share of the total when that is 0.5 % or more, with the bin edges in picEscX and
+    ''' picEscY. Then draws the map of computation sites with the chosen site and the ticked
+    ''' overlays. With F_Salvar = 1 the chart is saved under a name asked through DialSave; with
+    ''' F_Salvar = 2 the chart of every intensity measure is drawn and saved, as name_1.ext,
+    ''' name_2.ext, ...
     ''' </summary>
     Private Sub cmdDraw_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdDraw.Click
         Dim X As Double
