@@ -237,12 +237,8 @@ Friend Class points
                 .Nlo = CInt(txtNlo.Text)
                 .Nla = CInt(txtNla.Text)
             Else
-                ' A list walks its sites as Nlo points of a single line.
                 .TipoSites = TipoSitios.UNAPORCELULA
-                L.Archivo = txtArchivo.Text
                 .Site_List = L
-                .Nlo = L.NumerodeSitios
-                .Nla = 1
             End If
             .NPolGrid = Pols.Count
             ReDim .PolGrid(Pols.Count)
