@@ -169,6 +169,10 @@ Public Class HazardMapTests
             Llama(f, "Picture1_MouseMove", f.Picture1, New MouseEventArgs(MouseButtons.None, 0, P.X, P.Y, 0))
             Dim partes() As String = f.lblEstado.Text.Split("="c)
             Assert.InRange(CDbl(partes(partes.Length - 1).Replace(" yr", "")) * L(i, J, 1) / fi ^ 2, 0.999, 1.001)
+            ' The legend runs up to the largest map value: its top row reads the largest rate.
+            Llama(f, "Picture2_MouseMove", f.Picture2, New MouseEventArgs(MouseButtons.None, 0, 50, 0, 0))
+            Dim leyenda() As String = f.ToolTip.GetToolTip(f.Picture2).Split("="c)
+            Assert.InRange(CDbl(leyenda(1)) * CDbl(f.txtZmax.Text), 0.998, 1.002)
 
             Dim titulo As String = "", tip As String = "", ejes As Boolean = False
             ConModal(Of CRISIS2007.frmTasa)(
