@@ -847,8 +847,85 @@ Private Sub EscribeMapa(ByVal xmin As Double, ByVal xmax As Double, ByVal ymin A
     FileClose(NumArch)
 End Sub
 
-    Private Sub GeneraMapasBingV3()
-        Throw New NotImplementedException()
-    End Sub
+''' <summary>
+''' Guarda el mapa como mosaicos de Bing Maps junto al nombre elegido en F_Salvar: un PNG de 256 x
+''' 256 pixeles por mosaico, con ese nombre sin extensión, "_" y la quadkey (mapa.png da
+''' mapa_0231.png, ...). GBing toma los valores del mapa en los nodos de la malla; cada pixel lleva
+''' el color de la leyenda (SacaColor entre txtZmin y txtZmax) del valor interpolado en su centro, y
+''' es transparente fuera del área calculada. Niveles: del mayor en que la malla cabe en un mosaico
+''' al primero en que ocupa los pixeles de Picture1, el detalle del mapa en pantalla.
+''' </summary>
+Private Sub GeneraMapasBingV3()
+    Dim i, J, L, Lmin, Lmax, k, tx, ty, tx1, ty1, tx2, ty2, px, py As Int32
+    Dim x1, y1, x2, y2 As Long
+    Dim lat, lon, Zmin, Zmax, Lomin, Lomax, Lamin, Lamax As Double
+    Dim P As PointType
+    Dim Arch As String = F_Salvar.txtArchivo.Text
+    Dim Base As String = Arch.Substring(0, Arch.Length - IO.Path.GetExtension(Arch).Length) & "_"
+    Const T As Int32 = BingTileSystem.Mapas.TileSize
+
+    ' Escala de la leyenda, como en DibujaMapaPeligro
+    Zmin = CDbl(txtZmin.Text) : Zmax = CDbl(txtZmax.Text)
+    If Zmax <= Zmin Then Zmax = Zmin + IIf(Zmin <> 0, Math.Abs(Zmin), 1.0)
+    ' Valores del mapa (Tabla) en los nodos de la malla
+    GBing = New ModGRN(TipoVariable.Level, CShort(HM.MALLA.Nlo), CShort(HM.MALLA.Nla), HM.MALLA.Loi, HM.MALLA.Lof, HM.MALLA.Lai, HM.MALLA.Laf, Zmin, Zmax)
+    For J = 1 To HM.MALLA.Nla
+        For i = 1 To HM.MALLA.Nlo
+            GBing.SetZValue(i, J, Tabla(i, J))
+        Next i
+    Next J
+    GBing.InformaAvance("Bing tiles", 0)
+    Lomin = Math.Min(HM.MALLA.Loi, HM.MALLA.Lof) : Lomax = Math.Max(HM.MALLA.Loi, HM.MALLA.Lof)
+    Lamin = Math.Min(HM.MALLA.Lai, HM.MALLA.Laf) : Lamax = Math.Max(HM.MALLA.Lai, HM.MALLA.Laf)
+
+    ' Niveles de detalle
+    Lmin = 1 : Lmax = 23
+    For L = 1 To 23
+        BingTileSystem.Mapas.LatLongToPixelXY(Lamax, Lomin, L, x1, y1)
+        BingTileSystem.Mapas.LatLongToPixelXY(Lamin, Lomax, L, x2, y2)
+        If x2 - x1 <= T And y2 - y1 <= T Then Lmin = L
+        If x2 - x1 >= Picture1.ClientSize.Width Or y2 - y1 >= Picture1.ClientSize.Height Then Lmax = L : Exit For
+    Next L
+    Lmax = Math.Max(Lmin, Lmax)
+
+    ' Quadkeys de los mosaicos que cubren la malla en cada nivel
+    Dim Mosaicos As New List(Of String)
+    For L = Lmin To Lmax
+        BingTileSystem.Mapas.LatLongToPixelXY(Lamax, Lomin, L, x1, y1)
+        BingTileSystem.Mapas.PixelXYToTileXY(x1, y1, tx1, ty1)
+        BingTileSystem.Mapas.LatLongToPixelXY(Lamin, Lomax, L, x2, y2)
+        BingTileSystem.Mapas.PixelXYToTileXY(x2, y2, tx2, ty2)
+        For ty = ty1 To ty2
+            For tx = tx1 To tx2
+                Mosaicos.Add(BingTileSystem.Mapas.TileXYToQuadKey(tx, ty, L))
+            Next tx
+        Next ty
+    Next L
+
+    ' Un PNG por mosaico, con transparencia (ARGB)
+    Dim Pixeles(T * T - 1) As Integer
+    For k = 0 To Mosaicos.Count - 1
+        BingTileSystem.Mapas.QuadKeyToTileXY(Mosaicos(k), tx, ty, L)
+        BingTileSystem.Mapas.TileXYToPixelXY(tx, ty, x1, y1)
+        For py = 0 To T - 1
+            For px = 0 To T - 1
+                BingTileSystem.Mapas.PixelXYToLatLong(x1 + px + 0.5, y1 + py + 0.5, L, lat, lon)
+                P = New PointType(lon, lat, 0.0)
+                If HM.MALLA.PuntoFueCalculado(P) Then
+                    Pixeles(py * T + px) = SacaColor(GBing.GetZValue(P, TipoInterpolacion.BIL), Zmax, Zmin).ToArgb()
+                Else
+                    Pixeles(py * T + px) = Color.Transparent.ToArgb()
+                End If
+            Next px
+        Next py
+        Using BM As New Bitmap(T, T, Imaging.PixelFormat.Format32bppArgb)
+            Dim Datos As Imaging.BitmapData = BM.LockBits(New Rectangle(0, 0, T, T), Imaging.ImageLockMode.WriteOnly, Imaging.PixelFormat.Format32bppArgb)
+            Marshal.Copy(Pixeles, 0, Datos.Scan0, Pixeles.Length)
+            BM.UnlockBits(Datos)
+            BM.Save(Base & Mosaicos(k) & ".png", Imaging.ImageFormat.Png)
+        End Using
+        GBing.InformaAvance("Bing tile " & Mosaicos(k), 100.0 * (k + 1) / Mosaicos.Count)
+    Next k
+End Sub
 
 End Class

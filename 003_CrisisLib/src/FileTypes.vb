@@ -55,6 +55,10 @@ Namespace ERN.FileTypes
         End Sub
         ''' <summary>Progress of a long task: a message and the percentage done, 0 to 100.</summary>
         Public Event Avance(ByVal msg As String, ByVal porC As Double)
+        ''' <summary>Raises Avance for a long task that the grid's owner runs on it.</summary>
+        Public Sub InformaAvance(ByVal msg As String, ByVal porC As Double)
+            RaiseEvent Avance(msg, porC)
+        End Sub
         ''' <summary>
         ''' Reads a Surfer ASCII grid (DSAA): the word DSAA, then nx ny, xlo xhi, ylo yhi, zlo zhi, then
         ''' ny rows of nx values, the south row (ylo) first. Values of 1.70141E+38 or more are blanks
