@@ -23,8 +23,7 @@ Public Class BingTilesTests
         Assert.Equal("3", Mapas.TileXYToQuadKey(tx, ty, 1))
         Mapas.LatLongToPixelXY(45, 90, 1, px, py)
         Assert.Equal(384L, px)
-        Assert.Equal(184L, py)
-        Assert.Equal(512 * (0.5 - System.Math.Log(1 + System.Math.Sqrt(2)) / (2 * System.Math.PI)), 184.18, 2)
+        Assert.Equal(CLng(System.Math.Floor(512 * (0.5 - System.Math.Log(1 + System.Math.Sqrt(2)) / (2 * System.Math.PI)) + 0.5)), py)
         ' The poles are clipped to the edges of the map.
         Mapas.LatLongToPixelXY(90, -180, 2, px, py)
         Assert.Equal(New Long() {0, 0}, New Long() {px, py})
@@ -136,9 +135,12 @@ Public Class BingTilesTests
                 Next
             End Using
             Assert.True(dentro > 0)
-            Console.WriteLine("levels " & niveles.Min & "-" & niveles.Max & " tiles " & nombres.Count & " in " & dentro & " out " & fuera & " poly " & M.NPolGrid)
+            Assert.True(fuera > 0)
         Finally
+            ' Under Mono, Close after the modal F_Salvar leaves the form undisposed, and its tool
+            ' strip text boxes would be finalized after the display is gone.
             f.Close()
+            f.Dispose()
         End Try
     End Sub
 End Class
