@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports BingTileSystem
 Imports Crisis.Geometry
 
@@ -57,7 +56,7 @@ Public Class BingTilesTests
     <Fact>
     Public Sub SaveMapAsBingWritesTilesOfTheMapColoursOverTheGrid()
         ' The example and its rate files, as the hazard map tests prepare them.
-        GetType(HazardMapTests).GetMethod("PreparaEjemplo", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        HazardMapTests.PreparaEjemplo()
         Dim M = CRISIS2007.HM.MALLA
         Dim dir As String = IO.Path.Combine(IO.Path.GetDirectoryName(CRISIS2007.HM.SFILE), "bing")
         If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)

@@ -15,7 +15,7 @@ Public Class HazardMapTests
     End Function
 
     ' Writes the example through Initial Tips, reads it into HM and writes its rate files.
-    Private Shared Sub PreparaEjemplo()
+    Friend Shared Sub PreparaEjemplo()
         Dim bienvenida As New CRISIS2007.frmWelcome
         bienvenida.Show()
         bienvenida.Cmdinitial.PerformClick()
