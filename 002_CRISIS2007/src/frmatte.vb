@@ -940,15 +940,7 @@ CuelgaDibuja:
         ToolTip1.SetToolTip(PicFuente, "X= " & x & ", Y= " & y)
         ' The city drawn within 5 pixels of the pointer, if cities are shown.
         lblciudad.Text = ""
-        If Checkcity.Checked And Checkcity.Enabled Then
-            For i As Integer = 1 To HM.COORDCIUD.NumerodeSitios
-                Dim p As Point = G_PicFuente.LogToPix(HM.COORDCIUD.Sitio(i).Posicion.x, HM.COORDCIUD.Sitio(i).Posicion.y)
-                If System.Math.Abs(p.X - e.X) <= 5 And System.Math.Abs(p.Y - e.Y) <= 5 Then
-                    lblciudad.Text = HM.COORDCIUD.Sitio(i).Ciudad & ", " & HM.COORDCIUD.Sitio(i).Estado
-                    Exit For
-                End If
-            Next i
-        End If
+        If Checkcity.Checked And Checkcity.Enabled Then lblciudad.Text = G_PicFuente.CiudadEnPixel(HM.COORDCIUD, e.X, e.Y)
     End Sub
 
     ''' <summary>

@@ -1,14 +1,3 @@
-Imports Crisis.Geometry
-Imports Crisis.GeneralFunctions
-Imports Crisis.GeneralFunctions.Enumerations
-Imports Crisis.GeneralClasses
-Imports Crisis.GeneralClasses.Clases
-Imports Crisis.Attenuation.Attenuation
-Imports ERN.FileTypes
-Imports ERN.FileTypes.Enumeraciones
-Imports ERN.RandomFunctions
-Imports ERN.MetadatosCAPRA
-Imports ERN.HazardGrid
 Namespace Crisis.GeneralClasses.Clases
     ''' <summary>
     ''' The computation sites: a regular grid (Loi, Lai, Dlo, Dla, Nlo, Nla; Lof, Laf its last

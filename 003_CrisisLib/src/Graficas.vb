@@ -1,14 +1,3 @@
-Imports Crisis.Geometry
-Imports Crisis.GeneralFunctions
-Imports Crisis.GeneralFunctions.Enumerations
-Imports Crisis.GeneralClasses
-Imports Crisis.GeneralClasses.Clases
-Imports Crisis.Attenuation.Attenuation
-Imports ERN.FileTypes
-Imports ERN.FileTypes.Enumeraciones
-Imports ERN.RandomFunctions
-Imports ERN.MetadatosCAPRA
-Imports ERN.HazardGrid
 Namespace Crisis.Graph.Graficas
     ''' <summary>
     ''' A drawing bound to one PictureBox: an off-screen bitmap BM the size of the box's client
@@ -282,6 +271,15 @@ Namespace Crisis.Graph.Graficas
                 If conNombre Then Texto(lis.Sitio(i).Ciudad, lis.Sitio(i).Posicion.x, lis.Sitio(i).Posicion.y, c, 3, 1)
             Next
         End Sub
+
+        ''' <summary>"City, State" of the first site of the list drawn within 5 pixels of (px, py), or "".</summary>
+        Public Function CiudadEnPixel(ByVal lis As Lista, ByVal px As Integer, ByVal py As Integer) As String
+            For i As Integer = 1 To lis.NumerodeSitios
+                Dim p As Point = LogToPix(lis.Sitio(i).Posicion.x, lis.Sitio(i).Posicion.y)
+                If System.Math.Abs(p.X - px) <= 5 And System.Math.Abs(p.Y - py) <= 5 Then Return lis.Sitio(i).Ciudad & ", " & lis.Sitio(i).Estado
+            Next
+            Return ""
+        End Function
 
         ''' <summary>
         ''' The computation sites: grid nodes as small crosses and the grid-limiting polygons, or

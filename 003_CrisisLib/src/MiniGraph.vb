@@ -1,14 +1,3 @@
-Imports Crisis.Geometry
-Imports Crisis.GeneralFunctions
-Imports Crisis.GeneralFunctions.Enumerations
-Imports Crisis.GeneralClasses
-Imports Crisis.GeneralClasses.Clases
-Imports Crisis.Attenuation.Attenuation
-Imports ERN.FileTypes
-Imports ERN.FileTypes.Enumeraciones
-Imports ERN.RandomFunctions
-Imports ERN.MetadatosCAPRA
-Imports ERN.HazardGrid
 Namespace WELTEZO.MiniGraph
     ''' <summary>
     ''' Small x-y chart drawn into a PictureBox: a frame, grid lines with tick labels (linear or

@@ -1,14 +1,3 @@
-Imports Crisis.Geometry
-Imports Crisis.GeneralFunctions
-Imports Crisis.GeneralFunctions.Enumerations
-Imports Crisis.GeneralClasses
-Imports Crisis.GeneralClasses.Clases
-Imports Crisis.Attenuation.Attenuation
-Imports ERN.FileTypes
-Imports ERN.FileTypes.Enumeraciones
-Imports ERN.RandomFunctions
-Imports ERN.MetadatosCAPRA
-Imports ERN.HazardGrid
 Namespace Crisis.Attenuation.Attenuation
     ''' <summary>
     ''' One spectral ordinate: its period T (s), its units and NA intensity levels from Amin to
