@@ -647,6 +647,12 @@ Partial Friend Class frmGeom
         TxtNRI.Text = "1"
         TxtNRF.Text = CStr(HM.Nreg)
         lblciudad.Text = ""
+        ' Under Mono the auto-sized bounds labels, with their 3D border, clip their own text; the
+        ' designer's size holds the numbers.
+        For Each l As Label In New Label() {Txtxs, Txtxi, txtys, txtyi}
+            l.AutoSize = False
+            l.Size = New Size(67, 19)
+        Next
 
         ArregloApantalla()
         Newdraw_Click(Newdraw, e)
@@ -786,15 +792,7 @@ Partial Friend Class frmGeom
         ToolTip1.SetToolTip(PicFuente, "X= " & x & ", Y= " & y)
         ' The city drawn within 5 pixels of the pointer, if cities are shown.
         lblciudad.Text = ""
-        If Checkcity.Checked And Checkcity.Enabled Then
-            For i As Integer = 1 To HM.COORDCIUD.NumerodeSitios
-                Dim p As Point = G_PicFuente.LogToPix(HM.COORDCIUD.Sitio(i).Posicion.x, HM.COORDCIUD.Sitio(i).Posicion.y)
-                If System.Math.Abs(p.X - e.X) <= 5 And System.Math.Abs(p.Y - e.Y) <= 5 Then
-                    lblciudad.Text = HM.COORDCIUD.Sitio(i).Ciudad & ", " & HM.COORDCIUD.Sitio(i).Estado
-                    Exit For
-                End If
-            Next i
-        End If
+        If Checkcity.Checked And Checkcity.Enabled Then lblciudad.Text = G_PicFuente.CiudadEnPixel(HM.COORDCIUD, e.X, e.Y)
     End Sub
 
     Private Sub Picactual_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)

@@ -288,7 +288,7 @@ Friend Class frmatte
             MsgError = HM.AttMod(I).LeeTablaAtenuacion(HM.Ospec)
             If MsgError <> "" Then
                 Ok(I) = False
-                MsgBox(MsgError, MsgBoxStyle.Critical, "Error in attenuation tables")
+                MsgBox(HM.AttMod(I).NombreModelo & ": " & MsgError, MsgBoxStyle.Critical, "Error in attenuation tables")
 
             End If
         Next I
@@ -940,15 +940,7 @@ CuelgaDibuja:
         ToolTip1.SetToolTip(PicFuente, "X= " & x & ", Y= " & y)
         ' The city drawn within 5 pixels of the pointer, if cities are shown.
         lblciudad.Text = ""
-        If Checkcity.Checked And Checkcity.Enabled Then
-            For i As Integer = 1 To HM.COORDCIUD.NumerodeSitios
-                Dim p As Point = G_PicFuente.LogToPix(HM.COORDCIUD.Sitio(i).Posicion.x, HM.COORDCIUD.Sitio(i).Posicion.y)
-                If System.Math.Abs(p.X - e.X) <= 5 And System.Math.Abs(p.Y - e.Y) <= 5 Then
-                    lblciudad.Text = HM.COORDCIUD.Sitio(i).Ciudad & ", " & HM.COORDCIUD.Sitio(i).Estado
-                    Exit For
-                End If
-            Next i
-        End If
+        If Checkcity.Checked And Checkcity.Enabled Then lblciudad.Text = G_PicFuente.CiudadEnPixel(HM.COORDCIUD, e.X, e.Y)
     End Sub
 
     ''' <summary>
@@ -962,6 +954,8 @@ CuelgaDibuja:
         If G_PicFuente Is Nothing Then G_PicFuente = New Crisis.Graph.Graficas.GRAPH_MOS(PicFuente)
         G_PicFuente.Limpia()
         If RegActiva >= 1 And RegActiva <= HM.Nreg Then
+            ' The region being typed in the grid is drawn as it stands.
+            If cargaforma = 1 Then PantallaAarreglo()
             ' Load marks every source selected, so Escala takes the whole range nri..nrf.
             If optAll.Checked Then nri = 1 : nrf = HM.Nreg Else nri = RegActiva : nrf = RegActiva
             Dim indgrid As Short = IIf(Checkgrid.Checked, 1, 0)

@@ -1,14 +1,3 @@
-Imports Crisis.Geometry
-Imports Crisis.GeneralFunctions
-Imports Crisis.GeneralFunctions.Enumerations
-Imports Crisis.GeneralClasses
-Imports Crisis.GeneralClasses.Clases
-Imports Crisis.Attenuation.Attenuation
-Imports ERN.FileTypes
-Imports ERN.FileTypes.Enumeraciones
-Imports ERN.RandomFunctions
-Imports ERN.MetadatosCAPRA
-Imports ERN.HazardGrid
 Namespace WELTEZO.MiniGraph
     ''' <summary>
     ''' Small x-y chart drawn into a PictureBox: a frame, grid lines with tick labels (linear or
@@ -66,7 +55,7 @@ Namespace WELTEZO.MiniGraph
             Dim bmp As New Bitmap(ancho, alto)
             Using g As Graphics = Graphics.FromImage(bmp), letra As New Font(FontFamily.GenericSansSerif, 8)
                 g.Clear(Color.White)
-                Dim area As New Rectangle(60, 24, ancho - 75, alto - 64)
+                Dim area As New Rectangle(60, 24, ancho - 85, alto - 64)
                 Using fondo As New SolidBrush(ColorFondo)
                     g.FillRectangle(fondo, area)
                 End Using
