@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Text
-Imports System.Globalization
 Namespace ERN.FileTypes
     Public Enum TipoInterpolacion
         Bicuadrado

@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Globalization
 Namespace ERN.HazardGrid
     ''' <summary>
     ''' One earthquake scenario: its focus (km about the first vertex of source RegionOrigen, z the

@@ -1,5 +1,4 @@
 Imports CRISIS2007.Declaraciones
-Imports System.Linq
 Imports Crisis.Attenuation.Attenuation
 Imports ERN.RandomFunctions
 Imports WELTEZO.MiniGraph

@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Reflection
 Imports Crisis.GeneralClasses
 Imports Crisis.Attenuation.Attenuation
 

@@ -7,7 +7,6 @@ Imports ERN.FileTypes.Enumeraciones
 Imports ERN.RandomFunctions
 Imports ERN.HazardGrid
 Imports ERN.MetadatosCAPRA
-Imports System.Linq
 
 ''' <summary>
 ''' Issue 13: the CAPRA screen (scenario AME files) on the example model, and the AME writers.

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports CRISIS2007
 Imports Crisis.GeneralClasses
 

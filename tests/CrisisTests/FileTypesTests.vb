@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Linq
 Imports Crisis.Geometry
 Imports ERN.FileTypes
 Imports ERN.FileTypes.Enumeraciones

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Crisis.Geometry
 Imports Crisis.Graph.Graficas
 Imports Crisis.Attenuation.Attenuation

@@ -1,5 +1,3 @@
-Imports System.Collections.ObjectModel
-Imports System.Reflection
 
 ' The program keeps its model in globals (HM) and forms in default instances: tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
