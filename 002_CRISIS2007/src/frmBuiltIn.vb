@@ -107,8 +107,6 @@ Friend Class frmBuiltIn
         Dim k As Short
         ' The tab position, plus one, is the MODBI index and the TipoBuiltIn code.
         k = tabModelos.SelectedIndex + 1
-        ' A fresh model each time, so a model added before is not overwritten.
-        NewAtt = New ModeloAtenuacion
         NewAtt.Initialize(0, 0, 0)
         NewAtt.NombreModelo = txtNombre.Text
         NewAtt.TipoBuiltIn = k

@@ -288,7 +288,7 @@ Friend Class frmatte
             MsgError = HM.AttMod(I).LeeTablaAtenuacion(HM.Ospec)
             If MsgError <> "" Then
                 Ok(I) = False
-                MsgBox(HM.AttMod(I).NombreModelo & ": " & MsgError, MsgBoxStyle.Critical, "Error in attenuation tables")
+                MsgBox(MsgError, MsgBoxStyle.Critical, "Error in attenuation tables")
 
             End If
         Next I

@@ -168,7 +168,7 @@ Public Class AttenuationTests
     End Sub
 
     <Fact>
-    Public Sub BuiltInDialogGivesANewModelEachTime()
+    Public Sub BuiltInDialogModelIsStoredAsACopy()
         Using F As New CRISIS2007.frmBuiltIn
             F.tabModelos.SelectedIndex = 3
             F.optIntraslab.Checked = True
@@ -181,12 +181,14 @@ Public Class AttenuationTests
             Assert.Equal({1.0, 1.0}, {A.Parametros(1), A.Parametros(2)})
             Assert.Equal(0.00102, A.CoefUnidades)
             Assert.Equal(-3.0, A.WAmaxBI)
-            ' A second model from the same dialog leaves the first one as it was.
+            ' A second model from the same dialog leaves the one already added to the model as it was.
+            Dim H As New Crisis.GeneralClasses.HazardModel
+            H.AddAttMod(A)
             F.tabModelos.SelectedIndex = 1
             F.PantallaaArreglo()
-            Assert.NotSame(A, F.NewAtt)
             Assert.Equal(2, F.NewAtt.TipoBuiltIn)
-            Assert.Equal(4, A.TipoBuiltIn)
+            Assert.Equal(4, H.AttMod(1).TipoBuiltIn)
+            Assert.Equal(1.0, H.AttMod(1).Parametros(2))
         End Using
     End Sub
 
