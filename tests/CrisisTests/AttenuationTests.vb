@@ -168,6 +168,22 @@ Public Class AttenuationTests
     End Sub
 
     <Fact>
+    Public Sub BuiltInModelsFollowThePublishedRows()
+        ' Garcia 2005, 1.00 s row, M 7, Rcld 100 km, H 60 km: log10 Y = -1.7505 + 0.75555 M -
+        ' 0.00168 R - log10 R + 0.00296 H, R = sqrt(100^2 + (0.0075 10^(0.507 M))^2).
+        Dim V As VariableAleatoria = BuiltIn(3).Calaca(1.0, 7, 100, 60)
+        Assert.Equal(33.6774, V.Central, 3)
+        Assert.Equal(0.27728 * System.Math.Log(10), V.Dispersion, 9)
+        ' SEA99 rock, 1.00 s row, M 7, r 10 km: PSV = 10^(2.276 + 0.45 - 0.014 - 1.083 log10
+        ' sqrt(10^2 + 6.01^2)) cm/s, PSA = PSV 2 pi / T / 981 g.
+        V = BuiltIn(2, 0).Calaca(1.0, 7, 10, 0)
+        Assert.Equal(0.230670, V.Central, 5)
+        Assert.Equal(0.693, V.Dispersion, 9)
+        ' A&S 1997, 4.0 s: sigma = b5 - b6 (M - 5) = 0.88 - 0.092 * 2 for M 7.
+        Assert.Equal(0.696, BuiltIn(1, 0, 0, 0).Calaca(4.0, 7, 30, 10).Dispersion, 9)
+    End Sub
+
+    <Fact>
     Public Sub BuiltInDialogModelIsStoredAsACopy()
         Using F As New CRISIS2007.frmBuiltIn
             F.tabModelos.SelectedIndex = 3
