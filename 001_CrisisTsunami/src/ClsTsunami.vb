@@ -202,6 +202,8 @@ Public Class Tsunami
         ReDim Alturas(UBound(Costa))
 
         IntCalculo = GetCloserPoint(Esc.Hipocentro, Batimetria)
+        ' GetCloserPoint found no point inside the bathymetry: nothing to integrate, every height stays 0.
+        If IntCalculo Is Nothing Then Return Alturas
         Dist = PointType.DistanceKm(IntCalculo, Esc.Hipocentro)
         ' The 600 km cutoff is measured from the hypocentre to the nearest point found by
         ' GetCloserPoint, not to any coast site. Beyond it every height stays 0.

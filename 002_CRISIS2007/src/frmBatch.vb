@@ -158,6 +158,8 @@ Partial Public Class frmBatch
             ReDim Intensidades(Crisis.Attenuation.Attenuation.Ordenadas.NA, HM.NT)
             For n = 1 To HM.MALLA.Nla
                 For N1 = 1 To HM.MALLA.Nlo
+                    ' The run writes .gra blocks only for the sites inside the reducing polygons.
+                    If HM.MALLA.DentroPoligonosReductores(HM.MALLA.LongLat(N1, n)) = 0 Then Continue For
                     ReDim Lambda1(Crisis.Attenuation.Attenuation.Ordenadas.NA, HM.NT)
                     ReDim Lambda2(Crisis.Attenuation.Attenuation.Ordenadas.NA, HM.NT)
 

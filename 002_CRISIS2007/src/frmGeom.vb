@@ -206,8 +206,8 @@ Partial Friend Class frmGeom
 
         regant = Combonom.SelectedIndex + 1
         ' Returns early when the index was set by code to the current source, so the screen is not
-        ' saved and reloaded over itself.
-        If regant = regActiva Then Exit Sub
+        ' saved and reloaded over itself, and when no item is selected (Mono's RemoveAt in Rename).
+        If regant = regActiva Or regant = 0 Then Exit Sub
         ' Must run before regActiva changes, or the grid edits would be written into the newly
         ' selected source.
         PantallaAarreglo()

@@ -419,8 +419,8 @@ Partial Class frmPeligro
         Me.Controls.Add(Me.Picture2)
         Me.Controls.Add(Me.lblEstado)
         Me.Controls.Add(Me.ToolStrip1)
-        Me.Controls.Add(Me.Picture1)
         Me.Controls.Add(Me.GroupErrores)
+        Me.Controls.Add(Me.Picture1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Margin = New System.Windows.Forms.Padding(2)
         Me.MaximizeBox = False

@@ -379,6 +379,8 @@ Namespace Crisis.GeneralClasses
                     Else
                         A.NombreModelo = s
                         A.TipoBuiltIn = 0
+                        ' Read now, so that its distance type is known before any intensity is asked for.
+                        A.LeeTablaAtenuacion(Ospec)
                     End If
                     ReDim Preserve AttMod(i)
                     AttMod(i) = A

@@ -105,8 +105,8 @@ Public Class BatchTests
         Assert.Equal(0.0685521, BitConverter.ToSingle(b, 4), 4)
     End Sub
 
-    ' Two branches of a one-source model on a 2-site grid, with a built-in attenuation model;
-    ' the second doubles the source's rate. The batch file names them relative to its folder,
+    ' Two branches of a one-source model on a 2-site grid whose reducing polygon holds only the
+    ' first site, with a built-in attenuation model; the second doubles the source's rate. The batch file names them relative to its folder,
     ' with their weights.
     Private Shared Function PreparaLote(ByVal d As String) As String
         ' The built-in attenuation models are set up by the main window's Load.
@@ -114,11 +114,11 @@ Public Class BatchTests
             ModeloAtenuacion.MODBI(k).Initialize(k)
         Next
         Dim modelo As String() = {"[CRISIS2007 format. Be careful when editing this file by hand]", "1,1,0,0,0,0,0,0", "Batch test", "1,1,1,5",
-            "0.1,1,1000,gal", "200,3,11,100,200,500,1000,5000", "-100,17,0.5,0.5,2,1", "0", "BUILT-INGarcia 2005", "3,0,1",
+            "0.1,1,1000,gal", "200,3,11,100,200,500,1000,5000", "-100,17,0.5,0.5,2,1", "1", "4", "-100.2,16.8", "-99.8,16.8", "-99.8,17.2", "-100.2,17.2", "BUILT-INGarcia 2005", "3,0,1",
             "Fuente", "1,0,1,True,0.003809254,1.151293", "4", "-100.5,16.5,20", "-99.5,16.5,20", "-99.5,17.5,20", "-100.5,17.5,20",
             "1.0,2.0,0.1,7.5,0.1,7.2,4.5", "0", "Empty", "Empty"}
         File.WriteAllLines(Path.Combine(d, "b1.DAT"), modelo)
-        modelo(17) = "2.0,2.0,0.1,7.5,0.1,7.2,4.5"
+        modelo(22) = "2.0,2.0,0.1,7.5,0.1,7.2,4.5"
         File.WriteAllLines(Path.Combine(d, "b2.DAT"), modelo)
         File.WriteAllLines(Path.Combine(d, "lote.txt"), {"b1.DAT, 0.4", "", "b2.DAT, 0.6"})
         CRISIS2007.HM = New HazardModel
@@ -155,10 +155,11 @@ Public Class BatchTests
         Assert.Same(anterior, CRISIS2007.HM)
         Assert.True(File.Exists(Path.Combine(d, "b1.gra")) And File.Exists(Path.Combine(d, "b2.gra")), String.Join(" | ", log))
         Assert.Equal(2, log.FindAll(Function(l) l.StartsWith("Finished")).Count)
-        ' Combined file: the branch banner, then per site its line and per period a label and
-        ' NA rows of intensity, mean, variance and the five percentiles.
+        Assert.True(log.Exists(Function(l) l.StartsWith("Logic-tree combination written")), String.Join(" | ", log))
+        ' Combined file: the branch banner, then per site inside the polygon its line and per period
+        ' a label and NA rows of intensity, mean, variance and the five percentiles.
         Dim comb() As String = File.ReadAllLines(Path.Combine(d, "lote_LogicTree.gra"))
-        Assert.Equal(7 + 2 * (1 + 1 + 5), comb.Length)
+        Assert.Equal(7 + 1 + 1 + 5, comb.Length)
         Assert.Equal("INTENSITY 1", comb(8))
         Dim g1() As String = File.ReadAllLines(Path.Combine(d, "b1.gra"))
         Dim g2() As String = File.ReadAllLines(Path.Combine(d, "b2.gra"))

@@ -266,6 +266,15 @@ Public Class CapraTests
     End Sub
 
     <Fact>
+    Public Sub TsunamiScenarioWithNoBathymetryAroundItGetsNoHeight()
+        Dim T As New Crisis.Tsunami.Tsunami
+        ReDim T.Costa(2)
+        Dim B As New ModGRN(TipoVariable.Level, 3, 2, -100, -99, 17, 17.5, 0, 0)
+        Dim A() As Double = T.CalculaAlturas(New Crisis.Tsunami.EscenarioTsunami(New PointType(-90, 10, 20), 8, 0.01, "far"), B)
+        Assert.Equal(New Double() {0, 0, 0}, A)
+    End Sub
+
+    <Fact>
     Public Sub SingleScenarioPickedOnTheMapIsLocatedAndWritten()
         Dim f As frmCAPRA = AbreEjemplo()
         Try

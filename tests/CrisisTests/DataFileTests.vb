@@ -72,7 +72,7 @@ Public Class DataFileTests
         Assert.Equal(-98.5, H.MALLA.Lof, 9) : Assert.Equal(18.5, H.MALLA.Laf, 9)
         Assert.Equal(21, H.MALLA.PolGrid(1).Nver)
         Assert.EndsWith("Guerrerov2.atn", H.AttMod(3).NombreModelo)
-        Assert.Equal(0, H.AttMod(3).TipoBuiltIn)
+        Assert.Equal(0, H.AttMod(3).TipoBuiltIn) : Assert.Equal(TipoDistancia.RUPTURA, H.AttMod(3).TipoDis)
         Assert.Equal(1, H.AttMod(5).TipoBuiltIn) : Assert.Equal("A&S Other not HW Rock", H.AttMod(5).NombreModelo)
         Assert.Equal(2.0, H.AttMod(5).Parametros(1)) : Assert.Equal(1.0, H.AttMod(5).CoefUnidades)
         With H.Reg(1)
