@@ -558,10 +558,11 @@ Friend Class frmatte
         ' the grid.
         PantallaAarreglo()
 
-        ' Polygons after the active one are copied down one place before the last slot is removed.
-        ' The last remaining polygon then becomes active, or 0 when none remain.
+        ' Polygons after the active one, with their models, are copied down one place before the
+        ' last slot is removed. The last remaining polygon then becomes active, or 0 when none remain.
         For I = PolActivo To HM.Reg(RegActiva).Npolate - 1
             HM.Reg(RegActiva).PolAte(I).IgualaCon(HM.Reg(RegActiva).PolAte(I + 1))
+            HM.Reg(RegActiva).Imo(I) = HM.Reg(RegActiva).Imo(I + 1)
         Next
         HM.Reg(RegActiva).RedimPoligonos(HM.Reg(RegActiva).Npolate - 1)
         PolActivo = HM.Reg(RegActiva).Npolate
@@ -580,8 +581,8 @@ Friend Class frmatte
 
         Dim I As Short = CShort(Combonom.SelectedIndex + 1)
         ' Returning here stops the save-and-reload cycle when ArregloApantalla sets SelectedIndex
-        ' itself.
-        If I = PolActivo Then Exit Sub
+        ' itself, and when no item is selected (Mono's RemoveAt in Rename).
+        If I = PolActivo Or I = 0 Then Exit Sub
         PantallaAarreglo()
         PolActivo = I
         ArregloApantalla()

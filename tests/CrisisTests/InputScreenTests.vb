@@ -264,6 +264,34 @@ Public Class InputScreenTests
     End Sub
 
     <Fact>
+    Public Sub DeleteRegionKeepsTheModelsOfTheRegionsThatRemain()
+        Declaraciones.HM = LeeEjemplo()
+        ' The example source with two special regions: Ley_especial_DF (model 2), Zona_Guerrero (3).
+        Dim i As Integer = Array.FindIndex(Declaraciones.HM.Reg, Function(R) R IsNot Nothing AndAlso R.Npolate = 2)
+        Using f = Muestra(New frmatte)
+            f.numRegActiva.Value = i
+            ' Delete region asks for confirmation: Yes.
+            Dim reloj As New Timer With {.Interval = 100}
+            AddHandler reloj.Tick, Sub()
+                                       For Each d As Form In Application.OpenForms
+                                           If Not d.Modal Then Continue For
+                                           For Each b As Control In d.Controls
+                                               If TypeOf b Is Button AndAlso b.Text.Contains("Yes") Then reloj.Stop() : CType(b, Button).PerformClick() : Exit Sub
+                                           Next
+                                       Next
+                                   End Sub
+            reloj.Start()
+            f.cmdDelPol.PerformClick()
+            reloj.Stop()
+        End Using
+        With Declaraciones.HM.Reg(i)
+            Assert.Equal(1, .Npolate)
+            Assert.Equal("Zona_Guerrero", .PolAte(1).NombrePol)
+            Assert.Equal(3, .Imo(1))
+        End With
+    End Sub
+
+    <Fact>
     Public Sub SummaryScreenListsEachSourceWithItsModels()
         Declaraciones.HM = New HazardModel
         Declaraciones.HM.AddRegion(Fuente("North"))
