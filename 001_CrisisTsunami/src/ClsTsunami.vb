@@ -312,7 +312,8 @@ Public Class Tsunami
         Dim Laux As Double, punto1 As PointType
 
         ' Bisection along the chosen direction between the last ring without a positive value
-        ' (ra) and the first with one (rb). It stops when the grid value is within 1 of zero.
+        ' (ra) and the first with one (rb). It stops when the grid value is within 1 of zero, or
+        ' when the bracket has closed (a hypocentre on land: the search ends at the hypocentre).
         Do
 
             Laux = (ra + rb) / 2
@@ -325,7 +326,7 @@ Public Class Tsunami
             GetCloserPoint = Foco + punto1
             GetCloserPoint.z = Batimetria.GetZValue(GetCloserPoint, TipoInterpolacion.Bicuadrado)
 
-            If Math.Abs(GetCloserPoint.z) < 1 Then Exit Function
+            If Math.Abs(GetCloserPoint.z) < 1 Or rb - ra < 0.000001 Then Exit Function
 
             If GetCloserPoint.z < 0 Then
                 ra = Laux

@@ -266,12 +266,20 @@ Public Class CapraTests
     End Sub
 
     <Fact>
-    Public Sub TsunamiScenarioWithNoBathymetryAroundItGetsNoHeight()
+    Public Sub TsunamiScenarioOffTheBathymetryGetsNoHeightAndOneOnLandEndsItsSearch()
         Dim T As New Crisis.Tsunami.Tsunami
         ReDim T.Costa(2)
-        Dim B As New ModGRN(TipoVariable.Level, 3, 2, -100, -99, 17, 17.5, 0, 0)
+        Dim B As New ModGRN(TipoVariable.Level, 3, 3, -100, -99, 17, 18, 0, 0)
         Dim A() As Double = T.CalculaAlturas(New Crisis.Tsunami.EscenarioTsunami(New PointType(-90, 10, 20), 8, 0.01, "far"), B)
         Assert.Equal(New Double() {0, 0, 0}, A)
+        ' All land around the hypocentre: the nearest point found is the hypocentre itself.
+        For c As Integer = 1 To 3
+            For r As Integer = 1 To 3
+                B.SetZValue(c, r, 500)
+            Next
+        Next
+        Dim P As PointType = T.GetCloserPoint(New PointType(-99.5, 17.5, 20), B)
+        Assert.Equal(-99.5, P.x, 4) : Assert.Equal(17.5, P.y, 4)
     End Sub
 
     <Fact>
