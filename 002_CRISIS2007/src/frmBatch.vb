@@ -141,6 +141,7 @@ Partial Public Class frmBatch
 
         ReDim Ifile(Celdas)
 
+        Try
         ' All branch files are opened at once and read in step, so they must share the same grid,
         ' intensity count and ordinates. Only the first file's 7 header lines are copied.
         For I = 1 To Celdas
@@ -154,7 +155,6 @@ Partial Public Class frmBatch
             Next
         Next
 
-        Try
             ReDim Intensidades(Crisis.Attenuation.Attenuation.Ordenadas.NA, HM.NT)
             For n = 1 To HM.MALLA.Nla
                 For N1 = 1 To HM.MALLA.Nlo

@@ -41,6 +41,9 @@ Public Class BatchTests
         Ordenadas.NA = 2
         Dim salida As String = Path.Combine(d, "comb.gra")
         Using f As New CRISIS2007.frmBatch
+            ' A missing branch fails with a message and leaves b1.gra closed for the next combination.
+            Dim fallo = Llama(f, "LogicTreeCombination", salida, New String() {"", Path.Combine(d, "b1.DAT"), Path.Combine(d, "nothere.DAT")}, New Double() {0, 0.25, 0.75})
+            Assert.StartsWith("Errors while computing logic-tree combination: Could not find file", CStr(fallo))
             Dim res = Llama(f, "LogicTreeCombination", salida, New String() {"", Path.Combine(d, "b1.DAT"), Path.Combine(d, "b2.DAT")}, New Double() {0, 0.25, 0.75})
             Assert.Equal("", res)
         End Using
