@@ -150,11 +150,13 @@ Public Class Tsunami
                 Puntomar = Costa(i).Coordenadas + integracion * factor
                 Puntomar.z = Bati.GetZValue(Puntomar, TipoInterpolacion.Bicuadrado)
                 TrozoTierra = (Puntomar.z <= 0.0#)
-                If TrozoTierra Then
+                If TrozoTierra Or Double.IsNaN(Puntomar.z) Then
                     Exit Do
                 End If
                 distanciasPtoInt += 1
             Loop
+            ' A seaward line that leaves the grid before reaching the sea leaves the slope at 0.
+            If Double.IsNaN(Puntomar.z) Then Continue For
 
             IntCalculo = New PointType(Puntomar)
             elevacionSuperior = IntCalculo.z
@@ -167,6 +169,14 @@ Public Class Tsunami
                 Puntomar.z = Bati.GetZValue(Puntomar, TipoInterpolacion.Bicuadrado)
                 TrozoTierra = (Puntomar.z > elevacionSuperior)
                 If TrozoTierra Then
+                    Exit Do
+                End If
+                ' Leaving the grid ends the descent at the last step sampled on it; with no
+                ' descent at all the slope stays 0.
+                If Double.IsNaN(Puntomar.z) Then
+                    If elevacionSuperior = IntCalculo.z Then Continue For
+                    Puntomar = Costa(i).Coordenadas + integracion * delta * (distanciasPtoInt - 1)
+                    Puntomar.z = elevacionSuperior
                     Exit Do
                 End If
                 distanciasPtoInt += 1
@@ -263,11 +273,10 @@ Public Class Tsunami
     ' dado a una batimetria
     ' ------------------------------------------------------------------
     Public Function GetCloserPoint(ByVal Foco As PointType, ByVal Batimetria As ModGRN) As PointType
-        Const NUMDIRECCIONES As Integer = 20
+        Const NUMDIRECCIONES As Integer = 40
 
-        ' Twenty directions 9 degrees apart cover 0 to 171 degrees only, so the search runs
-        ' through one half-plane around the focus.
-        Dim PaP As Double = Math.PI / NUMDIRECCIONES
+        ' Forty directions 9 degrees apart cover the whole circle around the focus.
+        Dim PaP As Double = 2 * Math.PI / NUMDIRECCIONES
         Dim dir() As Double
         Dim i As Integer
         ReDim dir(NUMDIRECCIONES)

@@ -280,6 +280,34 @@ Public Class CapraTests
         Next
         Dim P As PointType = T.GetCloserPoint(New PointType(-99.5, 17.5, 20), B)
         Assert.Equal(-99.5, P.x, 4) : Assert.Equal(17.5, P.y, 4)
+        ' Land only to the south of the hypocentre: the coast is found there.
+        Dim S As New ModGRN(TipoVariable.Level, 5, 5, -100, -99, 17, 18, 0, 0)
+        For c As Integer = 1 To 5
+            For r As Integer = 1 To 5
+                S.SetZValue(c, r, (2.5 - r) * 100)
+            Next
+        Next
+        P = T.GetCloserPoint(New PointType(-99.5, 17.6, 20), S)
+        Assert.NotNull(P)
+        Assert.True(P.y < 17.6 And System.Math.Abs(P.z) < 1)
+    End Sub
+
+    <Fact>
+    Public Sub TsunamiSeaSlopeEndsAtTheGridEdge()
+        ' Columns 1-2 are land all the way south; columns 3-5 descend southward to the grid edge.
+        Dim B As New ModGRN(TipoVariable.Level, 5, 5, -100, -99, 17, 18, 0, 0)
+        For c As Integer = 1 To 5
+            For r As Integer = 1 To 5
+                B.SetZValue(c, r, If(c <= 2, 10, (r - 3) * 100))
+            Next
+        Next
+        Dim T As New Crisis.Tsunami.Tsunami
+        ReDim T.Costa(2)
+        T.Costa(1) = New Crisis.Tsunami.SitioTsunami(New PointType(-100, 17.5, 0), New PointType(-100, 17.75, 0), 0, 1)
+        T.Costa(2) = New Crisis.Tsunami.SitioTsunami(New PointType(-99, 17.5, 0), New PointType(-99, 17.75, 0), 0, 1)
+        T.CalculaPendientes(B)
+        Assert.Equal(0, T.Costa(1).PendienteMar)
+        Assert.Equal(200 / (1000 * PointType.DistanceKm(New PointType(-99, 17.5, 0), New PointType(-99, 17, 0))), T.Costa(2).PendienteMar, 9)
     End Sub
 
     <Fact>
