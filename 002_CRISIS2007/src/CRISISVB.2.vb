@@ -57,6 +57,7 @@ Partial Module CRISISVB
     Dim delfun As Double
     Dim EMu As Double
     Dim Mplu1 As Double
+    Dim Xmin0, Xmax0 As Double, Truncada0 As Boolean   'Own limits of an attenuation variable, kept while it is cut
     Dim Percentil As Double
     Dim DMt_T As Double
     Dim ProbMensual As Double
@@ -332,6 +333,9 @@ Partial Module CRISISVB
                             FrecAcu(Im) = Frec(Im) * ProbMensual
 
                             If HM.FILEEPS = 1 Then
+                              ' The cut is undone after the percentiles, so later levels read the
+                              ' model's own distribution.
+                              Xmin0 = A(Im).Xmin : Xmax0 = A(Im).Xmax : Truncada0 = A(Im).Truncada
                               For Idis = 1 To nPercentiles
                                 ' Mplu1 is 1, 1.5, 2, ... for Idis = 1, 2, 3, ... The distribution
                                 ' is cut at the median times exp(Mplu1 * dispersion).
@@ -342,6 +346,7 @@ Partial Module CRISISVB
                                 ProbMensual = A(Im).ProbEx(Sfoc_doc)
                                 P_Unitaria_Total(Im, Idis) = ProbMensual * facmagm
                               Next
+                              A(Im).Xmin = Xmin0 : A(Im).Xmax = Xmax0 : A(Im).Truncada = Truncada0
                             End If
                           Next
 
@@ -362,9 +367,9 @@ Partial Module CRISISVB
                           ' Disaggregation only if FILEDES enabled
                           If HM.FILEDES = 1 Then
 
-                            ' CInt rounds to the nearest bin. With Loi=0 and Dlo=10, a distance of
-                            ' 16 gives 2.6, which goes to bin 3.
-                            Ir_des = CInt((GetFH.Focos(i_focosatte).DistDesagrega - MallaDes.Loi) / MallaDes.Dlo + 1)
+                            ' Int floors before the bin is added, so a distance of 16 with Loi=0 and
+                            ' Dlo=10 goes to bin 2.
+                            Ir_des = CInt(Int((GetFH.Focos(i_focosatte).DistDesagrega - MallaDes.Loi) / MallaDes.Dlo) + 1)
                             ' Distances outside the mesh are clamped into the first or last bin
                             ' instead of being dropped.
                             If Ir_des > HazardModel.NrDes Then Ir_des = HazardModel.NrDes
@@ -480,6 +485,7 @@ Partial Module CRISISVB
                         FrecAcu(Im) = Frec(Im) * ProbMensual
 
                         If HM.FILEEPS = 1 Then
+                          Xmin0 = A(Im).Xmin : Xmax0 = A(Im).Xmax : Truncada0 = A(Im).Truncada
                           For Idis = 1 To nPercentiles
                             Mplu1 = 1 + (Idis - 1) * 0.5
                             A(Im).Xmin = 0.0
@@ -488,6 +494,7 @@ Partial Module CRISISVB
                             ProbMensual = A(Im).ProbEx(Sfoc_doc)
                             P_Unitaria_Total(Im, Idis) = ProbMensual * facmagm
                           Next
+                          A(Im).Xmin = Xmin0 : A(Im).Xmax = Xmax0 : A(Im).Truncada = Truncada0
                         End If
                       Next
 

@@ -743,6 +743,7 @@ Partial Module CRISISVB
 
 
                             TiempoRegion = Microsoft.VisualBasic.Timer - TiempoRegion
+                            If TiempoRegion < 0 Then TiempoRegion += 86400
 
                             If HM.FILERES = 1 And DistMin.NumFocos > 0 Then
 
@@ -1041,6 +1042,8 @@ Partial Module CRISISVB
 
                     ' Elapsed time is kept in minutes. Only valid sites add to TOT_TIME.
                     TIMELocal = (Microsoft.VisualBasic.Timer - TiempoInicial) / 60
+                    ' Timer restarts at midnight, so a negative span has crossed it.
+                    If TIMELocal < 0 Then TIMELocal += 1440
                     TOT_TIME = TOT_TIME + TIMELocal
 
                     'To generate the output message

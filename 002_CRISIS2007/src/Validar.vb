@@ -94,6 +94,7 @@ Private Sub CmdRun_Click(ByVal eventSender As System.Object, ByVal eventArgs As 
 
     My.Application.DoEvents()
     Me.cmdExit.Enabled = True
+    Me.cmdSave.Enabled = True
 
 End Sub
 

@@ -258,6 +258,8 @@ Partial Friend Class frmBas
                 Me.Text = NOMBRE_VER & " - " & HM.NomSinPathNiExt
             Else
                 MsgBox("Errors reading data file: " & Join(errores, vbCrLf), MsgBoxStyle.Critical, "Data file")
+                ' The half-read model is dropped, so a later Save cannot write it over the file.
+                HM = New Crisis.GeneralClasses.HazardModel
                 InicializaBotones("Nuevo")
                 Me.Text = NOMBRE_VER
             End If

@@ -208,6 +208,9 @@ Partial Public Class frmBatch
                             ' Sigma here is the squared coefficient of variation, not a standard
                             ' deviation.
                             Sigma = Sigma2 / Mu / Mu
+                            ' With every branch at zero rate there is no spread, and the median
+                            ' and percentiles are 0.
+                            If Mu = 0 Then Sigma = 0
 
                             ' Lognormal fit with the same mean and variance. For Sigma = 0.25,
                             ' SigmaLn = sqrt(ln 1.25) ≈ 0.472, and with Mu = 2 the median ≈

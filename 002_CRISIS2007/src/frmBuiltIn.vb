@@ -46,7 +46,7 @@ Friend Class frmBuiltIn
         '-----Pasa los datos guardados en el arreglo a la pantalla
         If N = 0 Then
             '-----Si es el modelo 0, mete valores por defecto
-            tabModelos.TabPages.Item(0).Select()
+            tabModelos.SelectedIndex = 0
             txtNombre.Text = "Model 0"
             txtTrunc.Text = "0"
             txtUnidades.Text = "1"

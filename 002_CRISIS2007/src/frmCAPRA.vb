@@ -165,9 +165,12 @@ Public Class frmCAPRA
         FileOpen(NumArchivoESC, HM.NomSinExt & ".ESC", OpenMode.Output)
 
         Print(NumArchivoESC, " 1   1   1")
-        ' The count line is UBound(Esce), the total of all scenarios. Only active scenarios are
-        ' written as rows.
-        PrintLine(NumArchivoESC, UBound(Esce))
+        ' The count is that of the active scenarios, the only ones written as rows.
+        Dim NumActivos As Integer = 0
+        For i = 1 To UBound(Esce)
+            If Esce(i).Active Then NumActivos += 1
+        Next
+        PrintLine(NumArchivoESC, NumActivos)
 
         'Escritura
         List1.Items.Add("Generating scenario description file...")

@@ -1,6 +1,7 @@
 Partial Public Class frmCuadrito
     Private Sub frmCuadrito_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
-        Dim p1 As Point = Location
+        ' The drag's starting corner in screen coordinates, left in Tag by frmPeligro.
+        Dim p1 As Point = Tag
         Dim P2 As Point = PointToScreen(e.Location)
         Dim p3 As New Point
         ' Taking the smaller of each coordinate puts the corner top-left for any cursor direction.

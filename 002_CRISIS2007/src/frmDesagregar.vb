@@ -240,6 +240,7 @@ Friend Class frmDesagregar
 
 		Iarch = FreeFile()
 		FileOpen(Iarch, F_ArchDes, OpenMode.Input)
+        Try
 		For I = 1 To 7
 			Lectura = LineInput(Iarch)
 		Next
@@ -256,7 +257,6 @@ Friend Class frmDesagregar
 		ReDim F_Mdes(Npos)
 		' All arrays are indexed from 1. The third index of F_Desa is the intensity ordinate.
 		ReDim F_Desa(Npos, Nret, Ordenadas.NA)
-        Try
             Do
                 Lectura = LineInput(Iarch)
                 Xaux = CDbl(Mid(Lectura, 1, 10))
@@ -415,7 +415,8 @@ Friend Class frmDesagregar
 		Dim F_Int As Double
 		Dim F_It As Integer
 
-		F_Int = CDbl(txtInt.Text)
+		' Text that is not a number is taken as 0, and so brought into range like any other value.
+		If IsNumeric(txtInt.Text) Then F_Int = CDbl(txtInt.Text)
         F_It = Convert.ToInt32(numIt.Value)
 		' Clamps the intensity to the range of the currently selected measure.
 		If F_Int < HM.Ospec(F_It).Amin Then
@@ -429,8 +430,8 @@ Friend Class frmDesagregar
 	Private Sub txtRP_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtRP.Validating
 		Dim F_RP As Double
 
-		F_RP = CDbl(txtRP.Text)
-		' Non-positive return periods are replaced by 1.
+		If IsNumeric(txtRP.Text) Then F_RP = CDbl(txtRP.Text)
+		' Non-positive return periods, and text that is not a number, are replaced by 1.
 		If F_RP <= 0 Then
 			txtRP.Text = "1"
 		End If

@@ -123,15 +123,20 @@ Partial Friend Class frmGeom
 
         ' The K pair is read from the text boxes of the checked type only. A point source keeps
         ' whatever K values it had.
+        ' A pair with a box that is not a number stays as stored.
         If Me.Option1.Checked = True Then
             HM.Reg(regActiva).TipoFuente = TipoSource.Area
-            HM.Reg(regActiva).Rrup_K1 = Me.txtK1.Text
-            HM.Reg(regActiva).Rrup_K2 = Me.txtK2.Text
+            If IsNumeric(Me.txtK1.Text) And IsNumeric(Me.txtK2.Text) Then
+                HM.Reg(regActiva).Rrup_K1 = Me.txtK1.Text
+                HM.Reg(regActiva).Rrup_K2 = Me.txtK2.Text
+            End If
         End If
         If Me.Option2.Checked = True Then
             HM.Reg(regActiva).TipoFuente = TipoSource.Line
-            HM.Reg(regActiva).Rrup_K1 = Me.txtK3.Text
-            HM.Reg(regActiva).Rrup_K2 = Me.txtK4.Text
+            If IsNumeric(Me.txtK3.Text) And IsNumeric(Me.txtK4.Text) Then
+                HM.Reg(regActiva).Rrup_K1 = Me.txtK3.Text
+                HM.Reg(regActiva).Rrup_K2 = Me.txtK4.Text
+            End If
         End If
         If Me.Option3.Checked = True Then
             HM.Reg(regActiva).TipoFuente = TipoSource.Point
@@ -567,23 +572,29 @@ Partial Friend Class frmGeom
     End Sub
 
     ''' <summary>
-    ''' Leaving either box writes both values, so the stored pair always matches the fault boxes.
+    ''' Leaving either box writes both values, so the stored pair always matches the fault boxes
+    ''' while both hold numbers.
     ''' </summary>
     Private Sub txtK3_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtK3.Leave, txtK4.Leave
+        If Not (IsNumeric(Me.txtK3.Text) And IsNumeric(Me.txtK4.Text)) Then Exit Sub
         HM.Reg(regActiva).Rrup_K1 = Me.txtK3.Text
         HM.Reg(regActiva).Rrup_K2 = Me.txtK4.Text
     End Sub
 
     ''' <summary>
-    ''' Leaving either box writes both values, so the stored pair always matches the area boxes.
+    ''' Leaving either box writes both values, so the stored pair always matches the area boxes
+    ''' while both hold numbers.
     ''' </summary>
     Private Sub txtK1_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtK2.Leave, txtK1.Leave
+        If Not (IsNumeric(Me.txtK1.Text) And IsNumeric(Me.txtK2.Text)) Then Exit Sub
         HM.Reg(regActiva).Rrup_K1 = Me.txtK1.Text
         HM.Reg(regActiva).Rrup_K2 = Me.txtK2.Text
     End Sub
 
     Private Sub ImpShape(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSHP.Click
         Dim nRegOld As Short = HM.Nreg
+        ' The current source's edits are stored before the screen is loaded again.
+        PantallaAarreglo()
         importShape.Importa("Fuentes", regActiva)
 
         ' After the import the last source becomes active.

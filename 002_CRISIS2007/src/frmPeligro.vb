@@ -427,6 +427,7 @@ Private Sub Picture1_MouseDown(ByVal sender As Object, ByVal e As System.Windows
     ' frmCuadrito
     If ZoomSquare.CheckState <> Windows.Forms.CheckState.Checked Then Exit Sub
     Me.P_Inicial = e.Location
+    frmCuadrito.Tag = Picture1.PointToScreen(e.Location)
     frmCuadrito.Width = 1
     frmCuadrito.Height = 1
     frmCuadrito.Show()

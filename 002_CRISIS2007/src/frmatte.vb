@@ -441,9 +441,13 @@ Friend Class frmatte
     End Sub
 
     Private Sub InsertRow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles InsertRow.Click
-        ' Inserts after the current row. lblNV must follow, because PantallaAarreglo sizes the
-        ' grid from it.
-        Grid.Rows.Insert(Grid.CurrentRow.Index + 1)
+        ' Inserts after the current row, or appends when there is none. lblNV must follow,
+        ' because PantallaAarreglo sizes the grid from it.
+        If Grid.CurrentRow Is Nothing Then
+            Grid.Rows.Add()
+        Else
+            Grid.Rows.Insert(Grid.CurrentRow.Index + 1)
+        End If
         lblNV.Text = Grid.RowCount
 
     End Sub

@@ -280,8 +280,9 @@ Public Class importShape
 
             End If
         Next node
-        ' The form closes after the loop whether every row was imported or the loop stopped at a
-        ' limit.
+        ' The shape file and the form close after the loop whether every row was imported or the
+        ' loop stopped at a limit.
+        Obj.Close()
         Me.Close()
 
     End Sub

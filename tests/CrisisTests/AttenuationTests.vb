@@ -205,6 +205,9 @@ Public Class AttenuationTests
             Assert.Equal(2, F.NewAtt.TipoBuiltIn)
             Assert.Equal(4, H.AttMod(1).TipoBuiltIn)
             Assert.Equal(1.0, H.AttMod(1).Parametros(2))
+            ' Opened again for a new model, it shows the first tab.
+            F.IniciaBuiltIn(0)
+            Assert.Equal(0, F.tabModelos.SelectedIndex)
         End Using
     End Sub
 

@@ -32,13 +32,13 @@ Public Class BatchTests
     <Fact>
     Public Sub LogicTreeCombinationOfTwoBranchesGivesMixtureMeanVarianceAndMedian()
         Dim d As String = Carpeta("lt")
-        EscribeGra(Path.Combine(d, "b1.gra"), {"1.0E-01  1.0E+00  0.0E+00", "2.0E-01  5.0E-01  1.0E-02"})
-        EscribeGra(Path.Combine(d, "b2.gra"), {"1.0E-01  3.0E+00  0.0E+00", "2.0E-01  1.5E+00  3.0E-02"})
+        EscribeGra(Path.Combine(d, "b1.gra"), {"1.0E-01  1.0E+00  0.0E+00", "2.0E-01  5.0E-01  1.0E-02", "3.0E-01  0.0E+00  0.0E+00"})
+        EscribeGra(Path.Combine(d, "b2.gra"), {"1.0E-01  3.0E+00  0.0E+00", "2.0E-01  1.5E+00  3.0E-02", "3.0E-01  0.0E+00  0.0E+00"})
         CRISIS2007.HM = New HazardModel
         CRISIS2007.HM.MALLA.Nla = 1
         CRISIS2007.HM.MALLA.Nlo = 1
         CRISIS2007.HM.NT = 1
-        Ordenadas.NA = 2
+        Ordenadas.NA = 3
         Dim salida As String = Path.Combine(d, "comb.gra")
         Using f As New CRISIS2007.frmBatch
             ' A missing branch fails with a message and leaves b1.gra closed for the next combination.
@@ -48,7 +48,7 @@ Public Class BatchTests
             Assert.Equal("", res)
         End Using
         Dim lineas() As String = File.ReadAllLines(salida)
-        Assert.Equal(11, lineas.Length)
+        Assert.Equal(12, lineas.Length)
         Assert.Equal(" banner 1", lineas(0))
         Assert.Equal("INTENSITY 1", lineas(8))
         ' Weights 0.25/0.75. Row 1: means 1 and 3 -> Mu = 2.5, E[m2] = 0.25*1 + 0.75*9 = 7,
@@ -66,6 +66,9 @@ Public Class BatchTests
         Assert.Equal(1.25 / Math.Sqrt(1 + 0.2125 / 1.5625), c2(5), 4)
         ' The percentiles bracket the median: 5% < 16% < 50% < 84% < 95%.
         Assert.True(c1(3) < c1(4) And c1(4) < c1(5) And c1(5) < c1(6) And c1(6) < c1(7))
+        ' Every branch at zero rate: the median and the percentiles are 0 too.
+        Dim c3() As Double = Array.ConvertAll(lineas(11).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries), Function(s) Double.Parse(s, Globalization.CultureInfo.InvariantCulture))
+        Assert.Equal(New Double() {0, 0, 0, 0, 0}, c3.Skip(3).ToArray())
     End Sub
 
     <Fact>

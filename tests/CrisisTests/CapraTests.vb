@@ -249,6 +249,8 @@ Public Class CapraTests
             ' The .ESC list and the shapefile hold the same active scenarios.
             Dim esc() As String = IO.File.ReadAllLines(HM.NomSinExt & ".ESC")
             Assert.Equal(n + 1, esc.Length)
+            Assert.True(Registro(f, "Warning: hypocenter") > 0)
+            Assert.EndsWith(" " & n, esc(0).TrimEnd())
             Dim shp As New Shape
             Assert.True(shp.OpenRead(HM.NomSinExt))
             Assert.Equal(n, shp.NumRecords)

@@ -134,7 +134,22 @@ Public Class DisaggregationTests
             f.txtInt.Text = "1"
             valida.Invoke(f, New Object() {f.txtInt, New ComponentModel.CancelEventArgs})
             Assert.Equal(10.0, CDbl(f.txtInt.Text))
+            ' Text that is not a number is brought into range too, and a return period becomes 1.
+            f.txtInt.Text = "abc"
+            valida.Invoke(f, New Object() {f.txtInt, New ComponentModel.CancelEventArgs})
+            Assert.Equal(10.0, CDbl(f.txtInt.Text))
+            f.txtRP.Text = ""
+            GetType(frmDesagregar).GetMethod("txtRP_Validating", Privado).Invoke(f, New Object() {f.txtRP, New ComponentModel.CancelEventArgs})
+            Assert.Equal("1", f.txtRP.Text)
+            f.txtRP.Text = "100"
             f.txtInt.Text = CStr(Declaraciones.HM.Ospec(1).IntensityLevel(2))
+            ' A .des file cut short in its header is reported as a format error.
+            Dim campo As FieldInfo = GetType(frmDesagregar).GetField("F_ArchDes", Privado)
+            Dim des As String = CStr(campo.GetValue(f))
+            campo.SetValue(f, base & "_short.des")
+            IO.File.WriteAllLines(base & "_short.des", IO.File.ReadAllLines(des).Take(8).ToArray())
+            Assert.StartsWith("Format error while reading file", f.LeeMatrizDes(1, -99, 17.5).Letrero)
+            campo.SetValue(f, des)
 
             ' A click on the other site of the map draws that site's chart.
             Dim p As Point = Dibujo(f, "G_PicMap").LogToPix(-98.5, 17.5)

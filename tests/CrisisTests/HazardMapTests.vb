@@ -222,6 +222,12 @@ Public Class HazardMapTests
             Dim cuadro As Form = CRISIS2007.My.MyProject.Forms.frmCuadrito
             Assert.Equal(f.Picture1.PointToScreen(a), cuadro.Location)
             Assert.Equal(New Size(b.X - a.X, b.Y - a.Y), cuadro.Size)
+            ' Moving over the band back up and left of the start keeps the start as a corner.
+            For Each paso As Integer In {20, 30}
+                Dim s As Point = cuadro.PointToClient(f.Picture1.PointToScreen(New Point(a.X - paso, a.Y - paso)))
+                Llama(cuadro, "frmCuadrito_MouseMove", cuadro, New MouseEventArgs(MouseButtons.Left, 0, s.X, s.Y, 0))
+            Next
+            Assert.Equal(New Size(30, 30), cuadro.Size)
             Llama(f, "Picture1_MouseUp", f.Picture1, New MouseEventArgs(MouseButtons.Left, 1, b.X, b.Y, 0))
             Assert.True(G.EscLogica.Left <= x1 + 0.000001 And G.EscLogica.Right >= x2 - 0.000001)
             Assert.True(G.EscLogica.Top >= y1 - 0.000001 And G.EscLogica.Bottom <= y2 + 0.000001)

@@ -269,6 +269,10 @@ Public Class InputScreenTests
         ' The example source with two special regions: Ley_especial_DF (model 2), Zona_Guerrero (3).
         Dim i As Integer = Array.FindIndex(Declaraciones.HM.Reg, Function(R) R IsNot Nothing AndAlso R.Npolate = 2)
         Using f = Muestra(New frmatte)
+            ' Insert on a source without special regions starts the empty grid.
+            f.numRegActiva.Value = Array.FindIndex(Declaraciones.HM.Reg, Function(R) R IsNot Nothing AndAlso R.Npolate = 0)
+            f.InsertRow.PerformClick()
+            Assert.Equal("1", f.lblNV.Text)
             f.numRegActiva.Value = i
             ' Delete region asks for confirmation: Yes.
             Dim reloj As New Timer With {.Interval = 100}

@@ -111,6 +111,11 @@ Public Class PlanViewScreenTests
             ' Draw shows the typed fault at once (blue circle on its second vertex).
             f.Newdraw.PerformClick()
             Assert.Equal(TipoSource.Line, HM.Reg(17).TipoFuente)
+            ' Leaving a K box stores the pair; one left empty keeps it, there and on Done.
+            Dim sale As Reflection.MethodInfo = GetType(CRISIS2007.frmGeom).GetMethod("txtK3_Leave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            sale.Invoke(f, New Object() {f.txtK4, EventArgs.Empty})
+            f.txtK4.Text = ""
+            sale.Invoke(f, New Object() {f.txtK4, EventArgs.Empty})
             f.cmdExit.PerformClick()
         End Using
         Assert.Equal(17, HM.Nreg)
@@ -120,6 +125,7 @@ Public Class PlanViewScreenTests
             Assert.Equal(-99.0, .Vertices.Vertice(2).x)
             Assert.Equal(20.0, .Vertices.Vertice(2).z)
             Assert.Equal(0.0131826, .Rrup_K1)
+            Assert.Equal(1.1513, .Rrup_K2)
         End With
     End Sub
 
@@ -140,6 +146,19 @@ Public Class PlanViewScreenTests
             ' A point source alone: its window is widened around the point, drawn as a red dot.
             Assert.True(Pixeles(g, Color.Red) > 0)
             Assert.True(CDbl(f.Txtxi.Text) < -100 And CDbl(f.Txtxs.Text) > -100)
+            ' Active unticked, then the shapefile import closed unused: the edit is kept.
+            f.chkViva.Checked = False
+            Dim reloj As New Timer With {.Interval = 100}
+            AddHandler reloj.Tick, Sub()
+                                       For Each d As Form In Application.OpenForms
+                                           If d.Modal Then reloj.Stop() : d.Close() : Exit Sub
+                                       Next
+                                   End Sub
+            reloj.Start()
+            GetType(CRISIS2007.frmGeom).GetMethod("ImpShape", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f.cmdSHP, EventArgs.Empty})
+            reloj.Stop()
+            Assert.False(HM.Reg(1).Activa)
+            Assert.False(f.chkViva.Checked)
             f.cmdExit.PerformClick()
         End Using
         Assert.Equal(TipoSource.Point, HM.Reg(1).TipoFuente)

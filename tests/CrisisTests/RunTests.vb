@@ -196,6 +196,14 @@ Public Class RunTests
         For Each ext As String In {".res", ".map", ".fue", ".eps", ".smx", ".B1"}
             Assert.True(System.IO.File.Exists(b & ext), ext)
         Next
+        ' The same run from the Validate screen leaves Save usable afterwards.
+        Using v As New CRISIS2007.Validar
+            v.Show()
+            Application.DoEvents()
+            v.CmdRun.PerformClick()
+            Assert.True(v.GroupSuccess.Visible)
+            Assert.True(v.cmdSave.Enabled)
+        End Using
 
         ' A stop request during the run (the distances label changes once per source) ends it with 9.
         Dim lbl As New Label
