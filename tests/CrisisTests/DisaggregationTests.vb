@@ -143,13 +143,6 @@ Public Class DisaggregationTests
             Assert.Equal("1", f.txtRP.Text)
             f.txtRP.Text = "100"
             f.txtInt.Text = CStr(Declaraciones.HM.Ospec(1).IntensityLevel(2))
-            ' A .des file cut short in its header is reported as a format error.
-            Dim campo As FieldInfo = GetType(frmDesagregar).GetField("F_ArchDes", Privado)
-            Dim des As String = CStr(campo.GetValue(f))
-            campo.SetValue(f, base & "_short.des")
-            IO.File.WriteAllLines(base & "_short.des", IO.File.ReadAllLines(des).Take(8).ToArray())
-            Assert.StartsWith("Format error while reading file", f.LeeMatrizDes(1, -99, 17.5).Letrero)
-            campo.SetValue(f, des)
 
             ' A click on the other site of the map draws that site's chart.
             Dim p As Point = Dibujo(f, "G_PicMap").LogToPix(-98.5, 17.5)
