@@ -318,7 +318,8 @@ Friend Class frmatte
             HM.AttMod(IMODEL).NombreModelo = TxtModelo.Text
         Else
             frmBuiltIn.IniciaBuiltIn(CType(IMODEL, Short))
-            frmBuiltIn.ShowDialog()
+            ' Cancel leaves the model as it was.
+            If frmBuiltIn.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
             Me.TxtModelo.Text = frmBuiltIn.NewAtt.NombreModelo
             HM.SetAttMod(IMODEL, frmBuiltIn.NewAtt)
         End If

@@ -272,6 +272,17 @@ Public Class AttenuationTests
             Assert.Equal(Y.Central, G.Curve(1).Y(1), 9)
             Assert.Equal(Y.InverseCDF(0.16), G.Curve(2).Y(1), 9)
             Assert.Equal(Y.InverseCDF(0.84), G.Curve(3).Y(1), 9)
+            ' Cancel in the built-in dialog of that model leaves it as it was.
+            Dim T As New Timer With {.Interval = 100}
+            AddHandler T.Tick, Sub()
+                                   For Each d As Form In Application.OpenForms
+                                       If TypeOf d Is CRISIS2007.frmBuiltIn AndAlso d.Visible Then T.Stop() : CType(d, CRISIS2007.frmBuiltIn).cmdCancelar.PerformClick() : Exit Sub
+                                   Next
+                               End Sub
+            T.Start()
+            GetType(CRISIS2007.frmatte).GetMethod("TxtModelo_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, New Object() {F.TxtModelo, EventArgs.Empty})
+            T.Stop()
+            Assert.Equal(4, HM.AttMod(2).TipoBuiltIn)
             ' The spectrum of the user table: one point per spectral ordinate.
             F.optSpectrum.Checked = True
             F.numMod.Value = 1
