@@ -24,13 +24,13 @@ Public Class Tsunami
         Dim listaErrores As New ArrayList
         Dim topografia As New ModTopo
         Dim batimetria As New ModGRN(TipoVariable.Espesor)
-        Dim puntosCosta, puntosInterior As PointType
+        Dim puntoCosta, puntoInterior As PointType
         Dim xCosta, yCosta, xInterior, yInterior As Double
         Dim topoCosta, topoInterior As Double
         Dim fichero As Integer
         Dim NumPuntos As Integer
         Dim puntoIntro As Boolean
-        Dim i As Integer, alturaMar As Double
+        Dim i As Integer, factorAmplificacion As Double
         ' The topography object decides which grid type is sampled for every site. Any other
         ' type ends the read before the file is opened.
         If TypeOf topo Is ModTopo Then
@@ -63,18 +63,18 @@ Public Class Tsunami
                 Input(fichero, yInterior)
                 ' The fifth value of each record becomes the site's FactorAmplificacion. The
                 ' sea slope starts at 0 until CalculaPendientes sets it.
-                Input(fichero, alturaMar)
+                Input(fichero, factorAmplificacion)
 
-                puntosCosta = New PointType(xCosta, yCosta, 0)
-                puntosInterior = New PointType(xInterior, yInterior, 0)
+                puntoCosta = New PointType(xCosta, yCosta, 0)
+                puntoInterior = New PointType(xInterior, yInterior, 0)
 
                 Select Case TipoTopo
                     Case ClasesTopo.modTopo
-                        topoCosta = topografia.SacaAltitud(puntosCosta, TipoInterpolacion.Bicuadrado)
-                        topoInterior = topografia.SacaAltitud(puntosInterior, TipoInterpolacion.Bicuadrado)
+                        topoCosta = topografia.SacaAltitud(puntoCosta, TipoInterpolacion.Bicuadrado)
+                        topoInterior = topografia.SacaAltitud(puntoInterior, TipoInterpolacion.Bicuadrado)
                     Case ClasesTopo.modGRN
-                        topoCosta = batimetria.GetZValue(puntosCosta, TipoInterpolacion.Bicuadrado)
-                        topoInterior = batimetria.GetZValue(puntosInterior, TipoInterpolacion.Bicuadrado)
+                        topoCosta = batimetria.GetZValue(puntoCosta, TipoInterpolacion.Bicuadrado)
+                        topoInterior = batimetria.GetZValue(puntoInterior, TipoInterpolacion.Bicuadrado)
                 End Select
 
                 puntoIntro = True
@@ -90,9 +90,9 @@ Public Class Tsunami
                 End If
 
                 If puntoIntro Then
-                    puntosCosta.z = topoCosta
-                    puntosInterior.z = topoInterior
-                    Costa(i) = New SitioTsunami(puntosCosta, puntosInterior, 0, alturaMar)
+                    puntoCosta.z = topoCosta
+                    puntoInterior.z = topoInterior
+                    Costa(i) = New SitioTsunami(puntoCosta, puntoInterior, 0, factorAmplificacion)
                 Else
                     ' A site with either point off the grid keeps its slot as Nothing, so
                     ' numbering still matches the file order. The reason is reported in the
@@ -205,7 +205,7 @@ Public Class Tsunami
         Dim Alturas() As Double, AlturasPorPunto As Double, mzero As Double, morigen As Double
         Dim TPendientes As Double, TLambda As Double, ZR As Double
         Dim a As Double, b As Double
-        Dim IntCalculo As PointType, AprovRef As Double
+        Dim IntCalculo As PointType, MomentoSismico As Double
         Dim Dist As Double, Pto As PointType
 
         ' No se contabilizan alturas para escenarios > 600 km
@@ -223,18 +223,18 @@ Public Class Tsunami
 
         ' Seismic moment from moment magnitude, log10 M0 = 1.5 Mw + 16.1; for Mw 8 this gives
         ' 10^28.1.
-        AprovRef = (10 ^ (1.5 * Esc.Magnitud + 16.1))
+        MomentoSismico = 10 ^ (1.5 * Esc.Magnitud + 16.1)
         'Chequeo el punto sin coordenada Z
         b = Math.Abs(Batimetria.GetZValue(Esc.Hipocentro, TipoInterpolacion.Bicuadrado))
 
         ' Base height and its scaling term are empirical polynomials in moment, distance,
         ' hypocentre depth (z) and the absolute grid value b at the hypocentre. The slope
         ' terms are added per site below.
-        mzero = ((-9.099 * 10 ^ -58) * AprovRef ^ 2 + (9.9191 * 10 ^ -29) * AprovRef + (7.25 * 10 ^ -6) *
+        mzero = ((-9.099 * 10 ^ -58) * MomentoSismico ^ 2 + (9.9191 * 10 ^ -29) * MomentoSismico + (7.25 * 10 ^ -6) *
                 Dist ^ 2 - (7.795 * 10 ^ -3) * Dist - (3.0714 * 10 ^ -4) * Esc.Hipocentro.z ^ 2 -
                 (9.1429 * 10 ^ -3) * Esc.Hipocentro.z + (-2.5 * 10 ^ -8) * b ^ 2 + (3.99 * 10 ^ -4) * b + 3.456)
 
-        morigen = ((-4.999 * 10 ^ -63) * AprovRef ^ 2 + (4.8523 * 10 ^ -34) * AprovRef + (2.55 * 10 ^ -10) *
+        morigen = ((-4.999 * 10 ^ -63) * MomentoSismico ^ 2 + (4.8523 * 10 ^ -34) * MomentoSismico + (2.55 * 10 ^ -10) *
                   Dist ^ 2 - (2.047 * 10 ^ -7) * Dist - (2.8571 * 10 ^ -10) * Esc.Hipocentro.z ^ 2 -
                   (9.5714 * 10 ^ -8) * Esc.Hipocentro.z - (7.5 * 10 ^ -14) * b ^ 2 + (1.655 * 10 ^ -9) * b +
                   5.10834 * 10 ^ -5)
@@ -254,7 +254,7 @@ Public Class Tsunami
             TLambda = TLambda / 1000
             ' The height decays with distance as 1 / ((Dist/λ)^2 + 1), so a site at Dist = λ
             ' gets half the base height times its amplification factor.
-            a = (AlturasPorPunto / ((Dist / (TLambda)) ^ 2 + 1)) * Costa(i).FactorAmplificacion
+            a = (AlturasPorPunto / ((Dist / TLambda) ^ 2 + 1)) * Costa(i).FactorAmplificacion
 
             Alturas(i) = a
             ' The polynomial fit can go negative, so negative heights are clamped to 0.
@@ -393,8 +393,6 @@ Public Class Tsunami
         Dim numPuntosMalla As Integer
         ' Número total de Puntos de Costa y lugar aproximado de los Puntos de Cálculo
         Dim numSitiosTsunami As Integer = Me.NumPuntos
-        ' Extensión de la malla tsunami
-        Dim limites As BoundingBox = Me.LimitesMalla
         ' Vector para guardar los valores de las alturas que produce el escenario
         Dim Alturas() As Double = Me.CalculaAlturas(Esc, Batimetria)
         ' vector para calcular las pendientes de aproximación al suelo
@@ -403,9 +401,9 @@ Public Class Tsunami
         ' Valores para calculos 3D
         numPuntosMalla = numSitiosTsunami * numPuntosPorSeccion
         ' Extension 3D
-        Dim menu(numPuntosMalla) As Double
-        Dim mveu(numPuntosMalla) As Double
-        Dim mvec(numPuntosMalla, 1, 2) As Double
+        Dim coordX(numPuntosMalla) As Double
+        Dim coordY(numPuntosMalla) As Double
+        Dim valores(numPuntosMalla, 1, 2) As Double
         Dim Alturanivel, pendVertical As Double
 
         ' Calculamos las coordenadas de cada malla
@@ -428,14 +426,14 @@ Public Class Tsunami
                 If punto2.z < -20 Then punto2.z = -20.0
 
                 cantidad += 1
-                menu(cantidad) = punto2.x
-                mveu(cantidad) = punto2.y
-                mvec(cantidad, 1, 1) = punto2.z
-                mvec(cantidad, 1, 2) = Alturanivel
+                coordX(cantidad) = punto2.x
+                coordY(cantidad) = punto2.y
+                valores(cantidad, 1, 1) = punto2.z
+                valores(cantidad, 1, 2) = Alturanivel
             Next
         Next
 
-        Return New EscenarioLineal(menu, mveu, mvec, numPuntosPorSeccion, Esc.Frecuencia, Esc.Nombre)
+        Return New EscenarioLineal(coordX, coordY, valores, numPuntosPorSeccion, Esc.Frecuencia, Esc.Nombre)
 
     End Function
 
@@ -460,14 +458,13 @@ Public Class Tsunami
 
         Dim delta As Double = 1 / (numPuntosPorSeccion - 1)
 
-        Dim limites As BoundingBox = LimitesMalla()
         Dim cantidad As Integer = 0
         ' The array size counts only the selected sites, and cantidad restarts at 1 for the
         ' first selected site.
         Dim totalSitios As Integer = (puntoFinal - puntoInicial + 1) * numPuntosPorSeccion
-        Dim menu(totalSitios) As Double
-        Dim mveu(totalSitios) As Double
-        Dim mvec(totalSitios, 1, 2) As Double
+        Dim coordX(totalSitios) As Double
+        Dim coordY(totalSitios) As Double
+        Dim valores(totalSitios, 1, 2) As Double
 
         ' Creamos la malla para este escenario
         Dim integracion As PointType
@@ -493,16 +490,16 @@ Public Class Tsunami
                 If punto2.z < -20 Then punto2.z = -20.0
 
                 cantidad += 1
-                menu(cantidad) = punto2.x
-                mveu(cantidad) = punto2.y
-                mvec(cantidad, 1, 1) = punto2.z
+                coordX(cantidad) = punto2.x
+                coordY(cantidad) = punto2.y
+                valores(cantidad, 1, 1) = punto2.z
 
-                mvec(cantidad, 1, 2) = nivelAgua
+                valores(cantidad, 1, 2) = nivelAgua
 
             Next ' j, numPuntosPorSeccion
         Next 'i 
 
-        Return New EscenarioLineal(menu, mveu, mvec, numPuntosPorSeccion, frec, nombreEsc)
+        Return New EscenarioLineal(coordX, coordY, valores, numPuntosPorSeccion, frec, nombreEsc)
 
     End Function
 
