@@ -34,7 +34,6 @@ Partial Module CRISISVB
     Dim i As Integer
     Dim iint As Integer
     Dim Nlo As Integer, Nla As Integer
-    Dim iavi As Integer
     Dim ModeloEspectral As Integer
     Dim num_dist As Integer
     Dim NumFocos As Integer
@@ -43,39 +42,39 @@ Partial Module CRISISVB
     Dim NumSitioActual As Integer
 
     Dim Mu As Double          'Upper magnitude of the characteristic model
-    Dim Breccia As Double     'Normalization of the truncated normal distribution of magnitudes
+    Dim AreaNormal As Double     'Normalization of the truncated normal distribution of magnitudes
     Dim Centro As Double      'Expected characteristic magnitude
     Dim VarSmx As VariableAleatoria
-    Dim evaliti As Double
-    Dim Sfoc_doc As Double
+    Dim IntensidadSmx As Double
+    Dim Intensidad As Double
     Dim Contrib As Double
     Dim ProbOcurreMw As Double
     Dim BbNw As Double
     Dim rr As Double
-    Dim Beta_T As Double
+    Dim D_T As Double
     Dim Lambda0 As Double
     Dim delfun As Double
     Dim EMu As Double
     Dim Mplu1 As Double
     Dim Xmin0, Xmax0 As Double, Truncada0 As Boolean   'Own limits of an attenuation variable, kept while it is cut
-    Dim Percentil As Double
+    Dim Epsilon As Double
     Dim DMt_T As Double
-    Dim ProbMensual As Double
+    Dim ProbExced As Double
     Dim facmagm As Double
     Dim M0 As Double
     Dim Mag As Double
     Dim lat_inf As Double
     Dim lat_sup As Double
-    Dim Hot As Double
+    Dim ProfFoco As Double
     Dim R_Dist As Double
     Dim Bm As ParamJB
     Dim ProbJoint As Double
     Dim ProbCondIML As Double
     Dim t_T As Double
     Dim DMs As Double
-    Dim temp As Double
-    Dim FactAjus As Double
-    Dim PGA_porciento As Single
+    Dim VarFuente As Double
+    Dim TasaObjetivo As Double
+    Dim TasaCero As Single
     Dim Site_Coord As New PointType
     Dim RP As New PointType
     Dim GetFH As SubRecursiva
@@ -86,8 +85,8 @@ Partial Module CRISISVB
     Dim TimerGlobal As Double
     Dim TiempoRestante As Double
 
-    Dim PrimAS_RP(5) As Double
-    Dim Bdx0(5) As Integer
+    Dim IntensidadTR(5) As Double
+    Dim BanderaTR(5) As Integer
     Dim Archivo(HM.NT) As String   'Name of files to store the binary results
     Dim AT1Fuente(Ordenadas.NCMAX, HazardModel.NTMAX, HazardModel.NREGMAX) As Double   'Exceedance rates for each source
     Dim Separador As String = "___________________________________________________________________________________"
@@ -106,7 +105,7 @@ Partial Module CRISISVB
     Dim SmRup(HazardModel.NM) As Double
     Dim A(HazardModel.NM) As VariableAleatoria
     Dim LnIm(Ordenadas.NA) As Double
-    Dim PGA_TR(Ordenadas.NA) As Double
+    Dim TasaIm(Ordenadas.NA) As Double
     Dim FrecAcu_des(Ordenadas.NCMAX) As Double
     Dim AT1s(Ordenadas.NCMAX, HazardModel.NTMAX) As Double   'Second moment of the current source
     Dim AT1tS(Ordenadas.NCMAX, HazardModel.NTMAX) As Double  'Total variance
@@ -119,7 +118,7 @@ Partial Module CRISISVB
 
     TiempoIntegraGlobal = 0
     TimerRegionDesAg = 0
-    PGA_porciento = 0
+    TasaCero = 0
     ' Cleared here so that a stop request from an earlier run does not end this one at its first
     ' focus.
     MATAR_CRISIS = False   ' Si vale true, CRISIS se apaga
@@ -188,15 +187,14 @@ Partial Module CRISISVB
         lblsite.Text = "Site: " + HM.MALLA.SitioToString(Il, Ip)
 
         ' Get if site is outside of polygons
-        iavi = HM.MALLA.DentroPoligonosReductores(Site_Coord)
         ' Sites outside the polygons still get NA zero records per intensity. Each binary file
         ' then keeps one fixed-size block per grid site, in grid order.
-        If iavi = 0 Then
+        If HM.MALLA.DentroPoligonosReductores(Site_Coord) = 0 Then
           For It = 1 To HM.NT
             For Ia = 1 To Ordenadas.NA  'Exceedance rates are 0
-              ' PGA_porciento is a Single, so each zero takes the same 4 bytes as the CSng rates
+              ' TasaCero is a Single, so each zero takes the same 4 bytes as the CSng rates
               ' written for computed sites.
-              FilePut(26 + It, PGA_porciento, -1)
+              FilePut(26 + It, TasaCero, -1)
             Next
           Next
         Else
@@ -211,7 +209,7 @@ Partial Module CRISISVB
             Print(16, "Longitude and latitude of this site: ")
             PrintLine(16, HM.MALLA.SitioToString(Il, Ip))
             PrintLine(16, "Number of site:", TAB(40), _
-                  Crisis.GeneralFunctions.Text.NumberRightJustified(CDbl(NumSitio), "0", 8))
+                  Crisis.GeneralFunctions.Text.NumberRightJustified(NumSitio, "0", 8))
 
             Brinca(16, 1)
             PrintLine(16, "SUMMARY OF COMPUTATIONS FOR THIS SITE")
@@ -300,7 +298,7 @@ Partial Module CRISISVB
 
                   For i_focosatte = 1 To num_dist
 
-                    Hot = GetFH.Focos(i_focosatte).SacaProf(RP)
+                    ProfFoco = GetFH.Focos(i_focosatte).SacaProf(RP)
 
                     For jT = 1 To HM.Reg(Ireg).Nbeta
                       For jmu = 1 To HM.Reg(Ireg).NumMu
@@ -317,20 +315,20 @@ Partial Module CRISISVB
                                                                             Mag, HM.DIST_DES, False)
                           ' One attenuation variable is built per magnitude and then reused for
                           ' every intensity level of this period.
-                          A(Im) = HM.AttMod(ModeloEspectral).Calaca(HM.Ospec(It).T, Mag, SmRup(Im), Hot)
+                          A(Im) = HM.AttMod(ModeloEspectral).Calaca(HM.Ospec(It).T, Mag, SmRup(Im), ProfFoco)
                         Next Im
 
                         For Ia = 1 To Ordenadas.NA
-                          Sfoc_doc = HM.Ospec(It).IntensityLevel(Ia)   ' Selects the IM value for computation
+                          Intensidad = HM.Ospec(It).IntensityLevel(Ia)   ' Selects the IM value for computation
 
                           For Im = 1 To HazardModel.NM   'reference magnitude for integration
                             Mag = M0 + (Im - 1) * delfun
                             facmagm = Crisis.Math.Math.PM(Mag, M0, HM.Reg(Ireg).Beta(jT).Value, HM.Reg(Ireg).Mu(jmu).Value)
-                            ProbMensual = A(Im).ProbEx(Sfoc_doc)
-                            Frec(Im) = ProbMensual * facmagm
+                            ProbExced = A(Im).ProbEx(Intensidad)
+                            Frec(Im) = ProbExced * facmagm
                             ' The exceedance probability squared times the magnitude weight gives
                             ' the integrand of the second moment, used later for the variance.
-                            FrecAcu(Im) = Frec(Im) * ProbMensual
+                            FrecAcu(Im) = Frec(Im) * ProbExced
 
                             If HM.FILEEPS = 1 Then
                               ' The cut is undone after the percentiles, so later levels read the
@@ -343,8 +341,8 @@ Partial Module CRISISVB
                                 A(Im).Xmin = 0.0
                                 A(Im).Xmax = A(Im).Central * Math.Exp(Mplu1 * A(Im).Dispersion)
                                 A(Im).Truncada = True
-                                ProbMensual = A(Im).ProbEx(Sfoc_doc)
-                                P_Unitaria_Total(Im, Idis) = ProbMensual * facmagm
+                                ProbExced = A(Im).ProbEx(Intensidad)
+                                P_Unitaria_Total(Im, Idis) = ProbExced * facmagm
                               Next
                               A(Im).Xmin = Xmin0 : A(Im).Xmax = Xmax0 : A(Im).Truncada = Truncada0
                             End If
@@ -436,7 +434,7 @@ Partial Module CRISISVB
               Else   'Characteristic model
                 EMu = HM.Reg(Ireg).DatCarac.EMt
                 t_T = HM.Reg(Ireg).DatCarac.T0
-                Beta_T = HM.Reg(Ireg).DatCarac.D
+                D_T = HM.Reg(Ireg).DatCarac.D
                 DMt_T = HM.Reg(Ireg).DatCarac.F
                 DMs = HM.Reg(Ireg).DatCarac.sMt         'standard deviation for the characteristic magnitude
                 M0 = HM.Reg(Ireg).DatCarac.M0           'lower level of magnitude for the whole source
@@ -445,14 +443,14 @@ Partial Module CRISISVB
 
                 ' The expected characteristic magnitude is D + F*ln(T0), raised to M0 if lower.
                 ' For example, D=7, F=0.2 and T0=50 give about 7.78.
-                Centro = Beta_T + DMt_T * Math.Log(t_T)
+                Centro = D_T + DMt_T * Math.Log(t_T)
                 If M0 > Centro Then Centro = M0
 
                 delfun = (Mu - M0) / (HazardModel.NM - 1)
                 ' This is the probability mass of the normal magnitude distribution between M0 and
                 ' Mu. It renormalizes the truncated density.
-                Breccia = VariableAleatoria.FNorAc((Mu - Centro) / DMs) - VariableAleatoria.FNorAc((M0 - Centro) / DMs)
-                ProbOcurreMw = 1 / (EMu * Math.Sqrt(6.2832) * DMs * Breccia)
+                AreaNormal = VariableAleatoria.FNorAc((Mu - Centro) / DMs) - VariableAleatoria.FNorAc((M0 - Centro) / DMs)
+                ProbOcurreMw = 1 / (EMu * Math.Sqrt(6.2832) * DMs * AreaNormal)
 
                 lbldistances.Text = "Number of distances in Region " + CStr(Ireg) + ": " + CStr(num_dist)
 
@@ -460,7 +458,7 @@ Partial Module CRISISVB
                   ' Here the period bar restarts for each focus, while in the Poisson branch it
                   ' restarts once per source.
                   pbperiods.Value = 0
-                  Hot = GetFH.Focos(i_focosatte).SacaProf(RP)
+                  ProfFoco = GetFH.Focos(i_focosatte).SacaProf(RP)
 
                   For It = 1 To HM.NT
                     For Im = 1 To HazardModel.NM      'Build a random variable for each magnitude
@@ -469,20 +467,20 @@ Partial Module CRISISVB
                                                                         HM.Reg(Ireg).Rrup_K1, HM.Reg(Ireg).Rrup_K2, _
                                                                         HM.AttMod(ModeloEspectral).TipoDis, RP, _
                                                                         Mag, HM.DIST_DES, False)
-                      A(Im) = HM.AttMod(ModeloEspectral).Calaca(HM.Ospec(It).T, Mag, SmRup(Im), Hot)
+                      A(Im) = HM.AttMod(ModeloEspectral).Calaca(HM.Ospec(It).T, Mag, SmRup(Im), ProfFoco)
                     Next Im
 
                     For Ia = 1 To Ordenadas.NA
-                      Sfoc_doc = HM.Ospec(It).IntensityLevel(Ia)    ' Selects the IM value for computation
+                      Intensidad = HM.Ospec(It).IntensityLevel(Ia)    ' Selects the IM value for computation
 
                       For Im = 1 To HazardModel.NM     ' Reference magnitude for integration
                         Mag = M0 + (Im - 1) * delfun
                         ' This is an unnormalized Gaussian kernel. Its normalization,
                         ' ProbOcurreMw, is applied after the focus loop.
                         facmagm = Math.Exp(-0.5 * ((Mag - Centro) / DMs) ^ 2)
-                        ProbMensual = A(Im).ProbEx(Sfoc_doc)
-                        Frec(Im) = ProbMensual * facmagm
-                        FrecAcu(Im) = Frec(Im) * ProbMensual
+                        ProbExced = A(Im).ProbEx(Intensidad)
+                        Frec(Im) = ProbExced * facmagm
+                        FrecAcu(Im) = Frec(Im) * ProbExced
 
                         If HM.FILEEPS = 1 Then
                           Xmin0 = A(Im).Xmin : Xmax0 = A(Im).Xmax : Truncada0 = A(Im).Truncada
@@ -491,8 +489,8 @@ Partial Module CRISISVB
                             A(Im).Xmin = 0.0
                             A(Im).Xmax = A(Im).Central * Math.Exp(Mplu1 * A(Im).Dispersion)
                             A(Im).Truncada = True
-                            ProbMensual = A(Im).ProbEx(Sfoc_doc)
-                            P_Unitaria_Total(Im, Idis) = ProbMensual * facmagm
+                            ProbExced = A(Im).ProbEx(Intensidad)
+                            P_Unitaria_Total(Im, Idis) = ProbExced * facmagm
                           Next
                           A(Im).Xmin = Xmin0 : A(Im).Xmax = Xmax0 : A(Im).Truncada = Truncada0
                         End If
@@ -582,17 +580,17 @@ Partial Module CRISISVB
                                          HM.AttMod(ModeloEspectral).TipoDis, RP, _
                                          Mag, HM.DIST_DES, False)
 
-                Hot = Bm.SacaProf(RP)
+                ProfFoco = Bm.SacaProf(RP)
                 For It = 1 To HM.NT
-                  VarSmx = HM.AttMod(ModeloEspectral).Calaca(HM.Ospec(It).T, Mag, R_Dist, Hot)
+                  VarSmx = HM.AttMod(ModeloEspectral).Calaca(HM.Ospec(It).T, Mag, R_Dist, ProfFoco)
                   For i = 1 To 5
-                    ' Percentil takes the values 0, 0.5, 1, 1.5 and 2 for i = 1 to 5. Each value
+                    ' Epsilon takes the values 0, 0.5, 1, 1.5 and 2 for i = 1 to 5. Each value
                     ' shifts the median by that many dispersions in log space.
-                    Percentil = (i - 1) * 0.5
-                    evaliti = VarSmx.Central * Math.Exp(Percentil * VarSmx.Dispersion)   'Acceleration of index i
+                    Epsilon = (i - 1) * 0.5
+                    IntensidadSmx = VarSmx.Central * Math.Exp(Epsilon * VarSmx.Dispersion)   'Acceleration of index i
                     ' A strict comparison means that on a tie the first source keeps the record.
-                    If evaliti > MatrizSmx(i, It) Then
-                      MatrizSmx(i, It) = evaliti
+                    If IntensidadSmx > MatrizSmx(i, It) Then
+                      MatrizSmx(i, It) = IntensidadSmx
                       MagnitudSmx(i, It) = Mag
                       IndiceSmx(i, It) = Ireg
                       DistanciaSmx(i, It) = R_Dist
@@ -605,14 +603,14 @@ Partial Module CRISISVB
               TotalFocos = TotalFocos + NumFocos
               If HM.FILERES = 1 And NumFocos > 0 Then
                 If HM.Reg(Ireg).Model = TipoProceso.Poisson Then
-                  Print(16, Crisis.GeneralFunctions.Text.NumberRightJustified(CDbl(Ireg), "#0", 6))
-                  Print(16, TAB(20), Crisis.GeneralFunctions.Text.NumberRightJustified(CDbl(NumFocos), "#0", 4))
+                  Print(16, Crisis.GeneralFunctions.Text.NumberRightJustified(Ireg, "#0", 6))
+                  Print(16, TAB(20), Crisis.GeneralFunctions.Text.NumberRightJustified(NumFocos, "#0", 4))
                   Print(16, TAB(34), "Poisson")
                   Print(16, TAB(52), Crisis.GeneralFunctions.Text.NumberRightJustified(TimerRegion, "#0.000", 7))
                   PrintLine(16, TAB(70), ModeloEspectral)
                 Else
-                  Print(16, Crisis.GeneralFunctions.Text.NumberRightJustified(CDbl(Ireg), "#0", 6))
-                  Print(16, TAB(20), Crisis.GeneralFunctions.Text.NumberRightJustified(CDbl(NumFocos), "#0", 4))
+                  Print(16, Crisis.GeneralFunctions.Text.NumberRightJustified(Ireg, "#0", 6))
+                  Print(16, TAB(20), Crisis.GeneralFunctions.Text.NumberRightJustified(NumFocos, "#0", 4))
                   Print(16, TAB(31), "Characteristic")
                   Print(16, TAB(52), Crisis.GeneralFunctions.Text.NumberRightJustified(TimerRegion, "#0.000", 7))
                   PrintLine(16, TAB(70), ModeloEspectral)
@@ -631,12 +629,12 @@ Partial Module CRISISVB
 
                 ' The variance of the source is its second moment minus the squared rate. Rounding
                 ' can make it slightly negative, so it is floored at zero.
-                temp = AT1s(Ia, It) - AT1(Ia, It, 0) * AT1(Ia, It, 0)
+                VarFuente = AT1s(Ia, It) - AT1(Ia, It, 0) * AT1(Ia, It, 0)
 
-                If temp < 0 Then temp = 0
+                If VarFuente < 0 Then VarFuente = 0
 
                 ' The variances of the sources are summed with no covariance term.
-                AT1tS(Ia, It) = AT1tS(Ia, It) + temp
+                AT1tS(Ia, It) = AT1tS(Ia, It) + VarFuente
 
                 If HM.FILEEPS = 1 Then
                   For Idis = 1 To nPercentiles
@@ -657,15 +655,15 @@ Partial Module CRISISVB
               PrintLine(16, "")
               PrintLine(16, "Intensity " + CStr(It))
               For Ia = 1 To Ordenadas.NA
-                Sfoc_doc = HM.Ospec(It).IntensityLevel(Ia)
-                PrintLine(16, Format(Sfoc_doc, "0.00000E+00") + "  " + Format(AT1t(Ia, It, 0), "0.00000E+00"))
+                Intensidad = HM.Ospec(It).IntensityLevel(Ia)
+                PrintLine(16, Format(Intensidad, "0.00000E+00") + "  " + Format(AT1t(Ia, It, 0), "0.00000E+00"))
               Next Ia
             Next It
           End If
 
           For It = 1 To HM.NT
             For Ia = 1 To Ordenadas.NA
-              Sfoc_doc = HM.Ospec(It).IntensityLevel(Ia)
+              Intensidad = HM.Ospec(It).IntensityLevel(Ia)
               ' The total rates are written as Singles, one per level, in the same block layout as
               ' the zeros for skipped sites.
               FilePut(26 + It, CSng(AT1t(Ia, It, 0)), -1)
@@ -677,8 +675,8 @@ Partial Module CRISISVB
             For It = 1 To HM.NT
               PrintLine(7, "  INTENSITY " + CStr(It))
               For Ia = 1 To Ordenadas.NA
-                Sfoc_doc = HM.Ospec(It).IntensityLevel(Ia)
-                PrintLine(7, Format(Sfoc_doc, "0.00000E+00") + "  " + Format(AT1t(Ia, It, 0), "0.00000E+00") + "  " + _
+                Intensidad = HM.Ospec(It).IntensityLevel(Ia)
+                PrintLine(7, Format(Intensidad, "0.00000E+00") + "  " + Format(AT1t(Ia, It, 0), "0.00000E+00") + "  " + _
                              Format(AT1tS(Ia, It), "0.00000E+00") + "  ")
               Next Ia
             Next It
@@ -689,8 +687,8 @@ Partial Module CRISISVB
             For It = 1 To HM.NT
               PrintLine(15, "  INTENSITY " + CStr(It))
               For Ia = 1 To Ordenadas.NA
-                Sfoc_doc = HM.Ospec(It).IntensityLevel(Ia)
-                Print(15, Format(Sfoc_doc, "0.00000E+00") + "  ")
+                Intensidad = HM.Ospec(It).IntensityLevel(Ia)
+                Print(15, Format(Intensidad, "0.00000E+00") + "  ")
 
                 For Idis = 1 To nPercentiles
                   Print(15, Format(AT1t(Ia, It, Idis), "0.00000E+00") + "  ")
@@ -706,15 +704,15 @@ Partial Module CRISISVB
             Print(11, "SOURCES:    ")
 
             For i = 1 To HM.Nreg
-              Print(11, Space(5) + Crisis.GeneralFunctions.Text.NumberRightJustified(CDbl(i), "#0", 3) + Space(4))
+              Print(11, Space(5) + Crisis.GeneralFunctions.Text.NumberRightJustified(i, "#0", 3) + Space(4))
             Next
             PrintLine(11, "")
             For It = 1 To HM.NT
               PrintLine(11, "  INTENSITY " + CStr(It))
 
               For Ia = 1 To Ordenadas.NA
-                Sfoc_doc = HM.Ospec(It).IntensityLevel(Ia)
-                Print(11, Format(Sfoc_doc, "0.00000E+00") + " ")
+                Intensidad = HM.Ospec(It).IntensityLevel(Ia)
+                Print(11, Format(Intensidad, "0.00000E+00") + " ")
                 For Ireg = 1 To HM.Nreg
                   Print(11, Format(AT1Fuente(Ia, It, Ireg), "0.00000E+00") + " ")
                 Next Ireg
@@ -730,12 +728,12 @@ Partial Module CRISISVB
 
               For Ia = 1 To Ordenadas.NA
 
-                Sfoc_doc = HM.Ospec(It).IntensityLevel(Ia)
+                Intensidad = HM.Ospec(It).IntensityLevel(Ia)
 
                 Brinca(13, 1)
 
                 PrintLine(13, "INTENSITY " + Format(It, "000") + _
-                      " IA " + Format(Ia, "000") + " Sa= " + Format(Sfoc_doc, "scientific"))
+                      " IA " + Format(Ia, "000") + " Sa= " + Format(Intensidad, "scientific"))
                 Print(13, "           ")
                 ' Write the distances to header
                 For Ir_des = 1 To HazardModel.NrDes
@@ -760,29 +758,29 @@ Partial Module CRISISVB
             For i = 1 To 5
               ' The target annual rate is the inverse of the return period. For example, TR=475
               ' gives about 0.0021.
-              FactAjus = 1 / HM.TR(i)
-              Bdx0(i) = 0
+              TasaObjetivo = 1 / HM.TR(i)
+              BanderaTR(i) = 0
               For iint = 1 To Ordenadas.NA
                 ' Set input data for interpolation routine.
-                PGA_TR(iint) = AT1t(iint, It, 0)
+                TasaIm(iint) = AT1t(iint, It, 0)
                 ' Interpolation is done against the natural log of the intensity levels, so every
                 ' level must be positive.
                 LnIm(iint) = Math.Log(HM.Ospec(It).IntensityLevel(iint))
               Next
 
-              PrimAS_RP(i) = Crisis.GeneralFunctions.Interpolation.AInterpola(LnIm, PGA_TR, Ordenadas.NA, FactAjus, Bdx0(i))
+              IntensidadTR(i) = Crisis.GeneralFunctions.Interpolation.AInterpola(LnIm, TasaIm, Ordenadas.NA, TasaObjetivo, BanderaTR(i))
             Next
 
             If HM.FILEMAP = 1 Then
               Print(9, Crisis.GeneralFunctions.Text.NumberRightJustified(Site_Coord.x, "#0.0000", 10))
               Print(9, Crisis.GeneralFunctions.Text.NumberRightJustified(Site_Coord.y, "#0.0000", 10))
-              Print(9, Crisis.GeneralFunctions.Text.NumberRightJustified(CDbl(It), "#0", 4))
+              Print(9, Crisis.GeneralFunctions.Text.NumberRightJustified(It, "#0", 4))
               For i = 1 To 5
-                Print(9, Crisis.GeneralFunctions.Text.NumberRightJustified(PrimAS_RP(i), "0.000E+00", 11))
+                Print(9, Crisis.GeneralFunctions.Text.NumberRightJustified(IntensidadTR(i), "0.000E+00", 11))
               Next
               Print(9, " ")
               For i = 1 To 5
-                Print(9, Trim(Str(Bdx0(i))))
+                Print(9, Trim(Str(BanderaTR(i))))
               Next
               If HM.MALLA.TipoSites = TipoSitios.Regular Then
                 Print(9, "   " + HM.MALLA.Site_List.Sitio(Il).Ciudad + "  " + HM.MALLA.Site_List.Sitio(Il).Estado)
@@ -796,13 +794,13 @@ Partial Module CRISISVB
             For It = 1 To HM.NT
               Print(17, Crisis.GeneralFunctions.Text.NumberRightJustified(Site_Coord.x, "#0.0000", 10))
               Print(17, Crisis.GeneralFunctions.Text.NumberRightJustified(Site_Coord.y, "#0.0000", 10))
-              Print(17, Crisis.GeneralFunctions.Text.NumberRightJustified(CDbl(It), "#0", 4))
+              Print(17, Crisis.GeneralFunctions.Text.NumberRightJustified(It, "#0", 4))
 
               For i = 1 To 5
                 Print(17, Crisis.GeneralFunctions.Text.NumberRightJustified(MatrizSmx(i, It), "0.000E+00", 11))
                 Print(17, Crisis.GeneralFunctions.Text.NumberRightJustified(MagnitudSmx(i, It), "0.000", 7))
                 Print(17, Crisis.GeneralFunctions.Text.NumberRightJustified(DistanciaSmx(i, It), "#.00", 7))
-                Print(17, Crisis.GeneralFunctions.Text.NumberRightJustified(CDbl(IndiceSmx(i, It)), "0", 5))
+                Print(17, Crisis.GeneralFunctions.Text.NumberRightJustified(IndiceSmx(i, It), "0", 5))
               Next i
 
               If HM.MALLA.TipoSites = TipoSitios.Regular Then

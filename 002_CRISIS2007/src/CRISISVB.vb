@@ -39,7 +39,7 @@ Partial Module CRISISVB
         Dim Probabe As Double
         Dim LF As Single
         Dim DistMin As SubRecursiva
-        Dim rdSimpson As Double
+        Dim ProfFoco As Double
         Dim c1 As Double
 
         'VECTORES PARA ARREGLO SIMPSON
@@ -72,8 +72,8 @@ Partial Module CRISISVB
 
         'VARIABLES PARA DISAGGREGATION
         Dim InxDesagrega As Integer
-        Dim sumdesagrega As Double
-        Dim sumole As Double
+        Dim PesoDesagrega As Double
+        Dim Contrib As Double
         Dim CONTRIBUCIONC(,,,) As Double
 
         Dim DatJB1 As ParamJB
@@ -87,12 +87,12 @@ Partial Module CRISISVB
         Dim RD1 As Double
         Dim ProfCalaca As Double
         Dim Calaca As ERN.RandomFunctions.VariableAleatoria
-        Dim Y(,) As Double, Alpha(,) As Double, Epsilon(,) As Double
-        Dim Jota(,) As Integer
+        Dim Y(,) As Double, MagnitudSmx(,) As Double, DistanciaSmx(,) As Double
+        Dim IndiceSmx(,) As Integer
 
         'Variables for the characteristic model
         Dim EMt As Double, sMt As Double, M0 As Double, EMag As Double
-        Dim XX1() As Double, AuxPE1() As Double
+        Dim XX1() As Double, RDCarac() As Double
         Dim FSSAT() As Double, FPFAC() As Double
         Dim FCDCDM(,) As Double
         Dim FAFC As Double
@@ -103,7 +103,7 @@ Partial Module CRISISVB
 
         Dim Numero As Integer
 
-        Dim latT2, long1, long2 As Double
+        Dim MagMax, MagInf, MagSup As Double
 
         Dim raya As String = "___________________________________________________________________________________"
 
@@ -247,7 +247,7 @@ Partial Module CRISISVB
 
                     ' These arrays are reset for each valid site. The envelope Y starts at zero,
                     ' so only positive spectral values are ever recorded in it.
-                    ReDim Y(NumPercentiles, HM.NT), Alpha(NumPercentiles, HM.NT), Epsilon(NumPercentiles, HM.NT), Jota(NumPercentiles, HM.NT)
+                    ReDim Y(NumPercentiles, HM.NT), MagnitudSmx(NumPercentiles, HM.NT), DistanciaSmx(NumPercentiles, HM.NT), IndiceSmx(NumPercentiles, HM.NT)
                     ReDim Y_T(Ordenadas.NA, HM.NT, NumPercentiles), VarT_T(Ordenadas.NA, HM.NT)
                     ReDim CONTRIBUCIONC(HM.NT, HazardModel.NmDes, HazardModel.NrDes, Ordenadas.NA)
 
@@ -313,7 +313,7 @@ Partial Module CRISISVB
 
                                         ' The focal depth depends only on the focus and the site,
                                         ' so it is reused for every magnitude and period.
-                                        rdSimpson = DistMin.Focos(InxFoco).SacaProf(SITEKM)
+                                        ProfFoco = DistMin.Focos(InxFoco).SacaProf(SITEKM)
 
 
                                         '       ****************************************************************************
@@ -344,7 +344,7 @@ Partial Module CRISISVB
                                                     ' because the call takes the magnitude SAT1(JZ) as
                                                     ' input.
                                                     RDSimp(JZ) = DistMin.Focos(InxFoco).SacaRDCalaca(HM.Reg(L).TipoFuente, HM.Reg(L).Rrup_K1, HM.Reg(L).Rrup_K2, HM.AttMod(ModoAtenuacion).TipoDis, SITEKM, SAT1(JZ), HM.DIST_DES, False)
-                                                    SFAC(JZ) = HM.AttMod(ModoAtenuacion).Calaca(HM.Ospec(J).T, SAT1(JZ), RDSimp(JZ), rdSimpson)
+                                                    SFAC(JZ) = HM.AttMod(ModoAtenuacion).Calaca(HM.Ospec(J).T, SAT1(JZ), RDSimp(JZ), ProfFoco)
                                                 Next JZ
 
                                                 'Execute the numerical integration scheme
@@ -431,7 +431,7 @@ Partial Module CRISISVB
 
                                                         ' aj is included so that disaggregated contributions
                                                         ' are in the same rate units as G = SM2 * aj.
-                                                        sumdesagrega = HM.Reg(L).Beta(InxBeta).Weight * HM.Reg(L).Mu(I4).Weight * DistMin.Focos(InxFoco).Peso * aj
+                                                        PesoDesagrega = HM.Reg(L).Beta(InxBeta).Weight * HM.Reg(L).Mu(I4).Weight * DistMin.Focos(InxFoco).Peso * aj
 
                                                         ' Magnitude bins run from 1 to NmDes - 1. The last
                                                         ' bin is stretched up to the top of the integration
@@ -441,20 +441,20 @@ Partial Module CRISISVB
                                                         ' dropped.
                                                         For LatInx = 1 To HazardModel.NmDes - 1
 
-                                                            long1 = MallaDesagrega.Latitud(LatInx)
-                                                            long2 = long1 + MallaDesagrega.Dla
+                                                            MagInf = MallaDesagrega.Latitud(LatInx)
+                                                            MagSup = MagInf + MallaDesagrega.Dla
 
                                                             If LatInx = HazardModel.NmDes - 1 Then
-                                                                latT2 = ak + (HazardModel.NM - 1) * FACTORMU
-                                                                If long2 < latT2 Then
-                                                                    long2 = latT2
+                                                                MagMax = ak + (HazardModel.NM - 1) * FACTORMU
+                                                                If MagSup < MagMax Then
+                                                                    MagSup = MagMax
                                                                 End If
                                                             End If
 
-                                                            sumole = CalContriV(long1, long2, QSimp, ak, FACTORMU, HazardModel.NM)
+                                                            Contrib = CalContriV(MagInf, MagSup, QSimp, ak, FACTORMU, HazardModel.NM)
                                                             ' Negative partial integrals are discarded rather
                                                             ' than subtracted from the bin.
-                                                            CONTRIBUCIONC(J, LatInx, InxDesagrega, InxIM) = CONTRIBUCIONC(J, LatInx, InxDesagrega, InxIM) + System.Math.Max(0R, sumole) * sumdesagrega
+                                                            CONTRIBUCIONC(J, LatInx, InxDesagrega, InxIM) = CONTRIBUCIONC(J, LatInx, InxDesagrega, InxIM) + System.Math.Max(0R, Contrib) * PesoDesagrega
                                                         Next LatInx
 
 
@@ -541,7 +541,7 @@ Partial Module CRISISVB
                                     pbperiods.Value = 0
 
 
-                                    rdSimpson = DistMin.Focos(InxFoco).SacaProf(SITEKM)  'profundidad con el factor aleatorio
+                                    ProfFoco = DistMin.Focos(InxFoco).SacaProf(SITEKM)  'profundidad con el factor aleatorio
 
 
 
@@ -549,14 +549,14 @@ Partial Module CRISISVB
                                         ' The distance depends on magnitude, so it is evaluated
                                         ' per grid magnitude XX1 and reused for every intensity
                                         ' level of the period.
-                                        ReDim AuxPE1(HazardModel.NM), SFAC(HazardModel.NM), XX1(HazardModel.NM)
+                                        ReDim RDCarac(HazardModel.NM), SFAC(HazardModel.NM), XX1(HazardModel.NM)
                                         For JZ = 1 To HazardModel.NM
 
 
                                             XX1(JZ) = M0 + (JZ - 1) * FACTORMU
-                                            AuxPE1(JZ) = DistMin.Focos(InxFoco).SacaRDCalaca(HM.Reg(L).TipoFuente, HM.Reg(L).Rrup_K1, HM.Reg(L).Rrup_K2, HM.AttMod(ModoAtenuacion).TipoDis, SITEKM, XX1(JZ), HM.DIST_DES, False)
+                                            RDCarac(JZ) = DistMin.Focos(InxFoco).SacaRDCalaca(HM.Reg(L).TipoFuente, HM.Reg(L).Rrup_K1, HM.Reg(L).Rrup_K2, HM.AttMod(ModoAtenuacion).TipoDis, SITEKM, XX1(JZ), HM.DIST_DES, False)
 
-                                            SFAC(JZ) = HM.AttMod(ModoAtenuacion).Calaca(HM.Ospec(J).T, XX1(JZ), AuxPE1(JZ), rdSimpson)
+                                            SFAC(JZ) = HM.AttMod(ModoAtenuacion).Calaca(HM.Ospec(J).T, XX1(JZ), RDCarac(JZ), ProfFoco)
 
 
                                         Next JZ
@@ -572,24 +572,24 @@ Partial Module CRISISVB
                                             'Multiplies the Conditional Probability Function by the
                                             'density probability function.
 
-                                            For InxMu = 1 To HazardModel.NM
+                                            For InxMag = 1 To HazardModel.NM
 
                                                 ' This is the unnormalized Gaussian kernel. Its
                                                 ' scale is supplied by c1.
-                                                FAFC = Exp(-0.5 * ((((XX1(InxMu) - EMag) / (sMt)) ^ 2)))
-                                                Probx = SFAC(InxMu).ProbEx(ValorI)
+                                                FAFC = Exp(-0.5 * ((((XX1(InxMag) - EMag) / (sMt)) ^ 2)))
+                                                Probx = SFAC(InxMag).ProbEx(ValorI)
 
-                                                FSSAT(InxMu) = Probx * FAFC
-                                                FPFAC(InxMu) = FSSAT(InxMu) * Probx
+                                                FSSAT(InxMag) = Probx * FAFC
+                                                FPFAC(InxMag) = FSSAT(InxMag) * Probx
 
                                                 probabEx = Probx
                                                 If HM.FILEEPS = 1 Then
-                                                    For InxSitio = 1 To NumPercentiles
-                                                        Probx = ProbConPercentil(probabEx, PERCENTILES(InxSitio))
-                                                        FCDCDM(InxMu, InxSitio) = Probx * FAFC
-                                                    Next InxSitio
+                                                    For InxPer = 1 To NumPercentiles
+                                                        Probx = ProbConPercentil(probabEx, PERCENTILES(InxPer))
+                                                        FCDCDM(InxMag, InxPer) = Probx * FAFC
+                                                    Next InxPer
                                                 End If
-                                            Next InxMu
+                                            Next InxMag
 
                                             '***********************************************************************************************
                                             '             ACCUMULATED PROBABILITY is the varible that saves the actual PP part
@@ -624,17 +624,17 @@ Partial Module CRISISVB
                                                 If InxDesagrega < 1 Then InxDesagrega = 1
 
                                                 For LatInx = 1 To HazardModel.NmDes - 1
-                                                    long1 = MallaDesagrega.Latitud(LatInx)
-                                                    long2 = long1 + MallaDesagrega.Dla
+                                                    MagInf = MallaDesagrega.Latitud(LatInx)
+                                                    MagSup = MagInf + MallaDesagrega.Dla
                                                     If LatInx = HazardModel.NmDes - 1 Then
-                                                        latT2 = M0 + (HazardModel.NM - 1) * FACTORMU
-                                                        If long2 < latT2 Then long2 = latT2
+                                                        MagMax = M0 + (HazardModel.NM - 1) * FACTORMU
+                                                        If MagSup < MagMax Then MagSup = MagMax
                                                     End If
 
                                                     ' FSSAT is unnormalized, so c1 is applied here. The
                                                     ' Poisson branch uses aj instead.
-                                                    sumole = CalContriV(long1, long2, FSSAT, M0, FACTORMU, HazardModel.NM) * DistMin.Focos(InxFoco).Peso * c1
-                                                    CONTRIBUCIONC(J, LatInx, InxDesagrega, InxIM) = CONTRIBUCIONC(J, LatInx, InxDesagrega, InxIM) + System.Math.Max(0.0#, sumole)
+                                                    Contrib = CalContriV(MagInf, MagSup, FSSAT, M0, FACTORMU, HazardModel.NM) * DistMin.Focos(InxFoco).Peso * c1
+                                                    CONTRIBUCIONC(J, LatInx, InxDesagrega, InxIM) = CONTRIBUCIONC(J, LatInx, InxDesagrega, InxIM) + System.Math.Max(0.0#, Contrib)
                                                 Next LatInx
 
 
@@ -724,13 +724,13 @@ Partial Module CRISISVB
 
                                         ' The envelope keeps, per percentile and period, the
                                         ' largest value seen over all sources. It records the
-                                        ' magnitude (Alpha), the distance (Epsilon) and the source
-                                        ' number (Jota) that produced it.
+                                        ' magnitude (MagnitudSmx), the distance (DistanciaSmx) and the source
+                                        ' number (IndiceSmx) that produced it.
                                         If Sa2 > (Y(InxPer, J)) Then
                                             Y(InxPer, J) = Sa2
-                                            Alpha(InxPer, J) = Mu
-                                            Jota(InxPer, J) = L
-                                            Epsilon(InxPer, J) = RD1
+                                            MagnitudSmx(InxPer, J) = Mu
+                                            IndiceSmx(InxPer, J) = L
+                                            DistanciaSmx(InxPer, J) = RD1
                                         End If
                                     Next InxPer
 
@@ -1026,9 +1026,9 @@ Partial Module CRISISVB
 
                             For JL = 1 To NumPercentiles
                                 Print(17, NumberRightJustified(Y(JL, LI), "0.000E+00", 11))
-                                Print(17, NumberRightJustified(Alpha(JL, LI), "0.000", 7))
-                                Print(17, NumberRightJustified(Epsilon(JL, LI), "#.00", 7))
-                                Print(17, NumberRightJustified(Jota(JL, LI), "0", 5))
+                                Print(17, NumberRightJustified(MagnitudSmx(JL, LI), "0.000", 7))
+                                Print(17, NumberRightJustified(DistanciaSmx(JL, LI), "#.00", 7))
+                                Print(17, NumberRightJustified(IndiceSmx(JL, LI), "0", 5))
                             Next JL
 
                             If HM.MALLA.TipoSites = TipoSitios.Jerarquizado Then
