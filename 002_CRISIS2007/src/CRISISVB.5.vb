@@ -14,9 +14,6 @@ Partial Module CRISISVB
   'Imprime Parametros Generales ---------------------------------------------------------------------------------------------------
   Sub EscribeParametrosGenerales(ByVal ifile As Integer, ByVal H As HazardModel)
     Dim fDEC1 As String = "#0"
-    Dim fDEC2 As String = "###0.0000"
-    Dim fDEC3 As String = "#####0"
-    Dim fDEC4 As String = "###0"
     Brinca(ifile, 2)
     PrintLine(ifile, " MAXIMUM VALUES OF PARAMETERS SET IN THE PROGRAM")
     PrintLine(ifile, " Attenuation Models:               ", TAB(50), NumberRightJustified(HazardModel.MODMAX, fDEC1, 9))
@@ -42,10 +39,9 @@ Partial Module CRISISVB
   End Sub
 
   Sub Brinca(ByVal ifile As Integer, ByVal Nblank As Short)
-    Dim i, limite As Integer
+    Dim i As Integer
     ' A zero or negative Nblank prints no lines.
-    limite = Nblank
-    For i = 1 To limite
+    For i = 1 To Nblank
       PrintLine(ifile, " ")
     Next
   End Sub
@@ -53,7 +49,6 @@ Partial Module CRISISVB
 	Function SalvarArchivoDatos(ByVal H As HazardModel) As Boolean
 
 		Dim ifile As Integer
-		Dim NombreReg As String = ""
 
 		ifile = FreeFile()
 		' OpenMode.Output replaces any existing file at H.SFILE.
@@ -72,7 +67,7 @@ Partial Module CRISISVB
 		' Exactly five TR values are written, from TR(1) to TR(5).
 		PrintLine(ifile, H.RMAX & "," & H.FACT_MIN & "," & H.DIST_MIN & "," & H.TR(1) & "," & H.TR(2) & "," & H.TR(3) & "," & H.TR(4) & "," & H.TR(5) & "," & H.DIST_DES)
 		' --------- fichero de sites o sitios
-		If H.MALLA.TipoSites = 0 Then
+		If H.MALLA.TipoSites = TipoSitios.Malla Then
 			PrintLine(ifile, H.MALLA.Loi & "," & H.MALLA.Lai & "," & H.MALLA.Dlo & "," & H.MALLA.Dla & "," & H.MALLA.Nlo & "," & H.MALLA.Nla)
 		Else
 			PrintLine(ifile, H.MALLA.Site_List.Archivo)
@@ -119,7 +114,7 @@ Partial Module CRISISVB
             Next
             ' Only Model = 1 writes Poisson data; every other value writes the characteristic
             ' line.
-            If H.Reg(i).Model = 1 Then
+            If H.Reg(i).Model = TipoProceso.Poisson Then
                 ' El modelo es de tipo Poissoniano
                 PrintLine(ifile, H.Reg(i).DatPoiss.Lambda0 & "," & H.Reg(i).DatPoiss.EBeta & "," & H.Reg(i).DatPoiss.cBeta & "," & H.Reg(i).DatPoiss.Emu & "," & H.Reg(i).DatPoiss.sMu & "," & H.Reg(i).DatPoiss.M1 & "," & H.Reg(i).DatPoiss.M0 & "," & H.Reg(i).DatPoiss.M2)
             Else

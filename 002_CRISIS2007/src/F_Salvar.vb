@@ -11,13 +11,13 @@ Friend Class F_Salvar
 
 
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, CStr(CByte(51)))
+        hlp.SetHelpKeyword(Me, CStr(IDH_save_hazard_map))
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
 
     End Sub
 
-    Private Sub Text1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtArchivo.DoubleClick
+    Private Sub txtArchivo_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtArchivo.DoubleClick
         Dim Respuesta As System.Windows.Forms.DialogResult
 
         DialSave.CheckPathExists = True

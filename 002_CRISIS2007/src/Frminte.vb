@@ -60,7 +60,7 @@ Friend Class Frminte
         Dim i As Integer
         Me.Text = "Spectral ordinates - " & NOMBRE_VER
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, CByte(IDH_intensities_screen).ToString)
+        hlp.SetHelpKeyword(Me, IDH_intensities_screen.ToString)
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
 

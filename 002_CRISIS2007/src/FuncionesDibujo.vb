@@ -21,7 +21,6 @@ Module FuncionesDibujo
         Dim inyectada As Boolean
         Dim i As Integer
         Dim l As Integer
-        Dim nv As Integer
         PMAXREF = New Crisis.Geometry.PointType
         PMINREF = New Crisis.Geometry.PointType
         PMAXIMO = New Crisis.Geometry.PointType

@@ -8,12 +8,9 @@ Friend Class Validar
 Private Sub CmdRun_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdRun.Click
 
     Dim msg(9) As String
-    Dim P_EPSILONEPS() As Double
     Dim cantmax As Integer
-    Dim kk As Integer
-    Dim MARGEN(100) As Object
+    Dim cantfilas As Integer
     Dim IRET As Integer
-    ReDim P_EPSILONEPS(HazardModel.NTMAX)
 
 
     msg(0) = "Catastrophic undetected error"
@@ -40,15 +37,15 @@ Private Sub CmdRun_Click(ByVal eventSender As System.Object, ByVal eventArgs As 
 
     If HM.MALLA.TipoSites = TipoSitios.UNAPORCELULA Then
         cantmax = HM.MALLA.Site_List.NumerodeSitios
-        kk = 1
+        cantfilas = 1
     Else
         cantmax = HM.MALLA.Nlo
-        kk = HM.MALLA.Nla
+        cantfilas = HM.MALLA.Nla
     End If
 
     ' Sites mode counts one step per listed site; grid mode counts Nlo by Nla points. For example,
     ' a 20 by 15 grid gives a maximum of 300.
-    Me.pbsites.Maximum = kk * cantmax
+    Me.pbsites.Maximum = cantfilas * cantmax
     Me.pbsites.Minimum = 0
     Me.pbsites.Value = 0
     Me.lblTime.Text = "Time elapsed:"
@@ -98,7 +95,7 @@ Private Sub CmdRun_Click(ByVal eventSender As System.Object, ByVal eventArgs As 
 
 End Sub
 
-Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
+Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
     Me.Hide()
     Me.Close()
 End Sub
@@ -156,7 +153,7 @@ End Sub
     Private Sub Validate_Load(ByVal sender As Object, ByVal e As EventArgs)
         Me.Text = "Validate - " & NOMBRE_VER
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, CByte(IDH_validate_data_save_and_start_execution).ToString())
+        hlp.SetHelpKeyword(Me, IDH_validate_data_save_and_start_execution.ToString())
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
 

@@ -54,7 +54,7 @@ Friend Class frmDatosMapa
     Private Sub frmDatosMapa_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Text = "Map and cities files - " & NOMBRE_VER
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, CByte(IDH_map_and_cities_file_selection).ToString)
+        hlp.SetHelpKeyword(Me, IDH_map_and_cities_file_selection.ToString)
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
         Muestra()

@@ -66,7 +66,7 @@ Friend Class frmParGlob
         Dim i As Integer
         Me.Text = "Global parameters - " & NOMBRE_VER
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, CByte(IDH_global_parameters).ToString)
+        hlp.SetHelpKeyword(Me, IDH_global_parameters.ToString)
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
 

@@ -75,7 +75,7 @@ Friend Class frmRuptureArea
 
     Private Sub frmRuptureArea_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, CByte(IDH_rupture_arearupture_length).ToString)
+        hlp.SetHelpKeyword(Me, IDH_rupture_arearupture_length.ToString)
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
     End Sub

@@ -31,7 +31,7 @@ Public Class frmRuptureLength
         hlp.HelpNamespace = HELPNAMESPACE
 
         'Se muestra el tema del archivo de ayuda
-        hlp.SetHelpKeyword(Me, CByte(49).ToString)
+        hlp.SetHelpKeyword(Me, IDH_rupture_arearupture_length.ToString)
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
 

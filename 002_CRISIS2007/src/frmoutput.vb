@@ -21,7 +21,7 @@ Friend Class frmoutput
     Private Sub frmoutput_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Me.Text = "Output files - " & NOMBRE_VER
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, CByte(29).ToString())
+        hlp.SetHelpKeyword(Me, IDH_output_files.ToString())
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
 

@@ -48,7 +48,7 @@ Friend Class frmresume
         Dim par, esp As String
         Me.Text = "Summary of data - " & NOMBRE_VER
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, CByte(IDH_summary_of_the_sources).ToString)
+        hlp.SetHelpKeyword(Me, IDH_summary_of_the_sources.ToString)
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
 

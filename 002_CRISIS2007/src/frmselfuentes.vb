@@ -32,7 +32,7 @@ Friend Class frmselfuentes
         Dim i As Integer
         Me.Text = "Sources to draw - " & NOMBRE_VER
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, CByte(IDH_geometry_of_the_sources).ToString)
+        hlp.SetHelpKeyword(Me, IDH_geometry_of_the_sources.ToString)
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
 

@@ -108,7 +108,7 @@ Friend Class points
         Dim P As List(Of Double())
         Me.Text = "Computation sites - " & NOMBRE_VER
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, CByte(IDH_grid_or_list_of_sites).ToString)
+        hlp.SetHelpKeyword(Me, IDH_grid_or_list_of_sites.ToString)
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
 
