@@ -36,7 +36,7 @@ Partial Friend Class frmBas
         HELPNAMESPACE = My.Application.Info.DirectoryPath & "\CRISIS2007NewHelpFile.chm"
         hlp.HelpNamespace = HELPNAMESPACE
         ' Topic ID 2 is the help topic shown when F1 is pressed on this form.
-        hlp.SetHelpKeyword(Me, CStr(2))
+        hlp.SetHelpKeyword(Me, CStr(IDH_about_crisis))
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
         Label2.Text = UCase(My.Application.Info.AssemblyName)

@@ -249,10 +249,10 @@ Public Class frmCAPRA
             Return EsceSismico
         End If
         Select Case HM.Reg(RegionOrigen).Model
-            Case 1
+            Case TipoProceso.Poisson
                 M0 = HM.Reg(RegionOrigen).DatPoiss.M0
                 Mu = HM.Reg(RegionOrigen).DatPoiss.Emu
-            Case 2
+            Case TipoProceso.Caracteristico
                 M0 = HM.Reg(RegionOrigen).DatCarac.M0
                 Mu = HM.Reg(RegionOrigen).DatCarac.Mu
             Case Else
@@ -397,8 +397,8 @@ Public Class frmCAPRA
                 Next tjb
 
                 Dim KDESP, K_PS As New PointType
-                Dim tmin As Integer
-                Dim TMIN2 As Integer = 0
+                Dim NumModelo As Integer
+                Dim NumPoligono As Integer = 0
                 Dim ii, j As Integer
 
                 For ii = 1 To NY
@@ -410,21 +410,21 @@ Public Class frmCAPRA
                         KDESP = K_PS.KiloNormaliza(Delta_P)
 
 
-                        TMIN2 = Poligono.InsideArrayOfPolygons(K_PS, HM.Reg(RegionOrigen).PolAte, False)
+                        NumPoligono = Poligono.InsideArrayOfPolygons(K_PS, HM.Reg(RegionOrigen).PolAte, False)
                         ' A node inside one of the region's PolAte polygons uses that polygon's
                         ' attenuation model index. Any other node falls back to Imo(0).
-                        If TMIN2 >= 0 Then
-                            tmin = HM.Reg(RegionOrigen).Imo(TMIN2)
+                        If NumPoligono >= 0 Then
+                            NumModelo = HM.Reg(RegionOrigen).Imo(NumPoligono)
                         Else
-                            tmin = HM.Reg(RegionOrigen).Imo(0)
+                            NumModelo = HM.Reg(RegionOrigen).Imo(0)
                         End If
 
                         ProfH = Esce(i).Foco.SacaProf(KDESP)
-                        Rrup = Esce(i).Foco.SacaRDCalaca(HM.Reg(RegionOrigen).TipoFuente, HM.Reg(RegionOrigen).Rrup_K1, HM.Reg(RegionOrigen).Rrup_K2, HM.AttMod(tmin).TipoDis, KDESP, Esce(i).Magnitud, HM.DIST_DES, True)
+                        Rrup = Esce(i).Foco.SacaRDCalaca(HM.Reg(RegionOrigen).TipoFuente, HM.Reg(RegionOrigen).Rrup_K1, HM.Reg(RegionOrigen).Rrup_K2, HM.AttMod(NumModelo).TipoDis, KDESP, Esce(i).Magnitud, HM.DIST_DES, True)
 
 
                         For tjb = 1 To HM.NT
-                            Atenuacion = HM.AttMod(tmin).Calaca(HM.Ospec(tjb).T, Esce(i).Magnitud, Rrup, ProfH)
+                            Atenuacion = HM.AttMod(NumModelo).Calaca(HM.Ospec(tjb).T, Esce(i).Magnitud, Rrup, ProfH)
                             ' Grid slot 1 holds the central value and slot 2 the dispersion for
                             ' each spectral period.
                             EN2.mvarGrids(tjb, 1).SetZValue(j, ii, Atenuacion.Central)
@@ -468,7 +468,7 @@ Public Class frmCAPRA
 
         Dim metadata As New MetaDatosCAPRA
         Dim DescripcionAdicional As ArrayList
-        Dim obj As MDIntensidades
+        Dim Intensidad As MDIntensidades
         Dim i As Integer
 
 
@@ -486,22 +486,22 @@ Public Class frmCAPRA
                     Case "optSismoNormal"
                         DescripcionAdicional.Add("Multi-scenario earthquake AME of normal type")
                         metadata.NumInt = HM.NT
-                        obj = New MDIntensidades
+                        Intensidad = New MDIntensidades
                         For i = 1 To HM.NT
-                            obj.Descripcion = "T=" & Format(HM.Ospec(i).T, "0.000")
-                            obj.Unidades = HM.Ospec(i).Unidades
-                            metadata.Intensidades(i) = obj
+                            Intensidad.Descripcion = "T=" & Format(HM.Ospec(i).T, "0.000")
+                            Intensidad.Unidades = HM.Ospec(i).Unidades
+                            metadata.Intensidades(i) = Intensidad
                         Next
 
 
                     Case "optSismoParametrico"
                         DescripcionAdicional.Add("Multi-scenario earthquake AME of parametric type")
                         metadata.NumInt = HM.NT
-                        obj = New MDIntensidades
+                        Intensidad = New MDIntensidades
                         For i = 1 To HM.NT
-                            obj.Descripcion = "T=" & Format(HM.Ospec(i).T, "0.000")
-                            obj.Unidades = HM.Ospec(i).Unidades
-                            metadata.Intensidades(i) = obj
+                            Intensidad.Descripcion = "T=" & Format(HM.Ospec(i).T, "0.000")
+                            Intensidad.Unidades = HM.Ospec(i).Unidades
+                            metadata.Intensidades(i) = Intensidad
                         Next
 
                     Case "optTsunami"
@@ -514,20 +514,20 @@ Public Class frmCAPRA
                         ' parsing.
                         DescripcionAdicional.Add("Number of points per cross section: " & txtNPPS.Text)
                         metadata.NumInt = 1
-                        Dim obj2 As MDIntensidades
-                        obj2 = New MDIntensidades
-                        obj2.Descripcion = "Water depth"
-                        obj2.Unidades = "m"
-                        metadata.Intensidades(1) = obj2
+                        Dim IntensidadTsunami As MDIntensidades
+                        IntensidadTsunami = New MDIntensidades
+                        IntensidadTsunami.Descripcion = "Water depth"
+                        IntensidadTsunami.Unidades = "m"
+                        metadata.Intensidades(1) = IntensidadTsunami
                 End Select
             Case cmdGenerate.Name
                 DescripcionAdicional.Add("Single-scenario earthquake AME of parametric type")
                 metadata.NumInt = HM.NT
-                obj = New MDIntensidades
+                Intensidad = New MDIntensidades
                 For i = 1 To HM.NT
-                    obj.Descripcion = "T=" & Format(HM.Ospec(i).T, "0.000")
-                    obj.Unidades = HM.Ospec(i).Unidades
-                    metadata.Intensidades(i) = obj
+                    Intensidad.Descripcion = "T=" & Format(HM.Ospec(i).T, "0.000")
+                    Intensidad.Unidades = HM.Ospec(i).Unidades
+                    metadata.Intensidades(i) = Intensidad
                 Next
         End Select
 
@@ -574,15 +574,13 @@ Public Class frmCAPRA
 
     Private Sub Opciones(ByVal sender As Object, ByVal e As System.EventArgs) Handles optSismoNormal.CheckedChanged, optSismoParametrico.CheckedChanged, optTsunami.CheckedChanged
         Dim opt As RadioButton
-        Dim opcion As String
 
         opt = CType(sender, RadioButton)
         ' CheckedChanged fires for the button being cleared as well as the one being set. Leaving
         ' early on the cleared one makes each switch run only once.
         If Not opt.Checked Then Exit Sub
-        opcion = opt.Name
 
-        Select Case opcion
+        Select Case opt.Name
             Case "optSismoNormal"
                 grpTsunamiData.Visible = False
                 GroupBox1.Visible = True
@@ -721,7 +719,6 @@ Public Class frmCAPRA
 
     Public Function GetRegionNumber() As Integer
         Dim f As Integer
-        Dim RN As Integer
         Dim Reg As String
 
         Reg = CStr(listSources.SelectedItem)
@@ -733,8 +730,7 @@ Public Class frmCAPRA
         ' The region number is the text after the last "Source" in the list entry. For example
         ' "Coast Source 12" gives Mid(...) = " 12", so CInt returns 12. InStrRev keeps a source
         ' name that itself contains "Source" from being misread.
-        RN = CInt(Mid(Reg, f + 6))
-        GetRegionNumber = RN
+        GetRegionNumber = CInt(Mid(Reg, f + 6))
 
     End Function
 
@@ -745,10 +741,10 @@ Public Class frmCAPRA
         RegionOrigen = GetRegionNumber()
         If RegionOrigen <= 0 Then Exit Sub
         Select Case HM.Reg(RegionOrigen).Model
-            Case 1
+            Case TipoProceso.Poisson
                 M0 = HM.Reg(RegionOrigen).DatPoiss.M0
                 Mu = HM.Reg(RegionOrigen).DatPoiss.Emu
-            Case 2
+            Case TipoProceso.Caracteristico
                 M0 = HM.Reg(RegionOrigen).DatCarac.M0
                 Mu = HM.Reg(RegionOrigen).DatCarac.Mu
             Case Else
@@ -773,9 +769,7 @@ Public Class frmCAPRA
                 txtAME.Text = HM.NomSinExt & "_Escenario.AME"
 
             Case "Multi"
-                Dim i As String
-                i = OpcionSeleccionada()
-                Select Case i
+                Select Case OpcionSeleccionada()
                     Case optSismoNormal.Name
                         txtAME.Text = HM.NomSinExt & "_Normal.AME"
                     Case optSismoParametrico.Name
@@ -801,9 +795,9 @@ Public Class frmCAPRA
     Private Sub SaveData(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSaveFile.Click
         Dim NumArch As Integer
         Dim Entrada As DictionaryEntry
-        Dim valor As TextBox
-        Dim valor2 As RadioButton
-        Dim valor3 As CheckBox
+        Dim txt As TextBox
+        Dim opt As RadioButton
+        Dim chk As CheckBox
         Dim ide As System.Collections.IDictionaryEnumerator
 
         If txtCAPRADataFile.Text = "" Then
@@ -820,18 +814,18 @@ Public Class frmCAPRA
             Entrada = CType(ide.Current, DictionaryEntry)
 
             If TypeOf Entrada.Value Is TextBox Then
-                valor = CType(Entrada.Value, TextBox)
-                WriteLine(NumArch, valor.Name, valor.Text)
+                txt = CType(Entrada.Value, TextBox)
+                WriteLine(NumArch, txt.Name, txt.Text)
             End If
 
             If TypeOf Entrada.Value Is RadioButton Then
-                valor2 = CType(Entrada.Value, RadioButton)
-                WriteLine(NumArch, valor2.Name, valor2.Checked)
+                opt = CType(Entrada.Value, RadioButton)
+                WriteLine(NumArch, opt.Name, opt.Checked)
             End If
 
             If TypeOf Entrada.Value Is CheckBox Then
-                valor3 = CType(Entrada.Value, CheckBox)
-                WriteLine(NumArch, valor3.Name, valor3.Checked)
+                chk = CType(Entrada.Value, CheckBox)
+                WriteLine(NumArch, chk.Name, chk.Checked)
             End If
         End While
 
@@ -844,9 +838,9 @@ Public Class frmCAPRA
         Dim valor As Object
         Dim NumArchLec As Integer
         Dim val As DialogResult
-        Dim valor1 As TextBox
-        Dim valor_2 As RadioButton
-        Dim valor_3 As CheckBox
+        Dim txt As TextBox
+        Dim opt As RadioButton
+        Dim chk As CheckBox
 
 
         dial1.CheckFileExists = True
@@ -874,20 +868,20 @@ Public Class frmCAPRA
             If CC.ContainsKey(ent) Then
                 'la entrada existe
                 If TypeOf CC(ent) Is TextBox Then
-                    valor1 = CType(CC(ent), TextBox)
-                    valor1.Text = CStr(valor)
+                    txt = CType(CC(ent), TextBox)
+                    txt.Text = CStr(valor)
                 End If
 
                 If TypeOf CC(ent) Is RadioButton Then
-                    valor_2 = CType(CC(ent), RadioButton)
+                    opt = CType(CC(ent), RadioButton)
                     ' Radio buttons and check boxes are stored as booleans and restored with
                     ' CBool.
-                    valor_2.Checked = CBool(valor)
+                    opt.Checked = CBool(valor)
                 End If
 
                 If TypeOf CC(ent) Is CheckBox Then
-                    valor_3 = CType(CC(ent), CheckBox)
-                    valor_3.Checked = CBool(valor)
+                    chk = CType(CC(ent), CheckBox)
+                    chk.Checked = CBool(valor)
                 End If
 
 
