@@ -53,14 +53,14 @@ Friend Partial Class frmDS
             _txtParsis_4.Text = CStr(HM.Reg(regActiva).DatCarac.sMt)
             _txtParsis_5.Text = CStr(HM.Reg(regActiva).DatCarac.M0)
             _txtParsis_6.Text = CStr(HM.Reg(regActiva).DatCarac.Mu)
-            _TxtParsisp_0.Text = CStr(0)
-            txtEbeta.Text = CStr(0)
-            _TxtParsisp_2.Text = CStr(0)
-            _TxtParsisp_3.Text = CStr(0)
-            _TxtParsisp_4.Text = CStr(0)
-            _TxtParsisp_5.Text = CStr(0)
-            _TxtParsisp_6.Text = CStr(0)
-            _TxtParsisp_7.Text = CStr(0)
+            _TxtParsisp_0.Text = "0"
+            txtEbeta.Text = "0"
+            _TxtParsisp_2.Text = "0"
+            _TxtParsisp_3.Text = "0"
+            _TxtParsisp_4.Text = "0"
+            _TxtParsisp_5.Text = "0"
+            _TxtParsisp_6.Text = "0"
+            _TxtParsisp_7.Text = "0"
         Else
             Optpois.Checked = True
             _TxtParsisp_0.Text = CStr(HM.Reg(regActiva).DatPoiss.Lambda0)
@@ -71,13 +71,13 @@ Friend Partial Class frmDS
             _TxtParsisp_5.Text = CStr(HM.Reg(regActiva).DatPoiss.M1)
             _TxtParsisp_6.Text = CStr(HM.Reg(regActiva).DatPoiss.M0)
             _TxtParsisp_7.Text = CStr(HM.Reg(regActiva).DatPoiss.M2)
-            _txtParsis_0.Text = CStr(0)
-            _txtParsis_1.Text = CStr(0)
-            _txtParsis_2.Text = CStr(0)
-            _txtParsis_3.Text = CStr(0)
-            _txtParsis_4.Text = CStr(0)
-            _txtParsis_5.Text = CStr(0)
-            _txtParsis_6.Text = CStr(0)
+            _txtParsis_0.Text = "0"
+            _txtParsis_1.Text = "0"
+            _txtParsis_2.Text = "0"
+            _txtParsis_3.Text = "0"
+            _txtParsis_4.Text = "0"
+            _txtParsis_5.Text = "0"
+            _txtParsis_6.Text = "0"
         End If
         EscribeMomRate()
     End Sub
@@ -91,7 +91,7 @@ Friend Partial Class frmDS
         Dim i As Short
 
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, "6")
+        hlp.SetHelpKeyword(Me, CStr(IDH_seismicity))
         hlp.SetHelpNavigator(Me, Windows.Forms.HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
 
@@ -238,16 +238,15 @@ Friend Partial Class frmDS
     End Sub
 
     Private Sub EscribeMomRate()
-        Dim triang As ArrayList
-        Dim rata As Double
+        Dim problemas As ArrayList
         Dim slip As Double
 
         lblMomRate.Text = "Moment rate = " & Format(HM.Reg(regActiva).MomentRate, "scientific") & " dyne-cm/year"
 
         If HM.Reg(regActiva).TipoFuente = TipoSource.Area Then
 
-            triang = HM.Reg(regActiva).Triangula
-            If triang.Count = 0 Then
+            problemas = HM.Reg(regActiva).Triangula
+            If problemas.Count = 0 Then
                 Dim rigidez As Double
                 rigidez = 110000000000.0#
                 ' The moment rate in dyne-cm/year is divided by rigidity and by Area times 1E10,

@@ -163,7 +163,6 @@ Partial Friend Class frmGeom
     End Sub
 
 	Private Sub cmdAdd_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAdd.Click
-		Dim nombre As Short
 		' The limit is checked before anything is saved or added.
 		If HM.Nreg >= HazardModel.NREGMAX Then
 			MsgBox(" The number of sources exceeds the limit equal to " & HazardModel.NREGMAX, vbExclamation, "Important")
@@ -174,10 +173,9 @@ Partial Friend Class frmGeom
 
 		HM.AddRegion(New Clases.RegionSismo(0, 0))
 		regActiva = HM.Nreg
-		nombre = regActiva
 		' Str puts a leading space before positive numbers, and Trim removes it. For example, a
 		' fifth source gets the name "Source 5".
-		HM.Reg(regActiva).NombreReg = "Source " & Trim(Str(nombre))
+		HM.Reg(regActiva).NombreReg = "Source " & Trim(Str(regActiva))
 
 		ArregloApantalla()
 	End Sub
@@ -207,17 +205,17 @@ Partial Friend Class frmGeom
 	End Sub
 
 	Private Sub Combonom_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Combonom.SelectedIndexChanged
-		Dim regant As Short
+		Dim regNueva As Short
 
-        regant = Combonom.SelectedIndex + 1
+        regNueva = Combonom.SelectedIndex + 1
         ' Returns early when the index was set by code to the current source, so the screen is not
         ' saved and reloaded over itself, and when no item is selected (Mono's RemoveAt in Rename).
-        If regant = regActiva Or regant = 0 Then Exit Sub
+        If regNueva = regActiva Or regNueva = 0 Then Exit Sub
         ' Must run before regActiva changes, or the grid edits would be written into the newly
         ' selected source.
         PantallaAarreglo()
 
-        regActiva = regant
+        regActiva = regNueva
         ArregloApantalla()
 
         Txtregactiva.Text = regActiva
@@ -361,27 +359,27 @@ Partial Friend Class frmGeom
 	Private Sub Picglobal_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Picglobal.MouseMove
 		Dim x, y As Double
 		' Pixel position converted to plot coordinates and rounded to 5 decimals for the tooltip.
-		x = CDbl(G_PicGlobal.PixToLogX(eventArgs.X))
+		x = G_PicGlobal.PixToLogX(eventArgs.X)
 		x = System.Math.Round(x, 5)
-		y = CDbl(G_PicGlobal.PixToLogY(eventArgs.Y))
+		y = G_PicGlobal.PixToLogY(eventArgs.Y)
 		y = System.Math.Round(y, 5)
 		ToolTip1.SetToolTip(Picglobal, "X= " & x & ", Y= " & y)
 	End Sub
 
 	Private Sub Pichx_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Pichx.MouseMove
 		Dim x, y As Double
-		x = CDbl(G_PicHx.PixToLogX(eventArgs.X))
+		x = G_PicHx.PixToLogX(eventArgs.X)
 		x = System.Math.Round(x, 5)
-		y = CDbl(G_PicHx.PixToLogY(eventArgs.Y))
+		y = G_PicHx.PixToLogY(eventArgs.Y)
 		y = System.Math.Round(y, 5)
 		ToolTip1.SetToolTip(Pichx, "X= " & x & ", Y= " & y)
 	End Sub
 
 	Private Sub pichy_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Pichy.MouseMove
 		Dim x, y As Double
-		x = CDbl(G_PicHy.PixToLogX(eventArgs.X))
+		x = G_PicHy.PixToLogX(eventArgs.X)
 		x = System.Math.Round(x, 5)
-		y = CDbl(G_PicHy.PixToLogY(eventArgs.Y))
+		y = G_PicHy.PixToLogY(eventArgs.Y)
 		y = System.Math.Round(y, 5)
 		ToolTip1.SetToolTip(Pichy, "X= " & x & ", Y= " & y)
 	End Sub
@@ -592,7 +590,6 @@ Partial Friend Class frmGeom
     End Sub
 
     Private Sub ImpShape(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSHP.Click
-        Dim nRegOld As Short = HM.Nreg
         ' The current source's edits are stored before the screen is loaded again.
         PantallaAarreglo()
         importShape.Importa("Fuentes", regActiva)
@@ -634,7 +631,7 @@ Partial Friend Class frmGeom
 
     Private Sub frmGeom_Load(ByVal sender As Object, ByVal e As EventArgs)
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, "5")
+        hlp.SetHelpKeyword(Me, CStr(IDH_geometry_of_the_sources))
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
         Me.Text = "GEOMETRY OF THE SEISMIC SOURCES - " & NOMBRE_VER

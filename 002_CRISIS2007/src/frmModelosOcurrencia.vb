@@ -29,7 +29,7 @@ Partial Friend Class frmModelosOcurrencia
         End If
 
     End Sub
-    Private Sub frmdibsi_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub frmModelosOcurrencia_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim b As Short
         Me.Text = "OCCURRENCE MODELS" & " - " & NOMBRE_VER
 

@@ -27,11 +27,11 @@ Public Class importShape
     '===========================================
     '   CALLING SELECTION
     '===========================================
-    Private Sub TextBox1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFile.DoubleClick
+    Private Sub txtFile_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFile.DoubleClick
 
         Dim Result As DialogResult
-        Dim ShapeType As Integer, Texto As String, Ok As Boolean
-        Dim a As Integer, Na As Integer, b As Integer, Nb As Integer
+        Dim ShapeType As Integer, Texto As String
+        Dim a As Integer, b As Integer
 
 
         Texto = ""
@@ -51,7 +51,6 @@ Public Class importShape
         ShapeType = Obj.ShapeType
 
 
-        Ok = False
         ' With a key other than PolAte or Fuentes, no type check is made and importing later adds
         ' nothing.
         Select Case Clave
@@ -135,7 +134,7 @@ Public Class importShape
     '===========================================
     Private Sub Grid_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid.CellClick
 
-        Dim Item As String, Item2 As String
+        Dim Item As String, ItemReverse As String
 
         If e.RowIndex < 0 Then Exit Sub
 
@@ -147,8 +146,8 @@ Public Class importShape
                 ' Any value other than NO, including an empty cell, becomes NO.
                 Grid.Item("Selected", e.RowIndex).Value = IIf(Item = "NO", "YES", "NO")
             Case 4
-                Item2 = Grid.Item("ReverseOrder", e.RowIndex).Value
-                Grid.Item("ReverseOrder", e.RowIndex).Value = IIf(Item2 = "NO", "YES", "NO")
+                ItemReverse = Grid.Item("ReverseOrder", e.RowIndex).Value
+                Grid.Item("ReverseOrder", e.RowIndex).Value = IIf(ItemReverse = "NO", "YES", "NO")
         End Select
 
     End Sub
@@ -160,7 +159,6 @@ Public Class importShape
 
         Dim node As DataGridViewRow
         Dim Texto As String = ""
-        Dim Ok As Boolean
         Dim NumPts As Integer, RecordNum As Integer
         Dim Vertices(0) As PointType
         Dim ReverseOrder As Boolean
@@ -174,7 +172,6 @@ Public Class importShape
 
                 ReverseOrder = IIf(CStr(node.Cells("ReverseOrder").Value) = "YES", True, False)
 
-                Ok = False
                 Select Case Obj.ShapeType
                     Case 5 'Polygon
 
@@ -260,22 +257,22 @@ Public Class importShape
                             MsgBox(" The number of sources exceeds the limit equal to " & HazardModel.NREGMAX, MsgBoxStyle.Exclamation, "Important")
                             Exit For
                         End If
-                        Dim P As New RegionSismo(NumPts, 0)
-                        P.NombreReg = Texto
-                        P.TipoFuente = TipoFuente
-                        P.Activa = True
+                        Dim Fuente As New RegionSismo(NumPts, 0)
+                        Fuente.NombreReg = Texto
+                        Fuente.TipoFuente = TipoFuente
+                        Fuente.Activa = True
 
 
                         For i = 1 To NumPts
                             If ReverseOrder Then
                                 ' Point i goes to slot NumPts - i + 1. With 4 points, the file's
                                 ' first point lands in slot 4 and its last point in slot 1.
-                                P.Vertices.AddVertice(NumPts - i + 1, Vertices(i))
+                                Fuente.Vertices.AddVertice(NumPts - i + 1, Vertices(i))
                             Else
-                                P.Vertices.AddVertice(i, Vertices(i))
+                                Fuente.Vertices.AddVertice(i, Vertices(i))
                             End If
                         Next i
-                        HM.AddRegion(P)
+                        HM.AddRegion(Fuente)
                 End Select
 
             End If
