@@ -23,7 +23,7 @@ Partial Public Class frmBatch
             Exit Sub
         End If
         hlp.HelpNamespace = modHelp.HELPNAMESPACE
-        Me.hlp.SetHelpKeyword(Me, CByte(45).ToString())
+        Me.hlp.SetHelpKeyword(Me, IDH_batch_execution.ToString())
         Me.hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         Me.hlp.SetShowHelp(Me, True)
         cmdRun.Enabled = True
@@ -64,8 +64,6 @@ Partial Public Class frmBatch
     Private Sub Cancelar(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         Dim Resp As MsgBoxResult
 
-        Dim Titulo As Integer = 1
-
         Resp = MsgBox("Do you really want to cancel this run?", MsgBoxStyle.YesNo + MsgBoxStyle.Question)
 
         If Resp = MsgBoxResult.Yes Then
@@ -78,21 +76,21 @@ Partial Public Class frmBatch
     End Sub
     Private Function CalcularGra(ByVal ArchDat As String) As Boolean
         Dim ArchGra As String
-        Dim Extension As String
+        Dim RutaGra As String
         Dim FechaGra As Date
         Dim FechaDat As Date
 
         ArchGra = Path.GetFileNameWithoutExtension(ArchDat)
 
-        Extension = Path.GetDirectoryName(ArchDat) + "\" + ArchGra + ".gra"
+        RutaGra = Path.GetDirectoryName(ArchDat) + "\" + ArchGra + ".gra"
 
         ' Hazard is recomputed when the .gra file is missing or is not strictly newer than the
         ' data file, so equal timestamps also recompute.
-        If Not File.Exists(Extension) Then
+        If Not File.Exists(RutaGra) Then
             Return True 'Si no existe el fichero, se calcula el peligro
         Else
             FechaDat = File.GetLastWriteTime(ArchDat)
-            FechaGra = File.GetLastWriteTime(Extension)
+            FechaGra = File.GetLastWriteTime(RutaGra)
             If FechaDat < FechaGra Then
                 Return False
             Else
@@ -132,22 +130,22 @@ Partial Public Class frmBatch
 
         Dim Ifile() As Integer, IFile0 As Integer
         Dim Linea As String = ""
-        Const Titulo As Integer = 7
-        Dim Celdas As Integer
+        Const LineasTitulo As Integer = 7
+        Dim NumArchivos As Integer
 
-        Celdas = UBound(ArchivosDat, 1)
+        NumArchivos = UBound(ArchivosDat, 1)
         IFile0 = FreeFile()
         FileOpen(IFile0, ArchResAgr, OpenMode.Output)
 
-        ReDim Ifile(Celdas)
+        ReDim Ifile(NumArchivos)
 
         Try
         ' All branch files are opened at once and read in step, so they must share the same grid,
         ' intensity count and ordinates. Only the first file's 7 header lines are copied.
-        For I = 1 To Celdas
+        For I = 1 To NumArchivos
             Ifile(I) = FreeFile()
             FileOpen(Ifile(I), Crisis.GeneralFunctions.Text.QuitaExtension(ArchivosDat(I)) & ".gra", OpenMode.Input)
-            For J = 1 To Titulo
+            For J = 1 To LineasTitulo
                 Linea = LineInput(Ifile(I))
                 If I = 1 Then
                     PrintLine(IFile0, Linea)
@@ -173,7 +171,7 @@ Partial Public Class frmBatch
                     ' For each grid point, each file has one point line and then, per intensity, a
                     ' label line followed by NA triples of ordinate, mean and variance. Only the
                     ' first file's point line is written.
-                    For I = 1 To Celdas
+                    For I = 1 To NumArchivos
                         Linea = LineInput(Ifile(I))
                         If I = 1 Then
                             PrintLine(IFile0, Linea)
@@ -233,10 +231,10 @@ Partial Public Class frmBatch
                 Next
             Next
             ' Both the success and failure paths close every file and leave Run disabled.
-            Call PreparaSalida(Celdas, Ifile, IFile0)
+            Call PreparaSalida(NumArchivos, Ifile, IFile0)
             LogicTreeCombination = ""
         Catch ex As Exception
-            Call PreparaSalida(Celdas, Ifile, IFile0)
+            Call PreparaSalida(NumArchivos, Ifile, IFile0)
             LogicTreeCombination = "Errors while computing logic-tree combination: " & ex.Message
         End Try
 

@@ -15,7 +15,7 @@ Partial Public Class frmCatalogo
         AddHandler cmdHazard.Click, AddressOf CalcularPeligro
     End Sub
 
-    Private Sub txtCatalogo_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCatalogo.DoubleClick
+    Private Sub txtCatalogo_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCatalogo.DoubleClick
         Dial1.CheckFileExists = True
         Dial1.FileName = "*.cat"
         ' Cancelling the picker leaves the current path unchanged.
@@ -48,7 +48,7 @@ Partial Public Class frmCatalogo
         Return tVals
     End Function
     Private Function LeerCatalogo() As ArrayList
-        Dim NSlip As Double, tPeso As Double
+        Dim Magnitud As Double, tPeso As Double
 
         Dim aMensaje As New ArrayList
         Dim FileN As Integer = FreeFile()
@@ -73,7 +73,7 @@ Partial Public Class frmCatalogo
                 Input(FileN, xC.y)
                 Input(FileN, xC.z)
                 If xC.z < 15 Then xC.z = 15
-                Input(FileN, NSlip)
+                Input(FileN, Magnitud)
                 Input(FileN, ModAt(nEvt))
                 ' A bad model number is only reported; the event is still loaded.
                 If ModAt(nEvt) > HM.Nmod Or ModAt(nEvt) <= 0 Then
@@ -81,7 +81,7 @@ Partial Public Class frmCatalogo
                 End If
                 Dim Triang As New Triangulo
                 EventSet(nEvt) = New Clases.ParamJB(Triang, xC, 0, 0, 0, 1 / tPeso)
-                EventSet(nEvt).Magnitud = NSlip
+                EventSet(nEvt).Magnitud = Magnitud
             Next
 
             FileClose(FileN)

@@ -42,7 +42,7 @@ Friend Class frmDesagregar
         Dim F_Archivo As String
         Dim F_It As Integer
         Dim Nc As Integer
-        Dim NumLeidos As String = ""
+        Dim Mensaje As String = ""
         Dim Punto As New Crisis.Geometry.PointType
         Dim Nfilas As Integer
         Dim Ncols As Integer
@@ -51,7 +51,7 @@ Friend Class frmDesagregar
         Dim I As Integer
 
         hlp.HelpNamespace = HELPNAMESPACE
-		hlp.SetHelpKeyword(Me, CByte(39).ToString)
+		hlp.SetHelpKeyword(Me, IDH_magnitudedistance_disaggregation_results.ToString)
 		hlp.SetHelpNavigator(Me, Windows.Forms.HelpNavigator.TopicId)
 		hlp.SetShowHelp(Me, True)
 
@@ -78,18 +78,18 @@ Friend Class frmDesagregar
         For F_It = 1 To HM.NT
             F_Archivo = F_ArchBase & ".B" & Trim(Str(F_It))
             If Not My.Computer.FileSystem.FileExists(F_Archivo) Then
-                NumLeidos = NumLeidos & "File " & F_Archivo & " does not exist"
+                Mensaje = Mensaje & "File " & F_Archivo & " does not exist"
             End If
         Next
-        If NumLeidos <> "" Then
-            MsgBox(NumLeidos, MsgBoxStyle.Critical, "Reading exceedance rete files")
+        If Mensaje <> "" Then
+            MsgBox(Mensaje, MsgBoxStyle.Critical, "Reading exceedance rete files")
             Close()
             Exit Sub
         End If
 
         ' Keeps the handlers from redrawing while the controls below are being filled.
         IsInitializing = True
-        If HM.MALLA.TipoSites = 1 Then
+        If HM.MALLA.TipoSites = TipoSitios.Jerarquizado Then
             Nfilas = 1
             Ncols = HM.MALLA.Site_List.NumerodeSitios
             If Not HM.MALLA.Site_List.LeeArchSitios("MySelf") Then
@@ -165,22 +165,22 @@ Friend Class frmDesagregar
         Dim x As Double = G_PicMap.PixToLogX(e.X)
         Dim y As Double = G_PicMap.PixToLogY(e.Y)
         Dim Punto As Crisis.Geometry.PointType = New Crisis.Geometry.PointType(x, y, 0)
-        Dim ptaux As System.Drawing.Point
+        Dim Indices As System.Drawing.Point
         If IsInitializing Then Exit Sub
         If HM.MALLA.DentroPoligonosReductores(Punto) = 0 Then
             MsgBox("This point is not inside the grid-reduction polygons", MsgBoxStyle.Information)
             Exit Sub
         End If
-        ' Snaps the click to the nearest computation point. For a site list, ptaux.X is the site
+        ' Snaps the click to the nearest computation point. For a site list, Indices.X is the site
         ' index.
-        ptaux = HM.MALLA.SacaIndices(Punto, ERN.FileTypes.TipoInterpolacion.PuntoMasCercano)
-        Punto = HM.MALLA.LongLat(ptaux.X, ptaux.Y)
+        Indices = HM.MALLA.SacaIndices(Punto, ERN.FileTypes.TipoInterpolacion.PuntoMasCercano)
+        Punto = HM.MALLA.LongLat(Indices.X, Indices.Y)
         txtX.Text = Punto.x
         txtY.Text = Punto.y
         If HM.MALLA.TipoSites = TipoSitios.Regular Then
-            txtCiudad.Text = ptaux.X & " , " & ptaux.Y
+            txtCiudad.Text = Indices.X & " , " & Indices.Y
         Else
-            txtCiudad.Text = HM.MALLA.Site_List.Sitio(ptaux.X).Ciudad & ", " & HM.MALLA.Site_List.Sitio(ptaux.X).Estado
+            txtCiudad.Text = HM.MALLA.Site_List.Sitio(Indices.X).Ciudad & ", " & HM.MALLA.Site_List.Sitio(Indices.X).Estado
         End If
         Call cmdDraw_Click("desde mouse click", New System.EventArgs())
 	End Sub
@@ -230,8 +230,8 @@ Friend Class frmDesagregar
         Dim L As Integer
 		Dim Xaux As Double
 		Dim Yaux As Double
-		Dim Npos As Integer
-		Dim Nret As Integer
+		Dim Nm As Integer
+		Dim Nr As Integer
 		Dim Nc As Integer
 		Dim N As Integer
 		Dim Res As ResMatrizDes
@@ -248,15 +248,15 @@ Friend Class frmDesagregar
 		Nc = InStr(1, Lectura, ":")
 		' The header is 7 skipped lines, then the number of magnitudes and then the number of
 		' distances, each after a colon.
-		Npos = Mid(Lectura, Nc + 1)
+		Nm = Mid(Lectura, Nc + 1)
 		Lectura = LineInput(Iarch)
 		Nc = InStr(1, Lectura, ":")
-		Nret = Mid(Lectura, Nc + 1)
+		Nr = Mid(Lectura, Nc + 1)
 		F_Grafica = False
-		ReDim F_Rdes(Nret)
-		ReDim F_Mdes(Npos)
+		ReDim F_Rdes(Nr)
+		ReDim F_Mdes(Nm)
 		' All arrays are indexed from 1. The third index of F_Desa is the intensity ordinate.
-		ReDim F_Desa(Npos, Nret, Ordenadas.NA)
+		ReDim F_Desa(Nm, Nr, Ordenadas.NA)
             Do
                 Lectura = LineInput(Iarch)
                 Xaux = CDbl(Mid(Lectura, 1, 10))
@@ -267,22 +267,22 @@ Friend Class frmDesagregar
                     Do
                         Input(Iarch, Lectura)
                         ' Columns 11-13 of the block header hold the intensity-measure number.
-                        ' Each other measure's block is skipped as Npos+2 lines.
+                        ' Each other measure's block is skipped as Nm+2 lines.
                         N = CInt(Mid(Lectura, 11, 3))
                         If N = It Then Exit Do
-                        For NL = 1 To Npos + 2
+                        For NL = 1 To Nm + 2
                             Lectura = LineInput(Iarch)
                         Next
                     Loop
-                    For J = 1 To Nret
+                    For J = 1 To Nr
                         Input(Iarch, F_Rdes(J))
                     Next
-                    ' Per ordinate, each row holds a magnitude followed by Nret rates. Three
+                    ' Per ordinate, each row holds a magnitude followed by Nr rates. Three
                     ' separator lines come between ordinates.
                     For N = 1 To Ordenadas.NA
-                        For I = 1 To Npos
+                        For I = 1 To Nm
                             Input(Iarch, F_Mdes(I))
-                            For J = 1 To Nret
+                            For J = 1 To Nr
                                 Input(Iarch, F_Desa(I, J, N))
                             Next
                         Next
@@ -294,10 +294,10 @@ Friend Class frmDesagregar
                     Next
                     Exit Do
                 End If
-                ' A site that does not match is skipped as NT*NA blocks of Npos+3 lines. Reaching
+                ' A site that does not match is skipped as NT*NA blocks of Nm+3 lines. Reaching
                 ' end of file returns Nm=0 with a message.
                 For K = 1 To HM.NT * Ordenadas.NA
-                    For L = 1 To Npos + 3
+                    For L = 1 To Nm + 3
                         Lectura = LineInput(Iarch)
                         If EOF(Iarch) Then
                             FileClose(Iarch)
@@ -309,7 +309,7 @@ Friend Class frmDesagregar
                 Next
             Loop
             FileClose(Iarch)
-            Res.Llena(Npos, Nret, "")
+            Res.Llena(Nm, Nr, "")
             LeeMatrizDes = Res
         Catch er As Exception
             FileClose(Iarch)
@@ -321,17 +321,17 @@ Friend Class frmDesagregar
 	Public Sub LeeTasa(ByVal It As Integer, ByVal Xobj As Double, ByVal Yobj As Double, ByRef Nu As Double())
         Dim Punto As Crisis.Geometry.PointType = New Crisis.Geometry.PointType(Xobj, Yobj, 0)
 		Dim Nu1(Ordenadas.NA) As Single
-		Dim Ptaux As Point
+		Dim Indices As Point
 		Dim Nc As Long
 		Dim Iarch As Integer
 		Dim N As Integer
 		Dim F_Archivo As String
 
-		Ptaux = HM.MALLA.SacaIndices(Punto, ERN.FileTypes.TipoInterpolacion.PoligonoMasCercano)
+		Indices = HM.MALLA.SacaIndices(Punto, ERN.FileTypes.TipoInterpolacion.PoligonoMasCercano)
 		' Byte offset of this site's record, counted from 1. Sites are stored row by row (Y outer,
 		' X inner), each with NA four-byte Singles. For example, Nlo=10, NA=5, X=3, Y=2 gives
 		' ((2-1)*10+3-1)*5*4+1 = 241.
-		Nc = ((Ptaux.Y - 1) * HM.MALLA.Nlo + Ptaux.X - 1) * Ordenadas.NA * 4 + 1
+		Nc = ((Indices.Y - 1) * HM.MALLA.Nlo + Indices.X - 1) * Ordenadas.NA * 4 + 1
 		F_Archivo = F_ArchBase & ".B" & Trim(Str(It))
 		Iarch = FreeFile()
         FileOpen(Iarch, F_Archivo, OpenMode.Binary)

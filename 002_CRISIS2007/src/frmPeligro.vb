@@ -61,16 +61,16 @@ Function SacaColor(ByVal Z As Double, ByVal Zmax As Double, ByVal Zmin As Double
     Dim Im() As Double = New Double(6) {} : Im(1) = 0.0 : Im(2) = 0.1 : Im(3) = 0.3 : Im(4) = 0.6 : Im(5) = 0.8 : Im(6) = 1.0
     Dim Ntablas As Int32 = 5
     Dim i As Int32
-    Dim Inundado As Double
+    Dim Normalizado As Double
     ' Normalizes Z to 0 to 1 between Zmin and Zmax. Values outside that range take the end
     ' colors: white at the bottom, red at the top.
-    Inundado = (Z - Zmin) / (Zmax - Zmin)
-    If Inundado < 0 Then Inundado = 0.0
-    If Inundado > 1 Then Inundado = 1.0
-    ' Inundado is clamped to at most 1 = Im(6), so the loop always exits with i between 2 and
+    Normalizado = (Z - Zmin) / (Zmax - Zmin)
+    If Normalizado < 0 Then Normalizado = 0.0
+    If Normalizado > 1 Then Normalizado = 1.0
+    ' Normalizado is clamped to at most 1 = Im(6), so the loop always exits with i between 2 and
     ' 6. Row i-1 is therefore never below 1.
     For i = 2 To Ntablas + 1
-        If Inundado <= Im(i) Then Exit For
+        If Normalizado <= Im(i) Then Exit For
     Next i
     ' Linear blend between breakpoints. Example: a normalized value of 0.45 falls in 0.3 to
     ' 0.6. Red is 0 + 255/0.3*0.15 = 127.5, green 128 + 127/0.3*0.15 = 191.5, blue 64 -
@@ -78,9 +78,9 @@ Function SacaColor(ByVal Z As Double, ByVal Zmax As Double, ByVal Zmin As Double
     vr = (TablaColor(i, 1) - TablaColor(i - 1, 1)) / (Im(i) - Im(i - 1))
     vg = (TablaColor(i, 2) - TablaColor(i - 1, 2)) / (Im(i) - Im(i - 1))
     vb = (TablaColor(i, 3) - TablaColor(i - 1, 3)) / (Im(i) - Im(i - 1))
-    rojo = TablaColor(i - 1, 1) + vr * (Inundado - Im(i - 1))
-    verde = TablaColor(i - 1, 2) + vg * (Inundado - Im(i - 1))
-    azul = TablaColor(i - 1, 3) + vb * (Inundado - Im(i - 1))
+    rojo = TablaColor(i - 1, 1) + vr * (Normalizado - Im(i - 1))
+    verde = TablaColor(i - 1, 2) + vg * (Normalizado - Im(i - 1))
+    azul = TablaColor(i - 1, 3) + vb * (Normalizado - Im(i - 1))
     Return Color.FromArgb(Alfa, rojo, verde, azul)
 End Function
 Public Sub LeePer(ByVal L As Int32)
@@ -136,7 +136,6 @@ Sub EscVer(ByVal YgMin As Double, ByVal YgMax As Double, ByRef P As PictureBox, 
     Dim X As Double
     Dim yp As Integer
     Dim yP1 As Double
-    Dim Larletra As Double
     Dim yP2 As Double
     Dim I As Int32
     Dim Ygj As Double
@@ -159,10 +158,9 @@ Sub EscVer(ByVal YgMin As Double, ByVal YgMax As Double, ByRef P As PictureBox, 
         yp = G_P.LogToPixY(Ygj)
         yP1 = yp - G_P.TextHeight(S) / 2.0#
         yP2 = yp + G_P.TextHeight(S)
-        Larletra = yP1
         ' A label is drawn only if it fits fully inside the plot's pixel area, so edge ticks
         ' may have no label.
-        If (yP1 >= G_P.EscPixels.Top) And (yP2 <= G_P.EscPixels.Bottom) Then G_P.Print(S, X, Larletra)
+        If (yP1 >= G_P.EscPixels.Top) And (yP2 <= G_P.EscPixels.Bottom) Then G_P.Print(S, X, yP1)
     Next I
     G_P.Muestra(P)
 End Sub
@@ -182,7 +180,6 @@ Sub EscHor(ByVal XgMin As Double, ByVal XgMax As Double, ByRef P As PictureBox, 
     Dim Y As Double
     Dim xp As Integer
     Dim xP1 As Double
-    Dim Larletra As Double
     Dim xP2 As Double
     Dim I As Int32
     Dim Xgj As Double
@@ -202,10 +199,9 @@ Sub EscHor(ByVal XgMin As Double, ByVal XgMax As Double, ByRef P As PictureBox, 
         xp = G_P.LogToPixX(Xgj)
         xP1 = xp - G_P.TextWidth(S) / 2.0#
         xP2 = xp + G_P.TextWidth(S)
-        Larletra = xP1
         ' Same rule as EscVer: labels that would cross the left or right pixel border are
         ' skipped.
-        If xP1 >= G_P.EscPixels.Left And xP2 <= G_P.EscPixels.Right Then G_P.Print(S, Larletra, Y)
+        If xP1 >= G_P.EscPixels.Left And xP2 <= G_P.EscPixels.Right Then G_P.Print(S, xP1, Y)
         Xgj += Xg
     Next I
     G_P.Muestra(P)
@@ -321,19 +317,19 @@ End Sub
 Sub GeneraGraficas(ByVal X As Double, ByVal Y As Double, ByRef X1() As Double, ByRef Y1() As Double, ByRef Num1 As Int32, ByRef X2() As Double, ByRef Y2() As Double, ByRef Num2 As Int32, ByVal Tdeseado As Int32)
     Dim i, J, K, Nx, ii, jj As Int32
     Dim F11(Ordenadas.NA, HM.NT), F12(Ordenadas.NA, HM.NT) As Double
-    Dim fsalida() As Double = New Double(4) {}
+    Dim Pesos() As Double = New Double(4) {}
     Dim hay_extrapola As Boolean
-    Dim aux(Ordenadas.NA), aux2(Ordenadas.NA) As Double
+    Dim LogIntensidades(Ordenadas.NA), Tasas(Ordenadas.NA) As Double
     Dim ycom1, ycom2, ycom3, ycom4 As Double
     Dim uhs_fixed_Rp(2, 2) As Double
-    Dim valor As Int32
+    Dim flag As Int32
 
     ' Disabled so further clicks cannot start another computation while this one runs. It is
     ' only re-enabled at the end.
     Picture1.Enabled = False
 
     ' Saca pesos --------------------------------------------------------------
-    fsalida = HM.MALLA.SacaPesos4pts(X, Y, i, J)
+    Pesos = HM.MALLA.SacaPesos4pts(X, Y, i, J)
 
     ' Espectro uniforme -------------------------------------------------------
     K = Tdeseado
@@ -347,22 +343,22 @@ Sub GeneraGraficas(ByVal X As Double, ByVal Y As Double, ByRef X1() As Double, B
         ' Bilinear weights from SacaPesos4pts go in the order (i,J), (i+1,J), (i+1,J+1),
         ' (i,J+1). InterpolaTabla and the spectrum below use the same order. Reordering the
         ' corners here without reordering the weights skews every value.
-        ycom1 = Tabla_General(i, J, Nx, K) * fsalida(1)
-        ycom2 = Tabla_General(i + 1, J, Nx, K) * fsalida(2)
-        ycom3 = Tabla_General(i + 1, J + 1, Nx, K) * fsalida(3)
-        ycom4 = Tabla_General(i, J + 1, Nx, K) * fsalida(4)
+        ycom1 = Tabla_General(i, J, Nx, K) * Pesos(1)
+        ycom2 = Tabla_General(i + 1, J, Nx, K) * Pesos(2)
+        ycom3 = Tabla_General(i + 1, J + 1, Nx, K) * Pesos(3)
+        ycom4 = Tabla_General(i, J + 1, Nx, K) * Pesos(4)
         Y1(Nx) = ycom1 + ycom2 + ycom3 + ycom4
         If Y1(Nx) <= 0 Then Num1 = Nx - 1
     Next Nx
     hay_extrapola = False
 
-    Dim ttemp As Double
+    Dim objetivo As Double
     If cmdFixedReturnPeriod.CheckState = Windows.Forms.CheckState.Checked Then
         ' A fixed return period is turned into an annual rate before interpolation, for
         ' example 475 gives about 0.0021.
-        ttemp = 1 / CDbl(Me.txtRP.Text)
+        objetivo = 1 / CDbl(Me.txtRP.Text)
     Else
-        ttemp = CDbl(Me.txtFI.Text)
+        objetivo = CDbl(Me.txtFI.Text)
     End If
 
     For K = 1 To HM.NT
@@ -372,28 +368,28 @@ Sub GeneraGraficas(ByVal X As Double, ByVal Y As Double, ByRef X1() As Double, B
         For Nx = 1 To Ordenadas.NA
             ' The interpolation axis stays in log intensity here, unlike X1 above, which is
             ' exponentiated.
-            aux(Nx) = (A0(K) + (Nx - 1) * Da(K))
+            LogIntensidades(Nx) = (A0(K) + (Nx - 1) * Da(K))
         Next Nx
         ' Ponemos los demas valores del espectro
         For ii = 0 To 1
             For jj = 0 To 1
                 ' Secuencia
                 For Nx = 1 To Ordenadas.NA
-                    aux2(Nx) = Tabla_General(i + ii, J + jj, Nx, K)
+                    Tasas(Nx) = Tabla_General(i + ii, J + jj, Nx, K)
                 Next Nx
                 If cmdFixedReturnPeriod.Checked Then
-                    uhs_fixed_Rp(ii, jj) = Crisis.GeneralFunctions.Interpolation.AInterpola(aux, aux2, Ordenadas.NA, ttemp, valor)
+                    uhs_fixed_Rp(ii, jj) = Crisis.GeneralFunctions.Interpolation.AInterpola(LogIntensidades, Tasas, Ordenadas.NA, objetivo, flag)
                 Else
-                    uhs_fixed_Rp(ii, jj) = Crisis.GeneralFunctions.Interpolation.Acte(aux, aux2, Ordenadas.NA, ttemp, valor)
+                    uhs_fixed_Rp(ii, jj) = Crisis.GeneralFunctions.Interpolation.Acte(LogIntensidades, Tasas, Ordenadas.NA, objetivo, flag)
                 End If
-                ' A positive valor from either routine on any corner or period raises one
+                ' A positive flag from either routine on any corner or period raises one
                 ' warning after the loop.
-                If valor > 0 Then hay_extrapola = True
+                If flag > 0 Then hay_extrapola = True
             Next jj
         Next ii
         ' The uhs_fixed_Rp corners (0,0), (1,0), (1,1), (0,1) map to weights 1 to 4 in the
         ' same corner order as the hazard curve above.
-        Y2(K) = uhs_fixed_Rp(0, 0) * fsalida(1) + uhs_fixed_Rp(1, 0) * fsalida(2) + uhs_fixed_Rp(1, 1) * fsalida(3) + uhs_fixed_Rp(0, 1) * fsalida(4)
+        Y2(K) = uhs_fixed_Rp(0, 0) * Pesos(1) + uhs_fixed_Rp(1, 0) * Pesos(2) + uhs_fixed_Rp(1, 1) * Pesos(3) + uhs_fixed_Rp(0, 1) * Pesos(4)
     Next K
     If hay_extrapola Then MsgBox("Some values were extrapolated or could not be computed", MsgBoxStyle.Exclamation, "Computing UHS")
     Num2 = HM.NT
@@ -412,16 +408,16 @@ Sub GeneraGraficas(ByVal X As Double, ByVal Y As Double, ByRef X1() As Double, B
     Picture1.Enabled = True
 End Sub
 Function InterpolaTabla(ByVal X As Double, ByVal Y As Double) As Double
-    Dim fsalida() As Double = New Double(4) {}
+    Dim Pesos() As Double = New Double(4) {}
     Dim i, J As Int32
-    Dim vDS(4) As Double
-    fsalida = HM.MALLA.SacaPesos4pts(X, Y, i, J)
+    Dim Esquina(4) As Double
+    Pesos = HM.MALLA.SacaPesos4pts(X, Y, i, J)
     ' Corner order matches the weights from SacaPesos4pts, as in GeneraGraficas.
-    vDS(1) = Tabla(i, J)
-    vDS(2) = Tabla(i + 1, J)
-    vDS(3) = Tabla(i + 1, J + 1)
-    vDS(4) = Tabla(i, J + 1)
-    InterpolaTabla = vDS(1) * fsalida(1) + vDS(2) * fsalida(2) + vDS(3) * fsalida(3) + vDS(4) * fsalida(4)
+    Esquina(1) = Tabla(i, J)
+    Esquina(2) = Tabla(i + 1, J)
+    Esquina(3) = Tabla(i + 1, J + 1)
+    Esquina(4) = Tabla(i, J + 1)
+    InterpolaTabla = Esquina(1) * Pesos(1) + Esquina(2) * Pesos(2) + Esquina(3) * Pesos(3) + Esquina(4) * Pesos(4)
 End Function
 Private Sub Picture1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Picture1.MouseDown
     ' frmCuadrito
@@ -600,7 +596,7 @@ Private Sub frmPeligro_Load(ByVal sender As Object, ByVal e As System.EventArgs)
     Dim K, i As Int32
     F_Inactiva = True
     hlp.HelpNamespace = HELPNAMESPACE
-    hlp.SetHelpKeyword(Me, CStr(CByte(21)))
+    hlp.SetHelpKeyword(Me, CStr(IDH_hazard_maps))
     hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
     hlp.SetShowHelp(Me, True)
     Me.Text = "HAZARD MAPS - " & NOMBRE_VER
@@ -684,7 +680,7 @@ End Sub
 Private Sub DibujaMapaPeligro(ByVal x1 As Double, ByVal x2 As Double, ByVal y1 As Double, ByVal y2 As Double, ByVal tipo As Integer, ByVal Arch As String)
     Dim i, J, K, Nx, flag As Int32
     Dim xmin, xmax, ymin, ymax, ancho, alto, Zmin, Zmax, objetivo As Double
-    Dim aux(Ordenadas.NA), aux2(Ordenadas.NA) As Double
+    Dim LogIntensidades(Ordenadas.NA), Tasas(Ordenadas.NA) As Double
     Dim hay_extrapola As Boolean = False
     Dim FijoTR As Boolean = (cmdFixedReturnPeriod.CheckState = Windows.Forms.CheckState.Checked)
     K = Me.ComboPeriodos.SelectedIndex + 1
@@ -703,7 +699,7 @@ Private Sub DibujaMapaPeligro(ByVal x1 As Double, ByVal x2 As Double, ByVal y1 A
     ' Valor del mapa en cada nodo calculado ---------------------------------------------
     If FijoTR Then objetivo = 1 / CDbl(Me.txtRP.Text) Else objetivo = CDbl(Me.txtFI.Text)
     For Nx = 1 To Ordenadas.NA
-        aux(Nx) = A0(K) + (Nx - 1) * Da(K)
+        LogIntensidades(Nx) = A0(K) + (Nx - 1) * Da(K)
     Next Nx
     Tabla = New Double(HM.MALLA.Nlo + 1, HM.MALLA.Nla + 1) {}
     Zmin = 10 ^ 20 : Zmax = -(10 ^ 20)
@@ -711,12 +707,12 @@ Private Sub DibujaMapaPeligro(ByVal x1 As Double, ByVal x2 As Double, ByVal y1 A
         For i = 1 To HM.MALLA.Nlo
             If HM.MALLA.DentroPoligonosReductores(HM.MALLA.LongLat(i, J)) = 0 Then Continue For
             For Nx = 1 To Ordenadas.NA
-                aux2(Nx) = Tabla_General(i, J, Nx, K)
+                Tasas(Nx) = Tabla_General(i, J, Nx, K)
             Next Nx
             If FijoTR Then
-                Tabla(i, J) = AInterpola(aux, aux2, Ordenadas.NA, objetivo, flag)
+                Tabla(i, J) = AInterpola(LogIntensidades, Tasas, Ordenadas.NA, objetivo, flag)
             Else
-                Tabla(i, J) = Acte(aux, aux2, Ordenadas.NA, objetivo, flag)
+                Tabla(i, J) = Acte(LogIntensidades, Tasas, Ordenadas.NA, objetivo, flag)
             End If
             If flag > 0 Then hay_extrapola = True
             If Tabla(i, J) < Zmin Then Zmin = Tabla(i, J)
