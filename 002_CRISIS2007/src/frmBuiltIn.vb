@@ -41,7 +41,7 @@ Friend Class frmBuiltIn
 
     Public Sub ArregloaPantalla(ByVal N As Integer)
 
-        Dim n2 As Integer
+        Dim numPer As Integer
         '--------------------------------------------
         '-----Pasa los datos guardados en el arreglo a la pantalla
         If N = 0 Then
@@ -51,11 +51,11 @@ Friend Class frmBuiltIn
             txtTrunc.Text = "0"
             txtUnidades.Text = "1"
             lblOriginalUnits.Text = MODBI(1).UnidadesOriginales
-            n2 = MODBI(1).NumPeriodos
-            lblTmin.Text = "Tmin= " & CStr(Format(MODBI(1).Periodo(1), "0.000")) & " sec"
+            numPer = MODBI(1).NumPeriodos
+            lblTmin.Text = "Tmin= " & Format(MODBI(1).Periodo(1), "0.000") & " sec"
             ' Shows the last of NumPeriodos periods with three decimals, for example "Tmax= 3.000
             ' sec".
-            lblTmax.Text = "Tmax= " & CStr(Format(MODBI(1).Periodo(n2), "0.000")) & " sec"
+            lblTmax.Text = "Tmax= " & Format(MODBI(1).Periodo(numPer), "0.000") & " sec"
             lblTypeOfDistance.Text = NombreDistancia(MODBI(1).TipoDis)
 
         Else
@@ -68,9 +68,9 @@ Friend Class frmBuiltIn
             txtTrunc.Text = CStr(HM.AttMod(N).WAmaxBI)
             txtUnidades.Text = CStr(HM.AttMod(N).CoefUnidades)
             lblOriginalUnits.Text = MODBI(k).UnidadesOriginales
-            n2 = MODBI(k).NumPeriodos
-            lblTmin.Text = "Tmin= " & CStr(Format(MODBI(k).Periodo(1), "0.000")) & " sec"
-            lblTmax.Text = "Tmax= " & CStr(Format(MODBI(k).Periodo(n2), "0.000")) & " sec"
+            numPer = MODBI(k).NumPeriodos
+            lblTmin.Text = "Tmin= " & Format(MODBI(k).Periodo(1), "0.000") & " sec"
+            lblTmax.Text = "Tmax= " & Format(MODBI(k).Periodo(numPer), "0.000") & " sec"
             lblTypeOfDistance.Text = NombreDistancia(MODBI(k).TipoDis)
             Select Case k
                 Case 1
@@ -160,13 +160,13 @@ Friend Class frmBuiltIn
     End Sub
 
     Private Sub tabModelos_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabModelos.SelectedIndexChanged
-        Dim n2 As Integer
+        Dim numPer As Integer
         Dim k As Integer
         k = tabModelos.SelectedIndex + 1
         lblOriginalUnits.Text = MODBI(k).UnidadesOriginales
-        n2 = MODBI(k).NumPeriodos
-        lblTmin.Text = "Tmin= " & CStr(Format(MODBI(k).Periodo(1), "0.000")) & " sec"
-        lblTmax.Text = "Tmax= " & CStr(Format(MODBI(k).Periodo(n2), "0.000")) & " sec"
+        numPer = MODBI(k).NumPeriodos
+        lblTmin.Text = "Tmin= " & Format(MODBI(k).Periodo(1), "0.000") & " sec"
+        lblTmax.Text = "Tmax= " & Format(MODBI(k).Periodo(numPer), "0.000") & " sec"
         lblTypeOfDistance.Text = NombreDistancia(MODBI(k).TipoDis)
     End Sub
 End Class

@@ -18,8 +18,8 @@ Public Class frmGMPE
         If HM.Nmod <= 0 Then Exit Sub
         If HM.NT <= 0 Then Exit Sub
 
-        Dim i As Integer, j As Integer, k As Integer, nRes As String
-        Dim Resultado As DataGridViewCellStyle
+        Dim j As Integer, k As Integer, nRes As String
+        Dim Estilo As DataGridViewCellStyle
         Dim NumCurvas As Integer = 0
         Dim AL As New ArrayList
         ' Indexed 1 to HM.Nmod like HM.AttMod; element 0 is unused.
@@ -64,9 +64,9 @@ Public Class frmGMPE
                 DataGridView1.Item("Truncation", k).Value = HM.AttMod(j).WAmax(NumPeriod)
                 DataGridView1.Item("Draw", k).Value = True
 
-                Resultado = New DataGridViewCellStyle(DataGridView1.DefaultCellStyle)
-                Resultado.BackColor = ColorModeloAtenuacion(j)
-                DataGridView1.Item("MiColor", k).Style = Resultado
+                Estilo = New DataGridViewCellStyle(DataGridView1.DefaultCellStyle)
+                Estilo.BackColor = ColorModeloAtenuacion(j)
+                DataGridView1.Item("MiColor", k).Style = Estilo
 
                 k += 1
             End If
@@ -154,16 +154,16 @@ Public Class frmGMPE
             End If
         Next
 
-        Dim Laleta As String = ""
+        Dim EtiquetaDistancia As String = ""
         If Simul Then
-            Laleta = Tip.ToString
+            EtiquetaDistancia = Tip.ToString
             lblWarning.Text = ""
         Else
-            Laleta = "Generic distance"
+            EtiquetaDistancia = "Generic distance"
             lblWarning.Text = "Note that distance measures for all the models are not the same"
         End If
 
-        G_PicAtt.SetRemark(String.Format("Spectrum for M={0}, {1}={2} Km, H={3} Km", Magnitud, Laleta, Distancia, Profundidad))
+        G_PicAtt.SetRemark(String.Format("Spectrum for M={0}, {1}={2} Km, H={3} Km", Magnitud, EtiquetaDistancia, Distancia, Profundidad))
         G_PicAtt.DibujaENPictureBox(picAtt, True, True, chkLogX.Checked, chkLogY.Checked)
 
     End Sub
@@ -173,7 +173,7 @@ Public Class frmGMPE
         G_PicAtt.SetRemark("Intensity in " & HM.Ospec(NumPeriod).Unidades & " for T=" & HM.Ospec(NumPeriod).T.ToString & " seg")
 
         Dim Tip As Crisis.GeneralFunctions.Enumerations.TipoDistancia = HM.AttMod(PrimerModelo).TipoDis
-        Dim Laleta As String = Tip.ToString
+        Dim EtiquetaDistancia As String = Tip.ToString
         Dim Simul As Boolean = True
 
         Dim dRow As DataGridViewRow, Distribucion() As VariableAleatoria
@@ -250,16 +250,16 @@ Public Class frmGMPE
             End If
         Next
 
-        Dim Laleta As String = ""
+        Dim EtiquetaDistancia As String = ""
         If Simul Then
-            Laleta = Tip.ToString
+            EtiquetaDistancia = Tip.ToString
             lblWarning.Text = ""
         Else
-            Laleta = "Generic distance"
+            EtiquetaDistancia = "Generic distance"
             lblWarning.Text = "Note that distance measures for all the models are not the same"
         End If
 
-        G_PicAtt.SetRemark(String.Format("Intensity for T={0} seg, {1}={2} Km, H={3} Km", HM.Ospec(NumPeriod).T.ToString, Laleta, Distancia, Profundidad))
+        G_PicAtt.SetRemark(String.Format("Intensity for T={0} seg, {1}={2} Km, H={3} Km", HM.Ospec(NumPeriod).T.ToString, EtiquetaDistancia, Distancia, Profundidad))
         G_PicAtt.DibujaENPictureBox(picAtt, True, True, chkLogX.Checked, chkLogY.Checked)
     End Sub
 
@@ -270,12 +270,12 @@ Public Class frmGMPE
     ''' </summary>
     Public Function CalculaPercentiles(ByVal A() As VariableAleatoria, ByVal Per As Double) As Double()
         Dim k As Integer
-        Dim cual As Integer = UBound(A)
+        Dim N As Integer = UBound(A)
         Dim p As Double = Per / 100
 
-        Dim Salida(cual) As Double
+        Dim Salida(N) As Double
 
-        For k = 1 To cual
+        For k = 1 To N
             Salida(k) = A(k).InverseCDF(p)
         Next
 

@@ -43,7 +43,7 @@ Friend Class frmatte
         Dim str As String
 
         If Me.Combonom.Items.Count <= 0 Then Exit Sub
-        Dim namAla As String = HM.Reg(RegActiva).PolAte(PolActivo).NombrePol
+        Dim nombreAnterior As String = HM.Reg(RegActiva).PolAte(PolActivo).NombrePol
 
         ' The current name is offered as the default. An empty answer, which is also what Cancel
         ' returns, leaves the name unchanged.
@@ -54,7 +54,7 @@ Friend Class frmatte
         ' A name containing a comma is rejected, and the old name is written back instead.
         If b Then
             MsgBox("Please enter the name of the region without the comma sign (,)", MsgBoxStyle.Critical, "Important")
-            str = namAla
+            str = nombreAnterior
         End If
 
         HM.Reg(RegActiva).PolAte(PolActivo).Nombra(str)
@@ -163,7 +163,7 @@ Friend Class frmatte
 
         'Setting help
         hlp.HelpNamespace = HELPNAMESPACE
-        hlp.SetHelpKeyword(Me, CType(9, String))
+        hlp.SetHelpKeyword(Me, CStr(IDH_attenuation_data))
         hlp.SetHelpNavigator(Me, HelpNavigator.TopicId)
         hlp.SetShowHelp(Me, True)
 
@@ -370,7 +370,6 @@ Friend Class frmatte
         Dim tiposmodelos As Short
         Dim ok As Boolean = False
         Dim result As System.Windows.Forms.DialogResult
-        Dim Ascii As Short
         Dim Att As ModeloAtenuacion
         Dim Ti(HM.NT) As Double
 
@@ -608,7 +607,7 @@ Friend Class frmatte
     Private Sub comboGeneralModel_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles comboGeneralModel.SelectedIndexChanged
 
         ' An index of -1 (no selection) shows 0, which PantallaAarreglo reads back as no model.
-        lblGeneralModel.Text = CInt(comboGeneralModel.SelectedIndex + 1)
+        lblGeneralModel.Text = comboGeneralModel.SelectedIndex + 1
 
     End Sub
 
@@ -616,7 +615,7 @@ Friend Class frmatte
 
         ' The label, not the combo, is what PantallaAarreglo stores for the active polygon, so -1
         ' becomes 0, meaning no model.
-        lblAssignedSpecialModel.Text = CInt(comboParticularModel.SelectedIndex + 1)
+        lblAssignedSpecialModel.Text = comboParticularModel.SelectedIndex + 1
 
     End Sub
 
@@ -681,10 +680,10 @@ Friend Class frmatte
     Sub ArregloApantalla()
         ' Poner el modelo activo en la pantalla y en los combos
 
-        Dim I As Integer, NPA As Integer, LO As Integer
+        Dim I As Integer, NPA As Integer
         Me.TxtNMOD.Text = HM.Nmod
         If HM.Nmod > 0 Then
-            Me.TxtModelo.Text = HM.AttMod(CInt(CDbl(Me.numMod.Value))).NombreModelo
+            Me.TxtModelo.Text = HM.AttMod(CInt(Me.numMod.Value)).NombreModelo
         End If
         Me.comboParticularModel.Items.Clear()
         Me.comboGeneralModel.Items.Clear()
@@ -727,11 +726,11 @@ Friend Class frmatte
                 Next row
             End If
         Else
-            Me.lblAssignedSpecialModel.Text = CStr(0)
+            Me.lblAssignedSpecialModel.Text = "0"
             Me.Combonom.Items.Clear()
             Me.Combonom.Enabled = False
             Me.comboParticularModel.Enabled = False
-            Me.lblNV.Text = CStr(0)
+            Me.lblNV.Text = "0"
             Me.Grid.RowCount = 0
             ' No hay regiones especiales
 
@@ -860,7 +859,7 @@ CuelgaDibuja:
 
     Private Sub CopiarCurva(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCopy.Click
         ' Coprear la curva actual en el clipboard
-        Dim cadeta As String = ""
+        Dim cadena As String = ""
         Dim x, y As String
 
         If G_PicAtt Is Nothing Then
@@ -874,18 +873,18 @@ CuelgaDibuja:
             For J As Integer = 1 To G_PicAtt.Curve(I).NumPuntos
                 x = Format(G_PicAtt.Curve(I).X(J), "scientific")
                 y = Format(G_PicAtt.Curve(I).Y(J), "scientific")
-                cadeta = cadeta & x & "  " & y & vbCrLf
+                cadena = cadena & x & "  " & y & vbCrLf
             Next
-            cadeta = cadeta & vbCrLf
+            cadena = cadena & vbCrLf
         Next
 
         Try
             My.Computer.Clipboard.Clear()
-            My.Computer.Clipboard.SetText(cadeta)
+            My.Computer.Clipboard.SetText(cadena)
         Catch ex As Exception ' Couldn't copy to clipboard for some reason
             MsgBox("Copy to clipboard failed. Please, try again", MsgBoxStyle.Critical, "Copying to clipboard")
         Finally
-            cadeta = ""
+            cadena = ""
         End Try
 
     End Sub
