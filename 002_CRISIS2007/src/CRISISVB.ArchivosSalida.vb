@@ -181,11 +181,11 @@ Partial Module CRISISVB
             PrintLine(ifile, "")
             PrintLine(ifile, " FIXED RETURN PERIODS:")
 
-            Print(9, "    Long.      Lat.   NT  ")
+            Print(ifile, "    Long.      Lat.   NT  ")
             For i = 1 To 5
-                Print(9, Format(HM.TR(i), "0.000E+00") & "  ")
+                Print(ifile, Format(HM.TR(i), "0.000E+00") & "  ")
             Next
-            PrintLine(9, "NNP")
+            PrintLine(ifile, "NNP")
         End If
 
     End Sub

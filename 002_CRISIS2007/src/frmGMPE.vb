@@ -85,7 +85,7 @@ Public Class frmGMPE
     ''' Each graph type enables only the inputs it holds fixed: the spectrum spans all periods, so
     ''' numIt is off, and magnitude scaling spans magnitudes, so txtMag is off.
     ''' </summary>
-    Private Sub OpcionCurva(ByVal sender As Object, ByVal e As System.EventArgs) Handles optSpectrum.CheckedChanged, optMag.CheckedChanged, optMag.CheckedChanged
+    Private Sub OpcionCurva(ByVal sender As Object, ByVal e As System.EventArgs) Handles optSpectrum.CheckedChanged, optMag.CheckedChanged
         If optSpectrum.Checked Then
             txtMag.Enabled = True
             txtDist.Enabled = True
