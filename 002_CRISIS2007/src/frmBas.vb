@@ -11,7 +11,7 @@ Partial Friend Class frmBas
         frmabout.ShowDialog()
     End Sub
 
-    Public Sub Exit_Renamed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExit.Click
+    Public Sub Exit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExit.Click
         If MsgBox("Save this data file?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Important") = MsgBoxResult.Yes Then
             cmdSave_Click(mnuSave, New System.EventArgs())
         End If
@@ -90,11 +90,11 @@ Partial Friend Class frmBas
 
     Private Sub frmBas_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Closing the window goes through the same save question and End as the Exit menu.
-        Exit_Renamed_Click(mnuExit, New System.EventArgs())
+        Exit_Click(mnuExit, New System.EventArgs())
     End Sub
 
 
-    Public Sub New_Renamed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuNew.Click
+    Public Sub New_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuNew.Click
         '-Pregunta si se desea almacenar los datos actuales
         If MsgBox("Save this data file?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Important") = MsgBoxResult.Yes Then
             cmdSave_Click(mnuSave, New System.EventArgs())
