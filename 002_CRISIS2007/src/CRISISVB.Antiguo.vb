@@ -77,7 +77,7 @@ Partial Module CRISISVB
     Dim TasaCero As Single
     Dim Site_Coord As New PointType
     Dim RP As New PointType
-    Dim GetFH As SubRecursiva
+    Dim Partes As SubRecursiva
     Dim TiempoIntegraGlobal As Double
     Dim TimerRegionDesAg As Double
     Dim TimerRegion As Double
@@ -272,10 +272,10 @@ Partial Module CRISISVB
               ' source, not from the site's geographic coordinates.
               RP = Site_Coord.KiloNormaliza(HM.Reg(Ireg).Vertices.Vertice(1))  ' RP is site coordinate referred to the kilometer zero of the source.
 
-              GetFH = New SubRecursiva
+              Partes = New SubRecursiva
               TimerRegionDesAg = DateAndTime.Timer
-              GetFH.ObtieneFocos(HM.Reg(Ireg), RP, HM.RMAX, HM.FACT_MIN, HM.DIST_MIN)
-              num_dist = GetFH.NumFocos
+              Partes.ObtieneFocos(HM.Reg(Ireg), RP, HM.RMAX, HM.FACT_MIN, HM.DIST_MIN)
+              num_dist = Partes.NumFocos
               TimerRegionDesAg = DateAndTime.Timer - TimerRegionDesAg
               TiempoIntegraGlobal += TimerRegionDesAg
 
@@ -298,7 +298,7 @@ Partial Module CRISISVB
 
                   For i_focosatte = 1 To num_dist
 
-                    ProfFoco = GetFH.Focos(i_focosatte).SacaProf(RP)
+                    ProfFoco = Partes.Focos(i_focosatte).SacaProf(RP)
 
                     For jT = 1 To HM.Reg(Ireg).Nbeta
                       For jmu = 1 To HM.Reg(Ireg).NumMu
@@ -309,7 +309,7 @@ Partial Module CRISISVB
 
                         For Im = 1 To HazardModel.NM
                           Mag = M0 + (Im - 1) * delfun
-                          SmRup(Im) = GetFH.Focos(i_focosatte).SacaRDCalaca(HM.Reg(Ireg).TipoFuente, _
+                          SmRup(Im) = Partes.Focos(i_focosatte).SacaRDCalaca(HM.Reg(Ireg).TipoFuente, _
                                                                             HM.Reg(Ireg).Rrup_K1, HM.Reg(Ireg).Rrup_K2, _
                                                                             HM.AttMod(ModeloEspectral).TipoDis, RP, _
                                                                             Mag, HM.DIST_DES, False)
@@ -351,14 +351,14 @@ Partial Module CRISISVB
                           ProbJoint = Crisis.Math.Math.SimpsonTercioVector(Frec, HazardModel.NM, delfun)
                           ProbCondIML = Crisis.Math.Math.SimpsonTercioVector(FrecAcu, HazardModel.NM, delfun)
                           ' Incrementa la probabilidad con todos los focos
-                          Epsilon_vector(Ia, 0) = Epsilon_vector(Ia, 0) + ProbJoint * HM.Reg(Ireg).Beta(jT).Weight * HM.Reg(Ireg).Mu(jmu).Weight * GetFH.Focos(i_focosatte).Peso
-                          FrecAcu_des(Ia) = FrecAcu_des(Ia) + ProbCondIML * HM.Reg(Ireg).Beta(jT).Weight * HM.Reg(Ireg).Mu(jmu).Weight * GetFH.Focos(i_focosatte).Peso
+                          Epsilon_vector(Ia, 0) = Epsilon_vector(Ia, 0) + ProbJoint * HM.Reg(Ireg).Beta(jT).Weight * HM.Reg(Ireg).Mu(jmu).Weight * Partes.Focos(i_focosatte).Peso
+                          FrecAcu_des(Ia) = FrecAcu_des(Ia) + ProbCondIML * HM.Reg(Ireg).Beta(jT).Weight * HM.Reg(Ireg).Mu(jmu).Weight * Partes.Focos(i_focosatte).Peso
 
                           If HM.FILEEPS = 1 Then
                             For Idis = 1 To nPercentiles
                               ProbJoint = Crisis.Math.Math.SimpsonTercioMatriz(P_Unitaria_Total, Idis, HazardModel.NM, delfun)
                               ProbCondIML = Crisis.Math.Math.SimpsonTercioVector(FrecAcu, HazardModel.NM, delfun)
-                              Epsilon_vector(Ia, Idis) = Epsilon_vector(Ia, Idis) + ProbJoint * HM.Reg(Ireg).Beta(jT).Weight * HM.Reg(Ireg).Mu(jmu).Weight * GetFH.Focos(i_focosatte).Peso
+                              Epsilon_vector(Ia, Idis) = Epsilon_vector(Ia, Idis) + ProbJoint * HM.Reg(Ireg).Beta(jT).Weight * HM.Reg(Ireg).Mu(jmu).Weight * Partes.Focos(i_focosatte).Peso
                             Next
                           End If
 
@@ -367,14 +367,14 @@ Partial Module CRISISVB
 
                             ' Int floors before the bin is added, so a distance of 16 with Loi=0 and
                             ' Dlo=10 goes to bin 2.
-                            Ir_des = CInt(Int((GetFH.Focos(i_focosatte).DistDesagrega - MallaDes.Loi) / MallaDes.Dlo) + 1)
+                            Ir_des = CInt(Int((Partes.Focos(i_focosatte).DistDesagrega - MallaDes.Loi) / MallaDes.Dlo) + 1)
                             ' Distances outside the mesh are clamped into the first or last bin
                             ' instead of being dropped.
                             If Ir_des > HazardModel.NrDes Then Ir_des = HazardModel.NrDes
                             If Ir_des < 1 Then Ir_des = 1
                             ' Lambda0 enters here directly because Iss is not rescaled after the
                             ' focus loop, unlike AT1.
-                            rr = HM.Reg(Ireg).Beta(jT).Weight * HM.Reg(Ireg).Mu(jmu).Weight * GetFH.Focos(i_focosatte).Peso * Lambda0
+                            rr = HM.Reg(Ireg).Beta(jT).Weight * HM.Reg(Ireg).Mu(jmu).Weight * Partes.Focos(i_focosatte).Peso * Lambda0
 
                             ' Disaggregation
                             For Im_des = 1 To HazardModel.NmDes - 1
@@ -458,12 +458,12 @@ Partial Module CRISISVB
                   ' Here the period bar restarts for each focus, while in the Poisson branch it
                   ' restarts once per source.
                   pbperiods.Value = 0
-                  ProfFoco = GetFH.Focos(i_focosatte).SacaProf(RP)
+                  ProfFoco = Partes.Focos(i_focosatte).SacaProf(RP)
 
                   For It = 1 To HM.NT
                     For Im = 1 To HazardModel.NM      'Build a random variable for each magnitude
                       Mag = M0 + (Im - 1) * delfun
-                      SmRup(Im) = GetFH.Focos(i_focosatte).SacaRDCalaca(HM.Reg(Ireg).TipoFuente, _
+                      SmRup(Im) = Partes.Focos(i_focosatte).SacaRDCalaca(HM.Reg(Ireg).TipoFuente, _
                                                                         HM.Reg(Ireg).Rrup_K1, HM.Reg(Ireg).Rrup_K2, _
                                                                         HM.AttMod(ModeloEspectral).TipoDis, RP, _
                                                                         Mag, HM.DIST_DES, False)
@@ -500,13 +500,13 @@ Partial Module CRISISVB
                       ProbCondIML = Crisis.Math.Math.SimpsonTercioVector(FrecAcu, HazardModel.NM, delfun)
                       ' This model accumulates straight into AT1 using only the focus weight;
                       ' there are no beta or mu weights here.
-                      AT1(Ia, It, 0) = AT1(Ia, It, 0) + ProbJoint * GetFH.Focos(i_focosatte).Peso
-                      AT1s(Ia, It) = AT1s(Ia, It) + ProbCondIML * GetFH.Focos(i_focosatte).Peso
+                      AT1(Ia, It, 0) = AT1(Ia, It, 0) + ProbJoint * Partes.Focos(i_focosatte).Peso
+                      AT1s(Ia, It) = AT1s(Ia, It) + ProbCondIML * Partes.Focos(i_focosatte).Peso
 
                       If HM.FILEEPS = 1 Then
                         For Idis = 1 To nPercentiles
                           ProbJoint = Crisis.Math.Math.SimpsonTercioMatriz(P_Unitaria_Total, Idis, HazardModel.NM, delfun)
-                          AT1(Ia, It, Idis) = AT1(Ia, It, Idis) + ProbJoint * GetFH.Focos(i_focosatte).Peso
+                          AT1(Ia, It, Idis) = AT1(Ia, It, Idis) + ProbJoint * Partes.Focos(i_focosatte).Peso
                         Next
                       End If
 
@@ -514,7 +514,7 @@ Partial Module CRISISVB
                       If HM.FILEDES = 1 Then
                         ' Int floors before the bin is added, so a distance of 16 with Loi=0 and
                         ' Dlo=10 goes to bin 2.
-                        Ir_des = CInt(Int((GetFH.Focos(i_focosatte).DistDesagrega - MallaDes.Loi) / MallaDes.Dlo) + 1)
+                        Ir_des = CInt(Int((Partes.Focos(i_focosatte).DistDesagrega - MallaDes.Loi) / MallaDes.Dlo) + 1)
                         If Ir_des > HazardModel.NrDes Then Ir_des = HazardModel.NrDes
                         If Ir_des < 1 Then Ir_des = 1
 
@@ -531,7 +531,7 @@ Partial Module CRISISVB
 
                           ' ProbOcurreMw is applied here because Iss is not touched by the
                           ' rescaling after the focus loop.
-                          Contrib = Crisis.Math.Math.CalContriV(lat_inf, lat_sup, Frec, M0, delfun, HazardModel.NM) * GetFH.Focos(i_focosatte).Peso * ProbOcurreMw 'Computes contribution to the current bin
+                          Contrib = Crisis.Math.Math.CalContriV(lat_inf, lat_sup, Frec, M0, delfun, HazardModel.NM) * Partes.Focos(i_focosatte).Peso * ProbOcurreMw 'Computes contribution to the current bin
                           ' Add the contribution in all disaggr. bins
                           Iss(It, Im_des, Ir_des, Ia) = Iss(It, Im_des, Ir_des, Ia) + Math.Max(0, Contrib)
                         Next

@@ -38,7 +38,7 @@ Partial Module CRISISVB
         Dim I1 As Integer
         Dim Probabe As Double
         Dim LF As Single
-        Dim DistMin As SubRecursiva
+        Dim Partes As SubRecursiva
         Dim ProfFoco As Double
         Dim c1 As Double
 
@@ -279,10 +279,10 @@ Partial Module CRISISVB
 
 
                             SITEKM = SITE.KiloNormaliza(HM.Reg(L).Vertices.Vertice(1))
-                            DistMin = New SubRecursiva()
-                            DistMin.ObtieneFocos(HM.Reg(L), SITEKM, HM.RMAX, HM.FACT_MIN, HM.DIST_MIN)
+                            Partes = New SubRecursiva()
+                            Partes.ObtieneFocos(HM.Reg(L), SITEKM, HM.RMAX, HM.FACT_MIN, HM.DIST_MIN)
 
-                            lbldistances.Text = "Number of distances in Region " & CStr(L) & ": " & CStr(DistMin.NumFocos)
+                            lbldistances.Text = "Number of distances in Region " & CStr(L) & ": " & CStr(Partes.NumFocos)
 
 
                             '****************************************************************************
@@ -308,12 +308,12 @@ Partial Module CRISISVB
                                     ReDim SM2(Ordenadas.NA, NumPercentiles), SM(Ordenadas.NA)
 
 
-                                    For InxFoco = 1 To DistMin.NumFocos
+                                    For InxFoco = 1 To Partes.NumFocos
 
 
                                         ' The focal depth depends only on the focus and the site,
                                         ' so it is reused for every magnitude and period.
-                                        ProfFoco = DistMin.Focos(InxFoco).SacaProf(SITEKM)
+                                        ProfFoco = Partes.Focos(InxFoco).SacaProf(SITEKM)
 
 
                                         '       ****************************************************************************
@@ -343,7 +343,7 @@ Partial Module CRISISVB
                                                     ' The distance is recomputed for each magnitude
                                                     ' because the call takes the magnitude SAT1(JZ) as
                                                     ' input.
-                                                    RDSimp(JZ) = DistMin.Focos(InxFoco).SacaRDCalaca(HM.Reg(L).TipoFuente, HM.Reg(L).Rrup_K1, HM.Reg(L).Rrup_K2, HM.AttMod(ModoAtenuacion).TipoDis, SITEKM, SAT1(JZ), HM.DIST_DES, False)
+                                                    RDSimp(JZ) = Partes.Focos(InxFoco).SacaRDCalaca(HM.Reg(L).TipoFuente, HM.Reg(L).Rrup_K1, HM.Reg(L).Rrup_K2, HM.AttMod(ModoAtenuacion).TipoDis, SITEKM, SAT1(JZ), HM.DIST_DES, False)
                                                     SFAC(JZ) = HM.AttMod(ModoAtenuacion).Calaca(HM.Ospec(J).T, SAT1(JZ), RDSimp(JZ), ProfFoco)
                                                 Next JZ
 
@@ -393,8 +393,8 @@ Partial Module CRISISVB
                                                     ' the beta weight, the Mu weight and the focus
                                                     ' weight, so the weights of each group are expected
                                                     ' to sum to one.
-                                                    SM2(InxIM, 0) = (SM2(InxIM, 0) + SM1arreglo * HM.Reg(L).Beta(InxBeta).Weight * HM.Reg(L).Mu(I4).Weight * DistMin.Focos(InxFoco).Peso)
-                                                    SM(InxIM) = (SM(InxIM) + SM3 * HM.Reg(L).Beta(InxBeta).Weight * HM.Reg(L).Mu(I4).Weight * DistMin.Focos(InxFoco).Peso)
+                                                    SM2(InxIM, 0) = (SM2(InxIM, 0) + SM1arreglo * HM.Reg(L).Beta(InxBeta).Weight * HM.Reg(L).Mu(I4).Weight * Partes.Focos(InxFoco).Peso)
+                                                    SM(InxIM) = (SM(InxIM) + SM3 * HM.Reg(L).Beta(InxBeta).Weight * HM.Reg(L).Mu(I4).Weight * Partes.Focos(InxFoco).Peso)
 
 
                                                     If HM.FILEEPS = 1 Then
@@ -404,7 +404,7 @@ Partial Module CRISISVB
                                                             SM1arreglo = SimpsonTercioMatriz(FCD, i17, HazardModel.NM, FACTORMU)
                                                             SM3 = SimpsonTercioVector(PPFACSIm, HazardModel.NM, FACTORMU)
 
-                                                            SM2(InxIM, i17) = SM2(InxIM, i17) + (SM1arreglo * HM.Reg(L).Beta(InxBeta).Weight * HM.Reg(L).Mu(I4).Weight * DistMin.Focos(InxFoco).Peso)
+                                                            SM2(InxIM, i17) = SM2(InxIM, i17) + (SM1arreglo * HM.Reg(L).Beta(InxBeta).Weight * HM.Reg(L).Mu(I4).Weight * Partes.Focos(InxFoco).Peso)
 
                                                         Next i17
                                                     End If
@@ -422,7 +422,7 @@ Partial Module CRISISVB
                                                         ' give Int(3.7) + 1 = 4. Values beyond the grid are
                                                         ' clamped into bins 1 to NrDes, so far or near foci
                                                         ' pile into the edge bins.
-                                                        InxDesagrega = CInt(Int((DistMin.Focos(InxFoco).DistDesagrega - MallaDesagrega.Loi) / MallaDesagrega.Dlo) + 1)
+                                                        InxDesagrega = CInt(Int((Partes.Focos(InxFoco).DistDesagrega - MallaDesagrega.Loi) / MallaDesagrega.Dlo) + 1)
 
                                                         If InxDesagrega > HazardModel.NrDes Then
                                                             InxDesagrega = HazardModel.NrDes
@@ -431,7 +431,7 @@ Partial Module CRISISVB
 
                                                         ' aj is included so that disaggregated contributions
                                                         ' are in the same rate units as G = SM2 * aj.
-                                                        PesoDesagrega = HM.Reg(L).Beta(InxBeta).Weight * HM.Reg(L).Mu(I4).Weight * DistMin.Focos(InxFoco).Peso * aj
+                                                        PesoDesagrega = HM.Reg(L).Beta(InxBeta).Weight * HM.Reg(L).Mu(I4).Weight * Partes.Focos(InxFoco).Peso * aj
 
                                                         ' Magnitude bins run from 1 to NmDes - 1. The last
                                                         ' bin is stretched up to the top of the integration
@@ -534,14 +534,14 @@ Partial Module CRISISVB
                                 '*   COMPLETE SURFACE SUBROUTINE for every faultsource or pointsource     *
                                 '****************************************************************************
 
-                                For InxFoco = 1 To DistMin.NumFocos
+                                For InxFoco = 1 To Partes.NumFocos
 
                                     'Sets the counter for the periods progress bar.
 
                                     pbperiods.Value = 0
 
 
-                                    ProfFoco = DistMin.Focos(InxFoco).SacaProf(SITEKM)  'profundidad con el factor aleatorio
+                                    ProfFoco = Partes.Focos(InxFoco).SacaProf(SITEKM)  'profundidad con el factor aleatorio
 
 
 
@@ -554,7 +554,7 @@ Partial Module CRISISVB
 
 
                                             XX1(JZ) = M0 + (JZ - 1) * FACTORMU
-                                            RDCarac(JZ) = DistMin.Focos(InxFoco).SacaRDCalaca(HM.Reg(L).TipoFuente, HM.Reg(L).Rrup_K1, HM.Reg(L).Rrup_K2, HM.AttMod(ModoAtenuacion).TipoDis, SITEKM, XX1(JZ), HM.DIST_DES, False)
+                                            RDCarac(JZ) = Partes.Focos(InxFoco).SacaRDCalaca(HM.Reg(L).TipoFuente, HM.Reg(L).Rrup_K1, HM.Reg(L).Rrup_K2, HM.AttMod(ModoAtenuacion).TipoDis, SITEKM, XX1(JZ), HM.DIST_DES, False)
 
                                             SFAC(JZ) = HM.AttMod(ModoAtenuacion).Calaca(HM.Ospec(J).T, XX1(JZ), RDCarac(JZ), ProfFoco)
 
@@ -601,15 +601,15 @@ Partial Module CRISISVB
                                             ' G and GM accumulate raw weighted sums over foci
                                             ' here. They are normalized by c1 once, after the
                                             ' focus loop.
-                                            G(InxIM, J, 0) = G(InxIM, J, 0) + MPProbX * DistMin.Focos(InxFoco).Peso
+                                            G(InxIM, J, 0) = G(InxIM, J, 0) + MPProbX * Partes.Focos(InxFoco).Peso
 
-                                            GM(InxIM, J) = GM(InxIM, J) + MPProbXSA * DistMin.Focos(InxFoco).Peso
+                                            GM(InxIM, J) = GM(InxIM, J) + MPProbXSA * Partes.Focos(InxFoco).Peso
 
                                             'Percentile results
                                             If HM.FILEEPS = 1 Then
                                                 For InxPer = 1 To NumPercentiles
                                                     MPProbX = SimpsonTercioMatriz(FCDCDM, InxPer, HazardModel.NM, FACTORMU)
-                                                    G(InxIM, J, InxPer) = G(InxIM, J, InxPer) + (MPProbX * DistMin.Focos(InxFoco).Peso)
+                                                    G(InxIM, J, InxPer) = G(InxIM, J, InxPer) + (MPProbX * Partes.Focos(InxFoco).Peso)
                                                 Next InxPer
                                             End If
 
@@ -619,7 +619,7 @@ Partial Module CRISISVB
                                             '*******************************************************************************************************************
                                             If HM.FILEDES = 1 Then
 
-                                                InxDesagrega = CInt(Int((DistMin.Focos(InxFoco).DistDesagrega - MallaDesagrega.Loi) / MallaDesagrega.Dlo) + 1)
+                                                InxDesagrega = CInt(Int((Partes.Focos(InxFoco).DistDesagrega - MallaDesagrega.Loi) / MallaDesagrega.Dlo) + 1)
                                                 If InxDesagrega > HazardModel.NrDes Then InxDesagrega = HazardModel.NrDes
                                                 If InxDesagrega < 1 Then InxDesagrega = 1
 
@@ -633,7 +633,7 @@ Partial Module CRISISVB
 
                                                     ' FSSAT is unnormalized, so c1 is applied here. The
                                                     ' Poisson branch uses aj instead.
-                                                    Contrib = CalContriV(MagInf, MagSup, FSSAT, M0, FACTORMU, HazardModel.NM) * DistMin.Focos(InxFoco).Peso * c1
+                                                    Contrib = CalContriV(MagInf, MagSup, FSSAT, M0, FACTORMU, HazardModel.NM) * Partes.Focos(InxFoco).Peso * c1
                                                     CONTRIBUCIONC(J, LatInx, InxDesagrega, InxIM) = CONTRIBUCIONC(J, LatInx, InxDesagrega, InxIM) + System.Math.Max(0.0#, Contrib)
                                                 Next LatInx
 
@@ -745,18 +745,18 @@ Partial Module CRISISVB
                             TiempoRegion = Microsoft.VisualBasic.Timer - TiempoRegion
                             If TiempoRegion < 0 Then TiempoRegion += 86400
 
-                            If HM.FILERES = 1 And DistMin.NumFocos > 0 Then
+                            If HM.FILERES = 1 And Partes.NumFocos > 0 Then
 
                                 If HM.Reg(L).Model = TipoProceso.Poisson Then
                                     Print(16, NumberRightJustified(L, "#0", 6))
-                                    Print(16, TAB(20), NumberRightJustified(DistMin.NumFocos, "#0", 4))
+                                    Print(16, TAB(20), NumberRightJustified(Partes.NumFocos, "#0", 4))
                                     Print(16, TAB(34), "Poisson")
                                     Print(16, TAB(52), NumberRightJustified(TiempoRegion, "#0.000", 7))
                                     PrintLine(16, TAB(70), ModoAtenuacion)
 
                                 Else
                                     Print(16, NumberRightJustified(L, "#0", 6))
-                                    Print(16, TAB(20), NumberRightJustified(DistMin.NumFocos, "#0", 4))
+                                    Print(16, TAB(20), NumberRightJustified(Partes.NumFocos, "#0", 4))
                                     Print(16, TAB(31), "Characteristic")
                                     Print(16, TAB(52), NumberRightJustified(TiempoRegion, "#0.000", 7))
                                     PrintLine(16, TAB(70), ModoAtenuacion)
