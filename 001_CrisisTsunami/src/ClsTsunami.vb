@@ -212,8 +212,9 @@ Public Class Tsunami
         ReDim Alturas(UBound(Costa))
 
         IntCalculo = GetCloserPoint(Esc.Hipocentro, Batimetria)
-        ' GetCloserPoint found no point inside the bathymetry: nothing to integrate, every height stays 0.
-        If IntCalculo Is Nothing Then Return Alturas
+        ' GetCloserPoint found no point inside the bathymetry, or the hypocentre itself is off it (its
+        ' grid value b below would be NaN): nothing to integrate, every height stays 0.
+        If IntCalculo Is Nothing OrElse Not Batimetria.InsideGrid(Esc.Hipocentro) Then Return Alturas
         Dist = PointType.DistanceKm(IntCalculo, Esc.Hipocentro)
         ' The 600 km cutoff is measured from the hypocentre to the nearest point found by
         ' GetCloserPoint, not to any coast site. Beyond it every height stays 0.

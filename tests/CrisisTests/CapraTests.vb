@@ -292,6 +292,12 @@ Public Class CapraTests
         P = T.GetCloserPoint(New PointType(-99.5, 17.6, 20), S)
         Assert.NotNull(P)
         Assert.True(P.y < 17.6 And System.Math.Abs(P.z) < 1)
+        ' A hypocentre just north of the grid, sea inside the grid next to it and the coast found
+        ' south of it: no height, as for any hypocentre off the grid.
+        T.Costa(1) = New Crisis.Tsunami.SitioTsunami(New PointType(-99.5, 17.3, 0), New PointType(-99.5, 17.2, 0), 0, 1)
+        T.Costa(2) = T.Costa(1)
+        A = T.CalculaAlturas(New Crisis.Tsunami.EscenarioTsunami(New PointType(-99.5, 18.05, 20), 8, 0.01, "edge"), S)
+        Assert.Equal(New Double() {0, 0, 0}, A)
     End Sub
 
     <Fact>
